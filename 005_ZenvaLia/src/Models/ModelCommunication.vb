@@ -1,0 +1,46 @@
+Namespace Models
+Public Class ModelCommunication
+    Implements IDisposable
+
+    ''' <summary>
+    ''' The instance is created when the type is first used and is shared by all callers.
+    ''' </summary>
+    Private Shared singleton As New ModelCommunication
+
+    Public Shared Function GetInstance() As ModelCommunication
+        Return singleton
+    End Function
+
+    Private FilePathUsbDll As String
+
+
+    Public ReadOnly Property IsExistUsbDll As Boolean
+        Get
+            ' Checked on every read, so a driver installed while the program runs is detected.
+            Return System.IO.File.Exists(FilePathUsbDll)
+        End Get
+    End Property
+
+    Sub New()
+        FilePathUsbDll = "C:\WINDOWS\System32\FTD2XX.DLL"
+    End Sub
+
+#Region "IDisposable Support"
+    Private disposedValue As Boolean
+    ''' <summary>
+    ''' No resources are held here; this only records that Dispose ran.
+    ''' </summary>
+    Protected Overridable Sub Dispose(disposing As Boolean)
+        If Not Me.disposedValue Then
+        End If
+        Me.disposedValue = True
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dispose(True)
+        GC.SuppressFinalize(Me)
+    End Sub
+#End Region
+
+End Class
+End Namespace

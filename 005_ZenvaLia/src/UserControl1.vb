@@ -1,0 +1,3 @@
+Partial Class UserControl1
+
+End Class

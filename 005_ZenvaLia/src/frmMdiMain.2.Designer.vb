@@ -1,0 +1,67 @@
+Partial Class frmMdiMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents HELPMENU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WINDOWSMENU_CLOSE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WINDOWSMENU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WINDOWSMENU_CASCADE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WINDOWSMENU_TILEV As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents WINDOWSMENU_TILEH As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents stripButtonHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents stripButtonRead As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
+    Friend WithEvents ToolStripStatusLabelDate As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip
+    Friend WithEvents stripButtonPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stripButtonNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents stripButtonOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stripButtonSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FILEMENU_PRINT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FILEMENU_EXIT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FILEMENU_SAVEAS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FILEMENU_NEW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FILEMENU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FILEMENU_OPEN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FILEMENU_SAVE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents HELPMENU_HELP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HELPMENU_VERSION As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SECURITYMENU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_PC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_READ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_WRITE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ONLINEMENU_CLEAR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_CLOSE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SECURITYMENU_USER As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents stripButtonWrite As System.Windows.Forms.ToolStripButton
+    Friend WithEvents stripButtonClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PanelBase As System.Windows.Forms.Panel
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents HelpProvider1 As System.Windows.Forms.HelpProvider
+    Friend WithEvents HelpProvider2 As System.Windows.Forms.HelpProvider
+    Friend WithEvents SECURITYMENU_LOGON As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ImageListConnectICON As System.Windows.Forms.ImageList
+    Friend WithEvents FILEMENU_PRINT_PAGE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_VERIFY As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer3 As System.Windows.Forms.Timer
+    Friend WithEvents FILEMENU_EXPORT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Type2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Type3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ONLINEMENU_TRACEARM_CLEAR As System.Windows.Forms.ToolStripMenuItem
+
+End Class
