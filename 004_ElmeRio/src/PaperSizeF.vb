@@ -2,9 +2,10 @@ Imports System.ComponentModel
 Imports System.Drawing
 
 <Serializable()> Public Class PaperSizeF
-    Private _sizeF As SizeF
-    Private _defaultWidth As Single
-    Private _defaultHeight As Single
+    ' Starts as A4 portrait (210mm * 297mm), which is also the default the designer compares to.
+    Private _sizeF As SizeF = New SizeF(210.0!, 297.0!)
+    Private _defaultWidth As Single = 210.0!
+    Private _defaultHeight As Single = 297.0!
 
     ''' <summary>
     ''' Repaint makes a property grid redraw every value after either dimension is edited.
