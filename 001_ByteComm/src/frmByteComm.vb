@@ -194,7 +194,7 @@ Public Class frmByteComm
                 ' the whole probe.
                 For i As Integer = 0 To 30
                     SetUsbPortParam((i + 1).ToString)
-                    Dim index As Integer = 0
+                    Dim index As Integer = i + 1
                     If Not fromThread Then
                         Integer.TryParse(txtUsbIdx.Text, index)
                     End If
@@ -220,6 +220,7 @@ Public Class frmByteComm
                     OpenErrorMsg = "USB" + txtUsbIdx.Text + " Open Error"
                     Log(OpenErrorMsg)
                 Next
+                If Not PortOpen Then Exit Function
             Else
                 PortOpen = True
             End If
@@ -817,8 +818,8 @@ e:
         Next i
         ' Pads both columns to whole rows. For example, 5 bytes give 15 hex characters padded to
         ' 48 and 5 text characters padded to 16, which is one row.
-        s1 += Space(48 - s1.Length Mod 48)
-        s2 += Space(16 - s2.Length Mod 16)
+        s1 += Space((48 - s1.Length Mod 48) Mod 48)
+        s2 += Space((16 - s2.Length Mod 16) Mod 16)
         For i As Integer = 0 To s1.Length - 1 Step 48
             If s1.Length - i >= 48 Then
                 smax = 48
