@@ -365,7 +365,7 @@ Public Function AscToRtu( ByVal strSource As String, ByRef Response() As Byte ) 
     Dim intLen As Integer
     Dim strTmp As String
 
-	    strSource = strSource.TrimEnd(vbCrLf)
+	    strSource = strSource.TrimEnd(vbCrLf.ToCharArray)
         strTmp = Right$(strSource, 2)
         ' Drops the leading colon, so only hex digits are decoded.
         strSource = strSource.Substring(1)

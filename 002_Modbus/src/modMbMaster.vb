@@ -431,9 +431,8 @@ Public Class modMbMaster
             End If
 
             Dim lRet As Integer = .SendRecv(bytCommand, idxCmd, bytResponse)
-            ' Any reply length above zero counts as success; nothing further in the reply is
-            ' checked.
-            If lRet > 0 Then
+            ' Any reply but an exception reply counts as success.
+            If lRet > 0 AndAlso (bytResponse(idxBuf - 1) And &H80) = 0 Then
                 ForceMultipleCoils = True 'Response OK
             End If
         End With
@@ -618,7 +617,7 @@ Public Class modMbMaster
             If lRet > 0 Then
                 ' A chunk is accepted only when the byte after the function code equals the
                 ' requested byte count. The data follows that byte.
-                If bytResponse(idxBuf) = IxEx * 2 Then '1File分の応答
+                If bytResponse(idxBuf) = IxEx * 2 AndAlso (bytResponse(idxBuf - 1) And &H80) = 0 Then '1File分の応答
                     lRet = bytResponse(idxBuf)
                     For ix = 0 To lRet - 1
                         Data(offset + ixByte) = bytResponse(idxBuf + 1 + ix)
@@ -844,7 +843,7 @@ Public Class modMbMaster
             'send-recv
             Dim response1(512) As Byte
             RetNum = .SendRecv(bytCommand, idxCmd, response1)
-            If RetNum > 0 Then
+            If RetNum > 0 AndAlso (response1(idxBuf - 1) And &H80) = 0 Then
                 ' The byte count in the reply, not the item count, is returned. The copy is
                 ' skipped, and 0 returned, when the data would not fit in Data past offset or
                 ' would lie beyond the received buffer.
@@ -1021,8 +1020,9 @@ Public Class modMbMaster
                         Else
                             ' An RTU exception reply keeps its code in ModBusLastExceptionCode,
                             ' drops pending input and ends retrying. SendRecv then returns 2, the
-                            ' bytes already read.
+                            ' address and function code.
                             If (response(1) And CByte(&H80)) <> 0 Then
+                                .ByteComm.GetData(response, 1, .pWaitRecvTimerT, rDatLen)
                                 .ModBusLastExceptionCode = response(2)
                                 .ByteComm.ClearBuf()
                                 Exit For

@@ -475,7 +475,7 @@ Public Class modMbSlave : Implements IDisposable
         '-- Get Header
         GetHeader(Command, intHLen, intCRCLen, intStart, intRegNum)
         ' Check Coil No. Overflow
-        If intStart + intRegNum - 1 > pMbData.HReg.GetUpperBound(0) Then
+        If intStart > pMbData.HReg.GetUpperBound(0) Then
             SendException(Command, 2)           ' Exception Send (Illegal data address)
             Return False
         End If
@@ -882,7 +882,7 @@ Public Class modMbSlave : Implements IDisposable
 
     Private Sub SendDiagnostics(ByVal Command() As Byte)
         ' FC08 replies by sending the command buffer back as received.
-        SendResponse(Command, Command.GetLength(0))
+        SendResponse(Command, pRecvLen)
     End Sub
 
     Private Function SendResponse(ByRef Response() As Byte, ByVal intLen As Integer) As Boolean
