@@ -26,7 +26,7 @@ Public Class mbDeviceAssign
 
         ' The FEnd coil must be off before reading. If it never clears, this returns 0 and
         ' leaves any earlier read as it was.
-        rtnBool = WaitCoilFlagOff(id, CoilAddress.FEnd)
+        rtnBool = WaitCoilFlagOff(id, COIL_WRITE_PLC_DEVICE_AREA)
         If rtnBool <> 1 Then
             Return iRtn
         End If
@@ -67,7 +67,7 @@ Public Class mbDeviceAssign
         ' controller ID the block goes back to.
         If pID = -1 Then
             MakeLogMsg(Me.GetType().ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "NOT_READ")
-            Return LIMIT_CHECK_ERROR.NOT_READ
+            Return NOT_READ
         End If
 
         ' Any result other than 1 is passed back as is, so callers can see these codes as well
@@ -80,7 +80,7 @@ Public Class mbDeviceAssign
         End If
 
         ' As on read, the block is only touched once FEnd is off.
-        rtn = WaitCoilFlagOff(pID, CoilAddress.FEnd)
+        rtn = WaitCoilFlagOff(pID, COIL_WRITE_PLC_DEVICE_AREA)
         If rtn <> 1 Then
             MakeLogMsg(Me.GetType().ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "WaitCoilFlagOff:Error")
             Return 0
@@ -95,7 +95,7 @@ Public Class mbDeviceAssign
                 ' Setting FEnd saves the written block to flash. With writeFlash False the new
                 ' values are still sent, but FEnd stays off.
                 If (writeFlash) Then
-                    If WriteCoilFlagOn(pID, CoilAddress.FEnd) <> 1 Then
+                    If WriteCoilFlagOn(pID, COIL_WRITE_PLC_DEVICE_AREA) <> 1 Then
                         MakeLogMsg(Me.GetType().ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:Error")
                         Return 0
                     End If

@@ -111,13 +111,13 @@ Public Class mbEnergyScan
 
         ' Setting RspZaf starts the check, and the coil going back to off marks its end.
         ' Either step failing returns 0.
-        rtn = WriteCoilFlagOn(id, CoilAddress.RspZaf)
+        rtn = WriteCoilFlagOn(id, COIL_Zigbee_ENERGY_SCAN_FLAG)
         If rtn <> 1 Then
             MakeLogMsg(Me.GetType().ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:Error")
             Return 0
         End If
 
-        rtn = WaitCoilFlagOff(id, CoilAddress.RspZaf)
+        rtn = WaitCoilFlagOff(id, COIL_Zigbee_ENERGY_SCAN_FLAG)
         If rtn <> 1 Then
             MakeLogMsg(Me.GetType().ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "WaitCoilFlagOff:Error")
             Return 0

@@ -127,15 +127,15 @@ Public Class mbFieldBus
             Try
                 mFieldType = reg.ExMF(id, EMF1_S_PRM_39_FIELD_TYPE).Value
                 mFieldByteOrder = reg.ExMF(id, EMF1_S_PRM_40_FIELD_BYTE_ORDER).Value
-                mFieldInByteLen = reg.ExMF(id, EMF1_S_PRM_41_FIELD_IN_BYTE_LEN).Value
-                mFieldOutByteLen = reg.ExMF(id, EMF1_S_PRM_42_FIELD_OUT_BYTE_LEN).Value
+                mFieldInByteLen = reg.ExMF(id, EMF1_S_PRM_41_FIELD_IN_BYTE_LENGTH).Value
+                mFieldOutByteLen = reg.ExMF(id, EMF1_S_PRM_42_FIELD_OUT_BYTE_LENGTH).Value
                 If ControllerType >= mbHnr2K.Enum_ControllerType.Handy2000Lite Then
                     mDvicenetMacID = reg.ExMF(id, EMF1_S_PRM_DVICENET_MACID).Value
                     mDvicenetBaudrate = reg.ExMF(id, EMF1_S_PRM_DVICENET_BAUDRATE).Value
                     mProfibusNodeAddress = reg.ExMF(id, EMF1_S_PRM_PROFIBUS_NODE_ADDRESS).Value
                     mCCLinkStationNumber = reg.ExMF(id, EMF1_S_PRM_CCLINK_STATION_NUMBER).Value
-                    mCCLinkBaudRate = reg.ExMF(id, EMF1_S_PRM_CCLINK_BAUDRATE).Value
-                    mEthernetIPIPAddress = reg.ExMF(id, EMF1_S_PRM_ETHERNETIP_ADDRESS).Value
+                    mCCLinkBaudRate = reg.ExMF(id, EMF1_S_PRM_CCLINK_BAUD_RATE).Value
+                    mEthernetIPIPAddress = reg.ExMF(id, EMF1_S_PRM_ETHERNETIP_IP_ADDRESS).Value
                 End If
             Catch ex As Exception
             End Try
@@ -151,15 +151,15 @@ Public Class mbFieldBus
             Try
                 reg.ExMF(id, EMF1_S_PRM_39_FIELD_TYPE).Value = mFieldType
                 reg.ExMF(id, EMF1_S_PRM_40_FIELD_BYTE_ORDER).Value = mFieldByteOrder
-                reg.ExMF(id, EMF1_S_PRM_41_FIELD_IN_BYTE_LEN).Value = mFieldInByteLen
-                reg.ExMF(id, EMF1_S_PRM_42_FIELD_OUT_BYTE_LEN).Value = mFieldOutByteLen
+                reg.ExMF(id, EMF1_S_PRM_41_FIELD_IN_BYTE_LENGTH).Value = mFieldInByteLen
+                reg.ExMF(id, EMF1_S_PRM_42_FIELD_OUT_BYTE_LENGTH).Value = mFieldOutByteLen
                 If ControllerType >= mbHnr2K.Enum_ControllerType.Handy2000Lite Then
                     reg.ExMF(id, EMF1_S_PRM_DVICENET_MACID).Value = mDvicenetMacID
                     reg.ExMF(id, EMF1_S_PRM_DVICENET_BAUDRATE).Value = mDvicenetBaudrate
                     reg.ExMF(id, EMF1_S_PRM_PROFIBUS_NODE_ADDRESS).Value = mProfibusNodeAddress
                     reg.ExMF(id, EMF1_S_PRM_CCLINK_STATION_NUMBER).Value = mCCLinkStationNumber
-                    reg.ExMF(id, EMF1_S_PRM_CCLINK_BAUDRATE).Value = mCCLinkBaudRate
-                    reg.ExMF(id, EMF1_S_PRM_ETHERNETIP_ADDRESS).Value = mEthernetIPIPAddress
+                    reg.ExMF(id, EMF1_S_PRM_CCLINK_BAUD_RATE).Value = mCCLinkBaudRate
+                    reg.ExMF(id, EMF1_S_PRM_ETHERNETIP_IP_ADDRESS).Value = mEthernetIPIPAddress
                 End If
                 Return (True)
             Catch ex As Exception
@@ -188,6 +188,10 @@ Public Class mbFieldBus
     ''' register. The low 7 bits hold the byte count.
     ''' </summary>
     Public Const FB_BYTE_HIGH As Integer = &H80	' in char type
+    ''' <summary>
+    ''' Address word of an unused entry, the same &amp;HFFFF that ends a bit-map table.
+    ''' </summary>
+    Public Const _MB_FIELD_BUS_ADDRESS_NONE As Long = &HFFFF
 
     ''' <summary>
     ''' One entry of a fieldbus bit-map table. Each entry takes two extended-memory registers: a
@@ -289,7 +293,7 @@ Public Class mbFieldBus
     ''' <summary>
     ''' Controller id of the last successful ReadParam. WriteParam refuses to run until it is set.
     ''' </summary>
-    Dim pID As Integer = _DEF_NO_OP_ID
+    Dim pID As Integer = -1
     Public LogMessage As String = ""
 
     Public Sub New(ByVal mbHnr As mbHnr2K, Optional ByVal id As Integer = 1)
@@ -309,10 +313,10 @@ Public Class mbFieldBus
 
 		' Field Bus register edit is prohibited.
 		_ret = Me.WaitCoilFlagOff(id, COIL_WRITE_SYS_PARAM)
-		If _ret <> RESULT_OK Then
+		If _ret <> OK Then
 			LogMessage = "While writing from a different. : id=" & id.ToString
 			Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:Error")
-			Return (RESULT_ERROR)
+			Return (NG)
 		End If
 
 		' Four consecutive registers: type, byte order, input length and output length.
@@ -321,7 +325,7 @@ Public Class mbFieldBus
 		If _ret <> dsiz Then
 			LogMessage = "Fails to System Parameter (Fieldbus) read. : id=" & id.ToString
 			Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "ReadExtMemFileMulti:EMF1_S_PRM_39_FIELD_TYPE")
-			Return (RESULT_ERROR)
+			Return (NG)
 		End If
 
 		If (ControllerType >= mbHnr2K.Enum_ControllerType.Handy2000Lite) Then
@@ -330,7 +334,7 @@ Public Class mbFieldBus
 			If _ret <> dsiz Then
 				LogMessage = "Fails to Handy2000Lite System Parameter (Fieldbus) read. : id=" & id.ToString
 				Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "ReadExtMemFileMulti:EMF1_S_PRM_DVICENET_MACID")
-				Return (RESULT_ERROR)
+				Return (NG)
 			End If
 		End If
 
@@ -338,7 +342,7 @@ Public Class mbFieldBus
 		Param = New FieldbusParamEntity(pData, ControllerType)
 		pID = id
 
-		Return (RESULT_OK)
+		Return (OK)
 	End Function
 
 	''' <summary>System Parameter (Fieldbus) Write.</summary>
@@ -347,32 +351,32 @@ Public Class mbFieldBus
 		Dim _ret As Integer
 		Dim dsiz As Integer
 
-		_ret = RESULT_ERROR
-		If (pID = _DEF_NO_OP_ID) Then
+		_ret = NG
+		If (pID = -1) Then
 			LogMessage = "System Parameter (Fieldbus) is not read."
 			Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "NOT_READ")
-			Return (_ERR_BUSY_NOT_READ)
+			Return (NOT_READ)
 		End If
 
 		' Field Bus register edit while tightening is prohibited.
 		_ret = Me.CheckFastenExecFlag(pID, False)
-		If _ret <> RESULT_OK Then
+		If _ret <> OK Then
 			LogMessage = "During the tightening error."
 			Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "CheckFastenExecFlag:Error:" & _ret.ToString)
 			Return (_ret)
 		End If
 		' Field Bus register edit is prohibited.
 		_ret = Me.WaitCoilFlagOff(pID, COIL_WRITE_SYS_PARAM)
-		If _ret <> RESULT_OK Then
+		If _ret <> OK Then
 			LogMessage = "While writing from a different."
 			Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_SYS_PARAM")
-			Return (RESULT_ERROR)
+			Return (NG)
 		End If
 
-		_ret = RESULT_ERROR
+		_ret = NG
 		If (ControllerType >= mbHnr2K.Enum_ControllerType.Handy2000Lite) Then
 			' And does not short-circuit, so Param.SetRegister updates the cache even when pID is
-			' negative. If SetRegister fails, the function returns RESULT_ERROR without a log
+			' negative. If SetRegister fails, the function returns NG without a log
 			' message.
 			If (pID >= 0) And Param.SetRegister(pData, ControllerType) Then
 				dsiz = 4
@@ -384,31 +388,31 @@ Public Class mbFieldBus
 						' COIL_FIELD_LEN_CHANGE is set only when requested, and always before the
 						' save coil.
 						If fieldLenChange Then
-							If ((Me.WriteCoilFlagOn(pID, COIL_FIELD_LEN_CHANGE) <> RESULT_OK)) Then
+							If ((Me.WriteCoilFlagOn(pID, COIL_FIELD_LEN_CHANGE) <> OK)) Then
 								LogMessage = "Fails to System Parameter (Fieldbus) coil write."
 								Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_FIELD_LEN_CHANGE")
-								Return (RESULT_ERROR)
+								Return (NG)
 							End If
 						End If
 						' With writeFlash False the registers are written but COIL_WRITE_SYS_PARAM
 						' is not set.
 						If writeFlash Then
-							If ((Me.WriteCoilFlagOn(pID, COIL_WRITE_SYS_PARAM) <> RESULT_OK)) Then
+							If ((Me.WriteCoilFlagOn(pID, COIL_WRITE_SYS_PARAM) <> OK)) Then
 								LogMessage = "Fails to Handy2000Lite System Parameter (Fieldbus) coil write."
 								Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SYS_PARAM")
-								Return (RESULT_ERROR)
+								Return (NG)
 							End If
 						End If
-						_ret = RESULT_OK
+						_ret = OK
 					Else
 						LogMessage = "Fails to System Parameter (Fieldbus) write."
 						Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF1_S_PRM_DVICENET_MACID")
-						Return (RESULT_ERROR)
+						Return (NG)
 					End If
 				Else
 					LogMessage = "Fails to System Parameter (Fieldbus) write."
 					Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF1_S_PRM_39_FIELD_TYPE")
-					Return (RESULT_ERROR)
+					Return (NG)
 				End If
 			End If
 		Else
@@ -418,24 +422,24 @@ Public Class mbFieldBus
 				If pMbHnr.WriteExtMemFileMulti(pID, 0, EMF1_S_PRM_39_FIELD_TYPE, dsiz) Then
 
 					If fieldLenChange Then
-						If ((Me.WriteCoilFlagOn(pID, COIL_FIELD_LEN_CHANGE) <> RESULT_OK)) Then
+						If ((Me.WriteCoilFlagOn(pID, COIL_FIELD_LEN_CHANGE) <> OK)) Then
 							LogMessage = "Fails to System Parameter (Fieldbus) coil write."
 							Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_FIELD_LEN_CHANGE")
-							Return (RESULT_ERROR)
+							Return (NG)
 						End If
 					End If
 					If writeFlash Then
-						If ((Me.WriteCoilFlagOn(pID, COIL_WRITE_SYS_PARAM) <> RESULT_OK)) Then
+						If ((Me.WriteCoilFlagOn(pID, COIL_WRITE_SYS_PARAM) <> OK)) Then
 							LogMessage = "Fails to Handy2000Lite System Parameter (Fieldbus) coil write."
 							Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SYS_PARAM")
-							Return (RESULT_ERROR)
+							Return (NG)
 						End If
 					End If
-					_ret = RESULT_OK
+					_ret = OK
 				Else
 					LogMessage = "Fails to System Parameter (Fieldbus) write."
 					Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF1_S_PRM_39_FIELD_TYPE")
-					Return (RESULT_ERROR)
+					Return (NG)
 				End If
 			End If
 		End If
@@ -446,7 +450,7 @@ Public Class mbFieldBus
 
     ''' <summary>
     ''' Returns the carrier ID as two bytes per holding register, high byte first. Returns Nothing
-    ''' on a short read. Example: RegFB.Size 10 gives 20 bytes.
+    ''' on a short read. Example: HOLD_CURRENT_ID_LEN 13 gives 26 bytes.
     ''' </summary>
     Public Function ReadCrrID(ByVal id As Integer) As Byte()
         ' Holds at most 27 bytes. The array is trimmed to the bytes actually filled.
@@ -456,8 +460,8 @@ Public Class mbFieldBus
         Dim retVin() As Byte
 		Dim _dsiz As Integer
 
-		_dsiz = RegFB.Size
-		ret = pMbHnr.ReadHoldingRegMulti(id, REG_FB_CRRID, _dsiz)
+		_dsiz = HOLD_CURRENT_ID_LEN
+		ret = pMbHnr.ReadHoldingRegMulti(id, HOLD_CURRENT_ID, _dsiz)
         If ret <> _dsiz Then
             ReadCrrID = Nothing
             Exit Function
@@ -465,10 +469,10 @@ Public Class mbFieldBus
 
         j = 0
         i = 0
-        Do While i <= RegFB.Size - 1
-            csrc(i * 2) = pData.HReg(REG_FB_CRRID + i).HiByte
+        Do While i <= HOLD_CURRENT_ID_LEN - 1
+            csrc(i * 2) = pData.HReg(HOLD_CURRENT_ID + i).HiByte
             j += 1
-            csrc(i * 2 + 1) = pData.HReg(REG_FB_CRRID + i).LoByte
+            csrc(i * 2 + 1) = pData.HReg(HOLD_CURRENT_ID + i).LoByte
             j += 1
             i += 1
         Loop
@@ -481,27 +485,27 @@ Public Class mbFieldBus
     End Function
 
     ''' <summary>
-    ''' Packs vin two bytes per register, high byte first, into RegFB.Size registers starting at
-    ''' REG_FB_PLC_NOTIFY_DATA. Bytes past the end of vin become zero, and bytes past 2 * RegFB.Size
+    ''' Packs vin two bytes per register, high byte first, into HOLD_SETTING_VIN_AREA_LEN registers starting at
+    ''' HOLD_SETTING_VIN_AREA. Bytes past the end of vin become zero, and bytes past 2 * HOLD_SETTING_VIN_AREA_LEN
     ''' are dropped. Example: 5 bytes give (v0,v1), (v2,v3), (v4,0), then zero registers.
     ''' </summary>
     Public Function WriteVIN(ByVal id As Integer, ByVal vin() As Byte) As Boolean
         Dim ret As Boolean = False
 		Dim _dsiz As Integer
 
-		_dsiz = RegFB.Size
+		_dsiz = HOLD_SETTING_VIN_AREA_LEN
 
 		For i As Integer = 0 To _dsiz - 1
             ' Zeroing first leaves the unused low byte of an odd-length vin at zero.
-            pData.HReg(REG_FB_PLC_NOTIFY_DATA + i).Value = 0
+            pData.HReg(HOLD_SETTING_VIN_AREA + i).Value = 0
             If i * 2 < vin.Length Then
-                pData.HReg(REG_FB_PLC_NOTIFY_DATA + i).HiByte = vin(i * 2)
+                pData.HReg(HOLD_SETTING_VIN_AREA + i).HiByte = vin(i * 2)
             End If
             If (i * 2) + 1 < vin.Length Then
-                pData.HReg(REG_FB_PLC_NOTIFY_DATA + i).LoByte = vin(i * 2 + 1)
+                pData.HReg(HOLD_SETTING_VIN_AREA + i).LoByte = vin(i * 2 + 1)
             End If
         Next
-        ret = pMbHnr.WriteHoldingRegMulti(id, REG_FB_PLC_NOTIFY_DATA, _dsiz)
+        ret = pMbHnr.WriteHoldingRegMulti(id, HOLD_SETTING_VIN_AREA, _dsiz)
 
         Return (ret)
     End Function
@@ -512,19 +516,19 @@ Public Class mbFieldBus
     ''' contents.
     ''' </summary>
     Public Function ReadBitMap(ByVal id As Integer) As Integer
-        Dim _ret As Integer = RESULT_ERROR
+        Dim _ret As Integer = NG
         Dim dsiz As Integer
         Dim i, ridx As Integer
 
         dsiz = 200
         _ret = pMbHnr.ReadExtMemFileMulti(id, 1, EMF2_FIELDBUS_INPUT_BIT_MAP_LIST, dsiz)
         If _ret <> dsiz Then
-            Return (RESULT_ERROR)
+            Return (NG)
         End If
         dsiz = 200
         _ret = pMbHnr.ReadExtMemFileMulti(id, 1, EMF2_FIELDBUS_OUTPUT_BIT_MAP_LIST, dsiz)
         If _ret <> dsiz Then
-            Return (RESULT_ERROR)
+            Return (NG)
         End If
 
         ' convert
@@ -550,12 +554,12 @@ Public Class mbFieldBus
             OutMapList.Add(fbbm)
         Next
 
-        _ret = RESULT_OK
+        _ret = OK
         Return (_ret)
     End Function
 
     Public Function WriteBitMap(ByVal id As Integer, Optional ByVal writeFlash As Boolean = True) As Integer
-        Dim _ret As Integer = RESULT_ERROR
+        Dim _ret As Integer = NG
         Dim dsiz As Integer
         Dim i, widx As Integer
         Dim pici, poci As Integer
@@ -587,33 +591,33 @@ Public Class mbFieldBus
         dsiz = 200
         If Not pMbHnr.WriteExtMemFileMulti(id, 1, EMF2_FIELDBUS_INPUT_BIT_MAP_LIST, dsiz) Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF2_FIELDBUS_INPUT_BIT_MAP_LIST")
-            Return (RESULT_ERROR)
+            Return (NG)
         End If
         dsiz = 200
         If Not pMbHnr.WriteExtMemFileMulti(id, 1, EMF2_FIELDBUS_OUTPUT_BIT_MAP_LIST, dsiz) Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF2_FIELDBUS_OUTPUT_BIT_MAP_LIST")
-            Return (RESULT_ERROR)
+            Return (NG)
         End If
 
         ' The input table is written before the output table. A failure on either returns before
         ' the device-area save coil is set.
         If writeFlash Then
-            If Me.WriteCoilFlagOn(pID, COIL_WRITE_PLC_DEVICE_AREA) <> RESULT_OK Then
+            If Me.WriteCoilFlagOn(pID, COIL_WRITE_PLC_DEVICE_AREA) <> OK Then
                 Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_PLC_DEVICE_AREA")
-                Return (RESULT_ERROR)
+                Return (NG)
             End If
         End If
 
-        _ret = RESULT_OK
+        _ret = OK
         Return (_ret)
     End Function
 
     ''' <summary>
     ''' Refreshes Value of each entry in mapArr from the controller and stops at the first entry
-    ''' with no address. On a failed read it returns RESULT_ERROR, and earlier entries stay updated.
+    ''' with no address. On a failed read it returns NG, and earlier entries stay updated.
     ''' </summary>
     Public Function ReadValue(ByVal id As Integer, ByVal mapArr As ArrayList) As Integer
-        Dim _ret As Integer = RESULT_ERROR
+        Dim _ret As Integer = NG
         Dim fbbm As FieldbusBitMapEntity
         Dim dlen, ridx As Integer
         Dim i, j, k As Integer
@@ -630,29 +634,29 @@ Public Class mbFieldBus
             dlen = 1
             ' Registers to read: 1 for bit, byte and word, 2 for long word, and for char half the
             ' byte count rounded up. Example: ByteNum &H85 gives 5 bytes and 3 registers.
-            If (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_LWORD) Then
+            If (fbbm.DataType = FB_DTYPE_LWORD) Then
                 dlen = 2
-            ElseIf (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_CHAR) Then
+            ElseIf (fbbm.DataType = FB_DTYPE_CHAR) Then
                 dlen = ((fbbm.ByteNum And &H7F) + 1) \ 2
             End If
 
             ridx = CInt(fbbm.Address)
             Select Case fbbm.RegisterType
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_COIL
+                Case FB_RTYPE_COIL
                     ' For coils and input statuses only the first value read is stored.
                     _ret = pMbHnr.ReadCoilMulti(id, ridx, dlen)
                     If _ret = dlen Then
                         fbbm.Value = pData.Coil(ridx).Value
                     End If
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_ISTS
+                Case FB_RTYPE_ISTS
                     _ret = pMbHnr.ReadInputStsMulti(id, ridx, dlen)
                     If _ret = dlen Then
                         fbbm.Value = pData.ISts(ridx).Value
                     End If
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_INPUT
+                Case FB_RTYPE_IREG
                     _ret = pMbHnr.ReadInputRegMulti(id, ridx, dlen)
                     If _ret = dlen Then
-                        If (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_CHAR) Then
+                        If (fbbm.DataType = FB_DTYPE_CHAR) Then
                             k = 0
                             ' dbuf is trimmed to k below. When k is 0 the result is an empty
                             ' string.
@@ -685,16 +689,16 @@ Public Class mbFieldBus
                             ReDim Preserve dbuf(k - 1)
                             ' Bytes are decoded as Shift_JIS, the same encoding WriteValue uses.
                             fbbm.Value = unicoder.GetString(dbuf)
-                        ElseIf (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_LWORD) Then
+                        ElseIf (fbbm.DataType = FB_DTYPE_LWORD) Then
                             fbbm.Value = pMbHnr.ConvIRegToULong(id, ridx)
                         Else
                             fbbm.Value = pData.IReg(ridx).Value
                         End If
                     End If
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_HOLD
+                Case FB_RTYPE_HREG
                     _ret = pMbHnr.ReadHoldingRegMulti(id, ridx, dlen)
                     If _ret = dlen Then
-                        If (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_CHAR) Then
+                        If (fbbm.DataType = FB_DTYPE_CHAR) Then
                             k = 0
                             ReDim dbuf(dlen * 2)
                             For j = 0 To dlen - 1
@@ -719,7 +723,7 @@ Public Class mbFieldBus
                             Next
                             ReDim Preserve dbuf(k - 1)
                             fbbm.Value = unicoder.GetString(dbuf)
-                        ElseIf (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_LWORD) Then
+                        ElseIf (fbbm.DataType = FB_DTYPE_LWORD) Then
                             fbbm.Value = pMbHnr.ConvHRegToULong(id, ridx)
                         Else
                             fbbm.Value = pData.HReg(ridx).Value
@@ -731,11 +735,11 @@ Public Class mbFieldBus
             End Select
 
             If _ret <> dlen Then
-                Return (RESULT_ERROR)
+                Return (NG)
             End If
         Next
 
-        Return (RESULT_OK)
+        Return (OK)
     End Function
 
     ''' <summary>
@@ -761,26 +765,26 @@ Public Class mbFieldBus
             End If
 
             dlen = 1
-            If (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_LWORD) Then
+            If (fbbm.DataType = FB_DTYPE_LWORD) Then
                 dlen = 2
-            ElseIf (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_CHAR) Then
+            ElseIf (fbbm.DataType = FB_DTYPE_CHAR) Then
                 dlen = ((fbbm.ByteNum And &H7F) + 1) \ 2
             End If
 
             ridx = CInt(fbbm.Address)
             Select Case fbbm.RegisterType
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_COIL
+                Case FB_RTYPE_COIL
                     ' The coil is set from Value converted to Byte.
                     pData.Coil(ridx).Value = CType(fbbm.Value, Byte)
                     _ret = pMbHnr.WriteCoilMulti(id, ridx, dlen)
                 ' Input statuses and input registers are read-only in Modbus, so they are skipped
                 ' as success.
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_ISTS
+                Case FB_RTYPE_ISTS
                     _ret = True
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_INPUT
+                Case FB_RTYPE_IREG
                     _ret = True
-                Case _MB_FIELD_BUS_BIT_MAP_RTYPE_HOLD
-                    If (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_CHAR) Then
+                Case FB_RTYPE_HREG
+                    If (fbbm.DataType = FB_DTYPE_CHAR) Then
                         ' Same layout as ReadValue: FB_BYTE_HIGH decides whether the first
                         ' register's high byte is used, and writing stops at the byte count.
                         dbuf = unicoder.GetBytes(CStr(fbbm.Value))
@@ -806,7 +810,7 @@ Public Class mbFieldBus
                                 End If
                             End If
                         Next
-                    ElseIf (fbbm.DataType = _MB_FIELD_BUS_BIT_MAP_DTYPE_LWORD) Then
+                    ElseIf (fbbm.DataType = FB_DTYPE_LWORD) Then
                         ' A long word spans two registers, matching dlen 2.
                         pMbHnr.ConvLongToHReg(id, ridx, CType(fbbm.Value, Long))
                     Else
@@ -820,43 +824,43 @@ Public Class mbFieldBus
 
             If _ret = False Then
                 MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "ret:" & _ret.ToString)
-                Return (RESULT_ERROR)
+                Return (NG)
             End If
         Next
 
-        Return (RESULT_OK)
+        Return (OK)
     End Function
 
     ''' <summary>
-    ''' Reads regNum input registers starting at REG_FB_INPMON_START. Returns Nothing when fewer are
+    ''' Reads regNum input registers starting at INPUT_FIELDBUS_INPUT_MONITOR. Returns Nothing when fewer are
     ''' read.
     ''' </summary>
     Public Function ReadInpMonitor(ByVal id As Integer, ByVal regNum As Integer) As UInt16()
         Dim stat() As UInt16 = Nothing
         Dim i As Integer
         ReDim stat(0)
-        Dim _ret As Integer = pMbHnr.ReadInputRegMulti(id, REG_FB_INPMON_START, regNum)
+        Dim _ret As Integer = pMbHnr.ReadInputRegMulti(id, INPUT_FIELDBUS_INPUT_MONITOR, regNum)
         If _ret = regNum Then
             ReDim stat(regNum - 1)
             For i = 0 To regNum - 1
-                stat(i) = pData.IReg(REG_FB_INPMON_START + i).Value
+                stat(i) = pData.IReg(INPUT_FIELDBUS_INPUT_MONITOR + i).Value
             Next
             ReadInpMonitor = stat
         End If
     End Function
 
     ''' <summary>
-    ''' Same as ReadInpMonitor, for the output monitor starting at REG_FB_OUTPMON_START.
+    ''' Same as ReadInpMonitor, for the output monitor starting at INPUT_FIELDBUS_OUTPUT_MONITOR.
     ''' </summary>
     Public Function ReadOutMonitor(ByVal id As Integer, ByVal regNum As Integer) As UInt16()
         Dim stat() As UInt16 = Nothing
         Dim i As Integer
         ReDim stat(0)
-        Dim _ret As Integer = pMbHnr.ReadInputRegMulti(id, REG_FB_OUTPMON_START, regNum)
+        Dim _ret As Integer = pMbHnr.ReadInputRegMulti(id, INPUT_FIELDBUS_OUTPUT_MONITOR, regNum)
         If _ret = regNum Then
             ReDim stat(regNum - 1)
             For i = 0 To regNum - 1
-                stat(i) = pData.IReg(REG_FB_OUTPMON_START + i).Value
+                stat(i) = pData.IReg(INPUT_FIELDBUS_OUTPUT_MONITOR + i).Value
             Next
             ReadOutMonitor = stat
         End If

@@ -200,7 +200,7 @@ Public Class mbIdAssign
             pArrIdAssign(i) = New IdAssignEntity(pData, i)
         Next
         pID = id
-        ret = GD_SUCCESS
+        ret = OK
 
         Return ret
 
@@ -220,7 +220,7 @@ Public Class mbIdAssign
     Public Function WriteIdAssign(Optional ByVal writeFlash As Boolean = True) As Integer
         ' Writes the whole cached table back to the controller last read. Returns -3 before any
         ' successful read and the CheckFastenExecFlag code when that check fails. Returns 0 on
-        ' other failures and GD_SUCCESS otherwise.
+        ' other failures and OK otherwise.
         Dim ret As Integer = 0
         Dim val As Integer
         Dim cnt As Integer
@@ -236,7 +236,7 @@ Public Class mbIdAssign
 
         ' Check fasten exec. flag. 
         val = CheckFastenExecFlag(pID, False)
-        If val <> GD_SUCCESS Then
+        If val <> OK Then
             LogMessage = "During the tightening error."
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "CheckFastenExecFlag:Error:" & val.ToString)
             Return val
@@ -244,7 +244,7 @@ Public Class mbIdAssign
 
         ' Read the state of D flash(determined cycle).
         waitOn = WaitCoilFlagOff(pID, COIL_WRITE_ID_AREA)
-        If waitOn <> GD_SUCCESS Then
+        If waitOn <> OK Then
             LogMessage = "While writing from a different."
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WaitCoilFlagOff:COIL_WRITE_ID_AREA")
             Return 0
@@ -275,7 +275,7 @@ Public Class mbIdAssign
                 ' COIL_WRITE_ID_AREA is turned on only after all words are written. With
                 ' writeFlash False the words are sent but the coil is not set.
                 If writeFlash Then
-                    If WriteCoilFlagOn(pID, COIL_WRITE_ID_AREA) <> GD_SUCCESS Then
+                    If WriteCoilFlagOn(pID, COIL_WRITE_ID_AREA) <> OK Then
 
                         LogMessage = "Fails to ID Assign coil write."
 
@@ -285,7 +285,7 @@ Public Class mbIdAssign
                         Return 0
                     End If
                 End If
-                ret = GD_SUCCESS
+                ret = OK
             End If
         Else
             LogMessage = "Fails to ID Assign write."
@@ -304,28 +304,28 @@ Public Class mbIdAssign
         Dim val As Integer
 
         val = CheckFastenExecFlag(id, False)
-        If val <> GD_SUCCESS Then
+        If val <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "CheckFastenExecFlag:Error:" & val.ToString)
             Return val
         End If
-        If WriteCoilFlagOn(id, COIL_LOCK) <> GD_SUCCESS Then
+        If WriteCoilFlagOn(id, COIL_LOCK) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
         End If
-        If WriteCoilFlagOn(id, COIL_CLEAR_ID_AREA) <> GD_SUCCESS Then
+        If WriteCoilFlagOn(id, COIL_CLEAR_ID_AREA) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WriteCoilFlagOn:COIL_CLEAR_ID_AREA")
             Return 0
         End If
-        If WaitCoilFlagOff(id, COIL_CLEAR_ID_AREA) <> GD_SUCCESS Then
+        If WaitCoilFlagOff(id, COIL_CLEAR_ID_AREA) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WaitCoilFlagOff:COIL_CLEAR_ID_AREA")
             Return 0
         End If
-        If WriteCoilFlagOff(id, COIL_LOCK) <> GD_SUCCESS Then
+        If WriteCoilFlagOff(id, COIL_LOCK) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WriteCoilFlagOff:COIL_LOCK")
             Return 0
         End If
 
-        Return GD_SUCCESS
+        Return OK
     End Function
 
 End Class

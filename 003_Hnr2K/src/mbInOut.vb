@@ -144,7 +144,7 @@ Public Class mbInOut
 
         ' pID is set only here, so WriteCoil needs a successful ReadCoil first.
         pID = id
-        Return GD_SUCCESS
+        Return OK
     End Function
 
     ''' <summary>
@@ -194,7 +194,7 @@ Public Class mbInOut
 
         ' Check fasten exec. flag. 
         result = CheckFastenExecFlag(pID, False)
-        If result <> GD_SUCCESS Then
+        If result <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "CheckFastenExecFlag:Error:" & result.ToString)
             Return result
         End If
@@ -266,7 +266,7 @@ Public Class mbInOut
             Return 0
         End If
 
-        ret = GD_SUCCESS
+        ret = OK
         Return ret
     End Function
 
@@ -298,25 +298,25 @@ Public Class mbInOut
 
         ' Set a data of input signal.
         For i As Integer = 0 To pInputIn.Length - 1
-            pInputIn(i).Status = pData.ISts(ISTS_IN01 + i).Value
+            pInputIn(i).Status = pData.ISts(STATUS_IN01 + i).Value
         Next
         For i As Integer = 0 To pInputExIn.Length - 1
-            pInputExIn(i).Status = pData.ISts(ISTS_IN33 + i).Value
+            pInputExIn(i).Status = pData.ISts(STATUS_EX_IN01 + i).Value
         Next
         For i As Integer = 0 To pInputRemoteIn.Length - 1
-            pInputRemoteIn(i).Status = pData.ISts(ISTS_REMOTE_IN01 + i).Value
+            pInputRemoteIn(i).Status = pData.ISts(STATUS_REMOTE_IN01 + i).Value
         Next
         For i As Integer = 0 To pInputTcuIn.Length - 1
-            pInputTcuIn(i).Status = pData.ISts(ISTS_TCU_CONTROL_IN1 + i).Value
+            pInputTcuIn(i).Status = pData.ISts(STATUS_TCU_CONTROL_IN1 + i).Value
         Next
         For i As Integer = 0 To pInputTcuSw.Length - 1
-            pInputTcuSw(i).Status = pData.ISts(ISTS_TCU_SW1 + i).Value
+            pInputTcuSw(i).Status = pData.ISts(STATUS_TCU_SW1 + i).Value
         Next
         For i As Integer = 0 To pInputTcuExIn.Length - 1
-            pInputTcuExIn(i).Status = pData.ISts(ISTS_TCU_EXTENDED_IN1 + i).Value
+            pInputTcuExIn(i).Status = pData.ISts(STATUS_TCU_EXTENDED_IN1 + i).Value
         Next
 
-        Return GD_SUCCESS
+        Return OK
     End Function
 
     Public Function InputIn(ByVal idx As Integer) As InOutEntity

@@ -16,6 +16,14 @@ Public Class mbLQICheck
     Public Const CH_START As Integer = 11
     Public Const CH_END As Integer = 26
 
+    ''' <summary>
+    ''' Unit IDs the check can run on: the cordless station (CORDLESS_ID) or the relay unit
+    ''' (mbWirelessModule.RELAY_UNIT_ID). LqiCheckType records which one the caller chose.
+    ''' </summary>
+    Public Const LQI_STATION As Integer = CORDLESS_ID
+    Public Const LQI_RELAY As Integer = mbWirelessModule.RELAY_UNIT_ID
+    Public LqiCheckType As Integer = LQI_STATION
+
     Public Structure stLqiCheckResult
         Dim iLqiSts As Integer
         Dim iLqiStsdBm As Integer

@@ -84,20 +84,20 @@ Public Class mbPlcLadder
     Public Function StopPlcSequence(ByVal id As Integer) As Integer
         ' Stopping sets this coil and starting clears it, so a set PLC_SEQUENCE_STATUS coil means
         ' stopped.
-        StopPlcSequence = WriteCoilFlagOn(id, CoilReg.PLC_SEQUENCE_STATUS)
+        StopPlcSequence = WriteCoilFlagOn(id, COIL_SQ_STOP)
     End Function
     Public Function StartPlcSequence(ByVal id As Integer) As Integer
-        StartPlcSequence = WriteCoilFlagOff(id, CoilReg.PLC_SEQUENCE_STATUS)
+        StartPlcSequence = WriteCoilFlagOff(id, COIL_SQ_STOP)
     End Function
     Public Function PlcSequenceStatus(ByVal id As Integer) As Integer
         ' Returns -1 when the read fails. That value cannot be confused with the
         ' PLC_SEQUENCE_STATUS_* values 0 to 3.
         Dim ret As Integer = -1
-        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, InpRegType.PLC_SEQUENCE_STATUS, 1)
+        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, INPUT_SEQUENCE_STATUS, 1)
         If rc <> 1 Then
             LogMessage = "Fails to PLC Sequence Status read. id = " & id.ToString
         Else
-            ret = pData.IReg(InpRegType.PLC_SEQUENCE_STATUS).Value
+            ret = pData.IReg(INPUT_SEQUENCE_STATUS).Value
         End If
         PlcSequenceStatus = ret
     End Function
@@ -106,8 +106,8 @@ Public Class mbPlcLadder
         Dim ret As Integer = 0
         ' Returns 1 only if the coil was set and was then seen to drop back off. Failure of either
         ' step returns 0.
-        If WriteCoilFlagOn(id, CoilReg.LOAD_PLC_LADDER_AREA) = 1 Then
-            If WaitCoilFlagOff(id, CoilReg.LOAD_PLC_LADDER_AREA) = 1 Then
+        If WriteCoilFlagOn(id, COIL_READ_MANAGEMENT_AREA) = 1 Then
+            If WaitCoilFlagOff(id, COIL_READ_MANAGEMENT_AREA) = 1 Then
                 ret = 1
             End If
         End If
@@ -120,13 +120,13 @@ Public Class mbPlcLadder
     Public Function ReadPlcTimerSts(ByVal id As Integer) As Integer
         Dim ret As Integer = 0
         Dim rwUnit As Integer = 16
-        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, InpRegType.PLC_TIMER_STS, rwUnit)
+        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, STATUS_PLC_TIM_0, rwUnit)
         If rc <> rwUnit Then
             LogMessage = "Fails to PLC timer status read. id = " & id.ToString
         Else
             Dim i As Integer
             For i = 0 To 15
-                PlcTimerSts(i) = pData.IReg(InpRegType.PLC_TIMER_STS + i).Value
+                PlcTimerSts(i) = pData.IReg(STATUS_PLC_TIM_0 + i).Value
             Next
             ' Records the id of the last successful timer read.
             pID = id
@@ -137,7 +137,7 @@ Public Class mbPlcLadder
     Public Function ReadPlcTimerVal(ByVal id As Integer) As Integer
         Dim ret As Integer = 0
         Dim rwUnit As Integer = 10
-        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, InpRegType.PLC_TIMER_VAL_LO, rwUnit)
+        Dim rc As Integer = pMbHnr.ReadInputRegMulti(id, INPUT_PLC_TIM_0_VAL, rwUnit)
         If rc <> rwUnit Then
             LogMessage = "Fails to PLC timer value read. id = " & id.ToString
         Else
@@ -145,12 +145,12 @@ Public Class mbPlcLadder
             ' Timers 0 to 9 come from the PLC_TIMER_VAL_LO block. Timers 10 to 15 come from a
             ' separate PLC_TIMER_VAL_HI block of 6 registers.
             For i = 0 To 9
-                PlcTimerVal(i) = pData.IReg(InpRegType.PLC_TIMER_VAL_LO + i).Value
+                PlcTimerVal(i) = pData.IReg(INPUT_PLC_TIM_0_VAL + i).Value
             Next
             rwUnit = 6
-            rc = pMbHnr.ReadInputRegMulti(id, InpRegType.PLC_TIMER_VAL_HI, rwUnit)
+            rc = pMbHnr.ReadInputRegMulti(id, INPUT_PLC_TIM_10_VAL, rwUnit)
             For i = 0 To 5
-                PlcTimerVal(i + 10) = pData.IReg(InpRegType.PLC_TIMER_VAL_HI + i).Value
+                PlcTimerVal(i + 10) = pData.IReg(INPUT_PLC_TIM_10_VAL + i).Value
             Next
             pID = id
             ret = 1
@@ -162,13 +162,13 @@ Public Class mbPlcLadder
         Dim rwUnit As Integer = 16
         ' Timer setpoints are the first 16 words, at offset 0, of the ladder area.
         ' WritePlcTimerSetVal writes the same 16 words.
-        Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, 0, rwUnit)
+        Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, EMF_PLC_LADDER_AREA, 0, rwUnit)
         If rc <> rwUnit Then
             LogMessage = "Fails to PLC timer value read. id = " + id.ToString
         Else
             Dim i As Integer
             For i = 0 To 15
-                PlcTimerSetVal(i) = pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, 0 + i).Value
+                PlcTimerSetVal(i) = pData.ExMF(EMF_PLC_LADDER_AREA, 0 + i).Value
             Next
             pID = id
             ret = 1
@@ -182,10 +182,10 @@ Public Class mbPlcLadder
         For i = 0 To 15
             ' The values are copied into the pData cache first, because WriteExtMemFileMulti sends
             ' from that cache.
-            pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, 0 + i).Value = PlcTimerSetVal(i)
+            pData.ExMF(EMF_PLC_LADDER_AREA, 0 + i).Value = PlcTimerSetVal(i)
         Next
         rwUnit = 16
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, 0, rwUnit) Then
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_LADDER_AREA, 0, rwUnit) Then
             ret = 1
         Else
             LogMessage = "Fails to PLC timer value write. id = " + id.ToString
@@ -203,9 +203,9 @@ Public Class mbPlcLadder
 
         Dim ss As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
 
-        For i As Integer = PlcReg.PLC_COMMENT_START To (PlcReg.PLC_COMMENT_M - 1) Step PLC_COMMENT_READ_UNIT * 32
-            Dim rwUnit As Integer = PlcReg.DIVISION_UNIT * PLC_COMMENT_READ_UNIT
-            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, i, rwUnit)
+        For i As Integer = EMF_PLC_LADDER_COMMENT To ((EMF_PLC_LADDER_COMMENT + EMF_PLC_LADDER_COMMENT_MAX * EMF_PLC_LADDER_COMMENT_NUM) - 1) Step PLC_COMMENT_READ_UNIT * 32
+            Dim rwUnit As Integer = EMF_PLC_LADDER_COMMENT_NUM * PLC_COMMENT_READ_UNIT
+            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, EMF_PLC_LADDER_AREA, i, rwUnit)
             If rc <> rwUnit Then
                 LogMessage = "Fails to PLC comment read. id = " + id.ToString
                 Exit Function
@@ -219,19 +219,19 @@ Public Class mbPlcLadder
                 For l As Integer = 0 To 19
                     ' Each comment record starts DIVISION_UNIT words apart. Up to 20 words, 40
                     ' bytes, are taken from it, high byte first.
-                    idx = i + PlcReg.DIVISION_UNIT * k
+                    idx = i + EMF_PLC_LADDER_COMMENT_NUM * k
                     ' A 0 or &HFF byte ends the string. s counts only the bytes before it, so
                     ' words &H4142, &H4300 give 3 bytes.
-                    If ((pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte = &HFF) Or (pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte = 0)) Then
+                    If ((pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte = &HFF) Or (pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte = 0)) Then
                         Exit For
                     Else
-                        rbuf(l * 2) = pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte
+                        rbuf(l * 2) = pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte
                         s += 1
                     End If
-                    If ((pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte = &HFF) Or (pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte = 0)) Then
+                    If ((pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte = &HFF) Or (pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte = 0)) Then
                         Exit For
                     Else
-                        rbuf(l * 2 + 1) = pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte
+                        rbuf(l * 2 + 1) = pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte
                         s += 1
                     End If
                 Next
@@ -271,7 +271,7 @@ Public Class mbPlcLadder
         End If
         ' Waits until COIL_WRITE_MANAGEMENT_AREA is off before writing, so the write does not
         ' overlap one already in progress.
-        rc = WaitCoilFlagOff(id, CoilReg.COIL_WRITE_MANAGEMENT_AREA)
+        rc = WaitCoilFlagOff(id, COIL_WRITE_MANAGEMENT_AREA)
         If rc <> 1 Then
             LogMessage = "While writing from a different."
             MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_MANAGEMENT_AREA")
@@ -293,22 +293,22 @@ Public Class mbPlcLadder
             Dim k As Integer
             ' Each record is DIVISION_UNIT words long. Bytes beyond DIVISION_UNIT * 2 are dropped,
             ' and unused words are zeroed.
-            For k = 0 To ((PlcReg.DIVISION_UNIT - 1) * 2) Step 2
-                pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_COMMENT_START + i + (k \ 2)).Value = 0
+            For k = 0 To ((EMF_PLC_LADDER_COMMENT_NUM - 1) * 2) Step 2
+                pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_COMMENT + i + (k \ 2)).Value = 0
                 If k < lineBuff.Length Then
-                    pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_COMMENT_START + i + (k \ 2)).HiByte = lineBuff(k)
+                    pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_COMMENT + i + (k \ 2)).HiByte = lineBuff(k)
                 End If
                 If (k + 1) < lineBuff.Length Then
-                    pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_COMMENT_START + i + (k \ 2)).LoByte = lineBuff(k + 1)
+                    pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_COMMENT + i + (k \ 2)).LoByte = lineBuff(k + 1)
                 End If
             Next
-            i += (PlcReg.DIVISION_UNIT)
+            i += (EMF_PLC_LADDER_COMMENT_NUM)
         Next
 
         ' Only the first word of the terminator record is sent. For example, 3 comments give 3 *
         ' DIVISION_UNIT + 1 words starting at PLC_COMMENT_START.
-        Dim amount As Integer = ((PlcReg.DIVISION_UNIT) * CommentArr.Count) + 1
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_COMMENT_START, amount) Then
+        Dim amount As Integer = ((EMF_PLC_LADDER_COMMENT_NUM) * CommentArr.Count) + 1
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_COMMENT, amount) Then
             WriteComment = 1
         Else
             LogMessage = "Fails to PLC comment write. id = " & id.ToString
@@ -324,9 +324,9 @@ Public Class mbPlcLadder
 
         Dim ss As Text.Encoding = Text.Encoding.GetEncoding("Shift_JIS")
 
-        For i As Integer = PlcReg.PLC_LADDER_LF_CODE_START To 40192 Step (PLC_LDRIMAGE_READ_UNIT * 40)
+        For i As Integer = EMF_PLC_LADDER_IMAGE To 40192 Step (PLC_LDRIMAGE_READ_UNIT * 40)
             Dim rwUnit As Integer = 40 * PLC_LDRIMAGE_READ_UNIT
-            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, i, rwUnit)
+            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, EMF_PLC_LADDER_AREA, i, rwUnit)
             If rc <> rwUnit Then
                 LogMessage = "Fails to PLC ladder image read. id = " + id.ToString
                 Exit Function
@@ -341,16 +341,16 @@ Public Class mbPlcLadder
                     ' Each ladder image line is 40 words, 80 bytes, decoded with the same 0 or
                     ' &HFF stop rule as the comments.
                     idx = i + 40 * k
-                    If ((pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte = &HFF) Or (pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte = 0)) Then
+                    If ((pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte = &HFF) Or (pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte = 0)) Then
                         Exit For
                     Else
-                        rbuf(l * 2) = pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).HiByte
+                        rbuf(l * 2) = pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).HiByte
                         s += 1
                     End If
-                    If ((pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte = &HFF) Or (pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte = 0)) Then
+                    If ((pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte = &HFF) Or (pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte = 0)) Then
                         Exit For
                     Else
-                        rbuf(l * 2 + 1) = pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, idx + l).LoByte
+                        rbuf(l * 2 + 1) = pData.ExMF(EMF_PLC_LADDER_AREA, idx + l).LoByte
                         s += 1
                     End If
                 Next
@@ -386,7 +386,7 @@ Public Class mbPlcLadder
             WriteLadderImage = rc
             Exit Function
         End If
-        rc = WaitCoilFlagOff(id, CoilReg.COIL_WRITE_MANAGEMENT_AREA)
+        rc = WaitCoilFlagOff(id, COIL_WRITE_MANAGEMENT_AREA)
         If rc <> 1 Then
             LogMessage = "While writing from a different."
             MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_MANAGEMENT_AREA")
@@ -406,12 +406,12 @@ Public Class mbPlcLadder
             For k = 0 To 78 Step 2
                 ' Every word is first set to &H2020, two spaces, so short lines are space-padded.
                 ' ReadLadderImage trims that padding off again.
-                pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_LADDER_LF_CODE_START + i + (k \ 2)).Value = &H2020
+                pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_IMAGE + i + (k \ 2)).Value = &H2020
                 If k < lineBuff.Length Then
-                    pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_LADDER_LF_CODE_START + i + (k \ 2)).HiByte = lineBuff(k)
+                    pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_IMAGE + i + (k \ 2)).HiByte = lineBuff(k)
                 End If
                 If (k + 1) < lineBuff.Length Then
-                    pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_LADDER_LF_CODE_START + i + (k \ 2)).LoByte = lineBuff(k + 1)
+                    pData.ExMF(EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_IMAGE + i + (k \ 2)).LoByte = lineBuff(k + 1)
                 End If
             Next
             i += 40
@@ -420,11 +420,11 @@ Public Class mbPlcLadder
         ' The count is 40 words per line plus the first word of the trailing padded record. For
         ' example, 10 lines send 401 words.
         Dim amount As Integer = (40 * LadderImageArr.Count) + 1
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, PlcReg.PLC_LADDER_LF_CODE_START, amount) Then
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_LADDER_AREA, EMF_PLC_LADDER_IMAGE, amount) Then
             ' Only when writeFlash is True is COIL_WRITE_MANAGEMENT_AREA set after the data is
             ' accepted. The data write itself happens either way.
             If writeFlash Then
-                rc = WriteCoilFlagOn(id, CoilReg.COIL_WRITE_MANAGEMENT_AREA)
+                rc = WriteCoilFlagOn(id, COIL_WRITE_MANAGEMENT_AREA)
                 If rc <> 1 Then
                     MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_MANAGEMENT_AREA")
                     WriteLadderImage = 0
@@ -452,24 +452,24 @@ Public Class mbPlcLadder
         ' block made only of 65535 words ends the read. Every other block is followed by an ""
         ' entry that separates it from the next.
         For i As Integer = 0 To end_ Step rwunit
-            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, ExMF.EMF_PLC_CALC_STEP_DATA, i, rwunit)
+            Dim rc As Integer = pMbHnr.ReadExtMemFileMulti(id, EMF_PLC_AREA, i, rwunit)
             If rc <> rwunit Then
                 LogMessage = "Fails to PLC ladder command read. id = " + id.ToString
                 Exit Function
             End If
             Dim cmmCnt As Integer = 0
             For k As Integer = 0 To (rwunit - 1)
-                If (pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, i + k).Value = 65535) Then
+                If (pData.ExMF(EMF_PLC_AREA, i + k).Value = 65535) Then
                     cmmCnt += 1
                 Else
                     Dim wk As String
                     ' A high byte of &H80 marks an operator whose character is in the low byte.
                     ' Any other value is shown as a 4-digit hex string, for example 10 becomes
                     ' "000A".
-                    If pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, i + k).HiByte = &H80 Then
-                        wk = Chr(pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, i + k).Value And &HFF)
+                    If pData.ExMF(EMF_PLC_AREA, i + k).HiByte = &H80 Then
+                        wk = Chr(pData.ExMF(EMF_PLC_AREA, i + k).Value And &HFF)
                     Else
-                        wk = pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, i + k).Value.ToString("X4")
+                        wk = pData.ExMF(EMF_PLC_AREA, i + k).Value.ToString("X4")
                     End If
                     LadderCommandArr.Add(wk)
                 End If
@@ -491,7 +491,7 @@ Public Class mbPlcLadder
         For j As Integer = 0 To LadderCommandArr.Count
             ' Each list entry starts its own block of DIVISION_UNIT words, whatever the length of
             ' the previous line.
-            mbval = 0 + (PlcReg.DIVISION_UNIT * j)
+            mbval = 0 + (EMF_PLC_CALC_STEP_DATA_STEP * j)
             Dim ss() As String
             Dim line As String
             If j >= LadderCommandArr.Count Then
@@ -513,13 +513,13 @@ Public Class mbPlcLadder
             End If
 
             Dim i As Integer
-            For i = 0 To (PlcReg.DIVISION_UNIT - 1)
+            For i = 0 To (EMF_PLC_CALC_STEP_DATA_STEP - 1)
                 Dim val2 As UInt16
                 ' Words past the last token, and every word of an empty line, are filled with
                 ' &HFFFF. The extra empty line after the list thus becomes a block of &HFFFF,
                 ' which is what ReadLadderCommand treats as the end.
                 If ((i >= ss.Length) Or (line = "")) Then
-                    pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = &HFFFF
+                    pData.ExMF(EMF_PLC_AREA, mbval).Value = &HFFFF
                     mbval += 1
                     Continue For
                 End If
@@ -529,25 +529,25 @@ Public Class mbPlcLadder
                     Case Is = "&", "|", "!"
                         ' Operators are stored with &H80 in the high byte and the character code
                         ' in the low byte. ReadLadderCommand decodes them back with the same rule.
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = Asc(ss(i))
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).HiByte = &H80
+                        pData.ExMF(EMF_PLC_AREA, mbval).Value = Asc(ss(i))
+                        pData.ExMF(EMF_PLC_AREA, mbval).HiByte = &H80
                         mbval += 1
 
                         '--ذ  (=n)
                     Case Is = "="
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = Asc(ss(i))
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).HiByte = &H80
+                        pData.ExMF(EMF_PLC_AREA, mbval).Value = Asc(ss(i))
+                        pData.ExMF(EMF_PLC_AREA, mbval).HiByte = &H80
                         mbval += 1
                         ' Convert.ToUInt16 with base 16 throws on text that is not hex or that
                         ' exceeds FFFF. A "=" as the last token has no operand to read.
                         val2 = Convert.ToUInt16(ss(i + 1), 16)
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = val2
+                        pData.ExMF(EMF_PLC_AREA, mbval).Value = val2
                         mbval += 1
                         If fExt Then
                             ' In the extended form the operand word gets &H4000 added, and a
                             ' second hex word follows it. i is advanced past both consumed tokens.
-                            pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval - 1).Value += &H4000
-                            pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = Convert.ToUInt16(ss(i + 2), 16)
+                            pData.ExMF(EMF_PLC_AREA, mbval - 1).Value += &H4000
+                            pData.ExMF(EMF_PLC_AREA, mbval).Value = Convert.ToUInt16(ss(i + 2), 16)
                             mbval += 1
                             i += 1
                         End If
@@ -556,7 +556,7 @@ Public Class mbPlcLadder
                         '--»
                     Case Else
                         Dim val As UInt16 = Convert.ToUInt16(ss(i), 16)
-                        pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, mbval).Value = val
+                        pData.ExMF(EMF_PLC_AREA, mbval).Value = val
                         mbval += 1
                 End Select
             Next
@@ -565,9 +565,9 @@ Public Class mbPlcLadder
         ' mbval is the offset after the last word filled, so the write covers every line plus the
         ' terminator block from offset 0.
         Dim amount As Integer = mbval
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_CALC_STEP_DATA, 0, amount) Then
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_AREA, 0, amount) Then
             If writeFlash Then
-                Dim rc As Integer = WriteCoilFlagOn(id, CoilReg.COIL_WRITE_PLC_AREA)
+                Dim rc As Integer = WriteCoilFlagOn(id, COIL_WRITE_PLC_AREA)
                 If rc <> 1 Then
                     MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_PLC_AREA")
                     WriteLadderCommand = 0
@@ -585,19 +585,19 @@ Public Class mbPlcLadder
         Dim k As Integer = 0
         ' The cache is filled with &HFFFF: 4000 words of step data and the whole ladder area.
         For i As Integer = 0 To 3999
-            pData.ExMF(ExMF.EMF_PLC_CALC_STEP_DATA, k + i).Value = &HFFFF
+            pData.ExMF(EMF_PLC_AREA, k + i).Value = &HFFFF
         Next
 
         '---˰ėر
         For i As Integer = 0 To 65535
-            pData.ExMF(ExMF.EMF_PLC_LADDER_AREA, i).Value = &HFFFF
+            pData.ExMF(EMF_PLC_LADDER_AREA, i).Value = &HFFFF
         Next
 
         Dim amount As Integer = 4000
         ' The step data is written and COIL_WRITE_PLC_AREA is set before the ladder area is
         ' touched. A failure at this stage returns 0 and leaves the ladder area as it was.
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_CALC_STEP_DATA, 0, amount) Then
-            Dim rc As Integer = WriteCoilFlagOn(id, CoilReg.COIL_WRITE_PLC_AREA)
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_AREA, 0, amount) Then
+            Dim rc As Integer = WriteCoilFlagOn(id, COIL_WRITE_PLC_AREA)
             If rc <> 1 Then
                 MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:EMF_PLC_CALC_STEP_DATA")
                 InitPlcLadderArea = 0
@@ -611,8 +611,8 @@ Public Class mbPlcLadder
 
         ' The ladder area is written from offset 0, and then COIL_WRITE_MANAGEMENT_AREA is set.
         ' Returns 1 only if all four steps succeed.
-        If pMbHnr.WriteExtMemFileMulti(id, ExMF.EMF_PLC_LADDER_AREA, 0, 65535) Then
-            Dim rc As Integer = WriteCoilFlagOn(id, CoilReg.COIL_WRITE_MANAGEMENT_AREA)
+        If pMbHnr.WriteExtMemFileMulti(id, EMF_PLC_LADDER_AREA, 0, 65535) Then
+            Dim rc As Integer = WriteCoilFlagOn(id, COIL_WRITE_MANAGEMENT_AREA)
             If rc <> 1 Then
                 MakeLogMsg(Me.GetType.ToString, Reflection.MethodInfo.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_MANAGEMENT_AREA")
                 InitPlcLadderArea = 0

@@ -693,6 +693,27 @@ Partial Public Class mbStatistics
         Private mX_Ang As Integer
         Private mR_Ang As Integer
 
+        ''' <summary>
+        ''' Decodes the sample at addr of file: the date one byte per field (year from 2000), then
+        ''' the torque and angle X and R values at the EMF_STAT_* offsets. An impossible date gives
+        ''' Nothing.
+        ''' </summary>
+        Public Sub New(ByVal id As Integer, ByVal ch As Integer, ByVal mbHnr As mbHnr2K, ByVal reg As modMbRegister, ByVal file As Integer, ByVal addr As Integer)
+            Dim ym As ExMFEntity = reg.ExMF(file, addr + EMF_STAT_DATE_YEAR_MONTH)
+            Dim dh As ExMFEntity = reg.ExMF(file, addr + EMF_STAT_DATE_DAY_HOUR)
+            Dim ms As ExMFEntity = reg.ExMF(file, addr + EMF_STAT_DATE_MINUTE_SECOND)
+            mCH = ch
+            Try
+                mYMDhms = New Date(2000 + ym.HiByte, ym.LoByte, dh.HiByte, dh.LoByte, ms.HiByte, ms.LoByte)
+            Catch ex As Exception
+                mYMDhms = Nothing
+            End Try
+            mX_Trq = reg.ExMF(file, addr + EMF_STAT_X_TRQ).Value
+            mR_Trq = reg.ExMF(file, addr + EMF_STAT_R_TRQ).Value
+            mX_Ang = reg.ExMF(file, addr + EMF_STAT_X_ANG).Value
+            mR_Ang = reg.ExMF(file, addr + EMF_STAT_R_ANG).Value
+        End Sub
+
         Public Property CH() As Integer
             Get
                 Return mCH

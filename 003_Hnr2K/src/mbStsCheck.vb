@@ -45,10 +45,10 @@ Public Class mbStsCheck
             'インスタンス生成がコードレス読み込みから呼ばれている時
             If Me.pData IsNot Nothing Then
                 'tryしている最中の場合はpDataを引き継ぐ
-                Me.pData = New modMbRegister(Me.pData.Coil.Length, Me.pData.ISts.Length, Me.pData.IReg.Length, Me.pData.HReg.Length, Me.pData.ExMF.Length)
+                Me.pData = New modMbRegister(Me.pData.Coil.Length, Me.pData.ISts.Length, Me.pData.IReg.Length, Me.pData.HReg.Length, Me.pData.ExMF.GetLength(0), Me.pData.ExMF.GetUpperBound(1))
             Else
                 '最初の生成時はpData＝Nothing
-                Me.pData = New modMbRegister(65535, 65535, 65535, 65535, 100)
+                Me.pData = New modMbRegister(65535, 65535, 65535, 65535, 100, 65535)
             End If
 
         End If

@@ -116,6 +116,34 @@ Partial Public Class mbSysErr
         Private mErrorCode As Integer
         Private mToolSerial As String
 
+        ''' <summary>
+        ''' Decodes the 16-register record at ptr past INPUT_SYS_ERR01_YEAR_MONTH: the date one byte
+        ''' per field (year from 2000), the error number, then the Shift_JIS tool serial, which ends
+        ''' at the first &amp;H00 or &amp;HFF byte. An impossible date gives Nothing.
+        ''' </summary>
+        Public Sub New(ByVal reg As modMbRegister, ByVal ptr As Integer)
+            Dim ym As IRegEntity = reg.IReg(INPUT_SYS_ERR01_YEAR_MONTH + ptr)
+            Dim dh As IRegEntity = reg.IReg(INPUT_SYS_ERR01_DAY_HOUR + ptr)
+            Dim ms As IRegEntity = reg.IReg(INPUT_SYS_ERR01_MINUTE_SECOND + ptr)
+            Try
+                mDateAndTime = New DateTime(2000 + ym.HiByte, ym.LoByte, dh.HiByte, dh.LoByte, ms.HiByte, ms.LoByte)
+            Catch ex As Exception
+                mDateAndTime = Nothing
+            End Try
+            mErrorCode = reg.IReg(INPUT_SYS_ERR01_NUMBER + ptr).Value
+
+            Dim buf(INPUT_SYS_ERR01_TOOL_SERIAL_NO_LEN * 2 - 1) As Byte
+            Dim cnt As Integer = 0
+            For i As Integer = 0 To INPUT_SYS_ERR01_TOOL_SERIAL_NO_LEN * 2 - 1
+                Dim r As IRegEntity = reg.IReg(INPUT_SYS_ERR01_TOOL_SERIAL_NO + ptr + i \ 2)
+                Dim c As Byte = IIf(i Mod 2 = 0, r.HiByte, r.LoByte)
+                If c = 0 Or c = &HFF Then Exit For
+                buf(cnt) = c
+                cnt += 1
+            Next
+            mToolSerial = System.Text.Encoding.GetEncoding("Shift_JIS").GetString(buf, 0, cnt)
+        End Sub
+
         Public ReadOnly Property DateAndTime() As DateTime
             Get
                 Return mDateAndTime

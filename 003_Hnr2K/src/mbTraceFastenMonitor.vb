@@ -179,14 +179,14 @@ Public Class mbTraceFastenMonitor
             ' it ranges 0..127. For example, 0x60 and 0x62 set give 1 + 4 = 5. A status above 1
             ' fails the whole call, before any property is touched.
             For lPathNo = &H60 To &H66
-                If pData.ISts.IndexStatus(lPathNo).Value > 1 Then
+                If pData.ISts(lPathNo).Value > 1 Then
 
                     '--- その他失敗時 ---
                     ReadStatus = False
                     Exit Function
                 End If
 
-                lJobNo = lJobNo + pData.ISts.IndexStatus(lPathNo).Value * lBit
+                lJobNo = lJobNo + pData.ISts(lPathNo).Value * lBit
                 lBit = lBit * 2
             Next
 
@@ -197,11 +197,11 @@ Public Class mbTraceFastenMonitor
             ' The step number comes from six statuses 0xBC..0xC1, range 0..63. Unlike the job
             ' number, a status above 1 does not fail the call. The step is just reported as 0.
             For lPathNo = &HBC To &HC1
-                If pData.ISts.IndexStatus(lPathNo).Value > 1 Then
+                If pData.ISts(lPathNo).Value > 1 Then
                     lPos = 0
                     Exit For
                 End If
-                lPos = lPos + pData.ISts.IndexStatus(lPathNo).Value * lBit
+                lPos = lPos + pData.ISts(lPathNo).Value * lBit
                 lBit = lBit * 2
             Next
 
@@ -212,13 +212,13 @@ Public Class mbTraceFastenMonitor
             '-----------------------------------------------------------------------------------
             '-- 実行状況パート1 ----------------------------------------------------------------
             '--- 締付実行中フラグ -----------------------------------------------
-            If pData.ISts.IndexStatus(&H51).Value <> 0 Then
+            If pData.ISts(&H51).Value <> 0 Then
                 ' While status 0x51 is set, status 0x7E picks the direction: set means CCW, clear
                 ' means CW. When not fastening, CW and CCW are not touched and keep the direction
                 ' from the last run.
                 mFastenExec = True
                 '--- 締付方向 -------------------------------------------------------
-                If pData.ISts.IndexStatus(&H7E).Value <> 0 Then
+                If pData.ISts(&H7E).Value <> 0 Then
                     mCW = False
                     mCCW = True
                 Else
@@ -232,7 +232,7 @@ Public Class mbTraceFastenMonitor
             '--- ツールリセットフラグ -------------------------------------------
 
             '-- 共通 ---------------------------------------------------
-            If pData.ISts.IndexStatus(&HBB).Value <> 0 Then
+            If pData.ISts(&HBB).Value <> 0 Then
                 '-- 共通 --------------------------------------
                 mToolReset = True
             Else
@@ -241,7 +241,7 @@ Public Class mbTraceFastenMonitor
 
 
             '--- バイパスパスフラグ ---------------------------------------------
-            If pData.Coil.IndexStatus(&H8F).Value <> 0 Then
+            If pData.Coil(&H8F).Value <> 0 Then
                 mBypassChannel = True
             Else
                 mBypassChannel = False
@@ -253,7 +253,7 @@ Public Class mbTraceFastenMonitor
             '-- 共通 ---------------------------------------------------------------------------
 
             '--- ロック -------------------------------------------------------
-            If pData.ISts.IndexStatus(&H81).Value <> 0 Then
+            If pData.ISts(&H81).Value <> 0 Then
                 mLock = True
             Else
                 mLock = False
@@ -261,7 +261,7 @@ Public Class mbTraceFastenMonitor
 
 
             '--- ツールロック -------------------------------------------------
-            If pData.ISts.IndexStatus(&H8D).Value <> 0 Then
+            If pData.ISts(&H8D).Value <> 0 Then
                 mToolLock = True
             Else
                 mToolLock = False
@@ -269,7 +269,7 @@ Public Class mbTraceFastenMonitor
 
 
             '--- ジョブ実行中 -------------------------------------------------
-            If pData.ISts.IndexStatus(&H89).Value <> 0 Then
+            If pData.ISts(&H89).Value <> 0 Then
                 mJobRunning = True
             Else
                 mJobRunning = False
@@ -278,10 +278,10 @@ Public Class mbTraceFastenMonitor
             '-----------------------------------------------------------------------------------
             '-- 実行状況パート2（共通）-------------------------------------------------------------------------
             '--- 現在位置 -------------------------------------------------------
-            mNowPositionNo = pData.IReg.IndexRegister(&H69B).SValue
+            mNowPositionNo = pData.IReg(&H69B).SValue
 
             '--- 最新締付ステップ番号 -------------------------------------------
-            mLastFastenStepNo = pData.IReg.IndexRegister(&H105).Value
+            mLastFastenStepNo = pData.IReg(&H105).Value
 
             ReadStatus = True
 
@@ -316,13 +316,13 @@ Public Class mbTraceFastenMonitor
         '--- 拡張メモリファイルに許容値を書き込む ------------------------------------------------------------
         '-- 共通部 --
         For lIndex1 = &H0 To &HFF
-            pData.ExMF.IndexRegister(&H25, &H9F00 + lIndex1).Value = &HFFFF
+            pData.ExMF(&H25, &H9F00 + lIndex1).Value = &HFFFF
         Next
         '-- パネル設定部 --
         For lIndex = 0 To 2
             lAdr = &HA000 + lIndex * 1840
             For lIndex1 = &H0 To &H730
-                pData.ExMF.IndexRegister(&H25, lAdr + lIndex1).Value = &HFFFF
+                pData.ExMF(&H25, lAdr + lIndex1).Value = &HFFFF
             Next
         Next
 
@@ -668,27 +668,27 @@ Public Class mbTraceFastenMonitor
             ' mPanelSetting entry not reached stays Nothing, so PanelSetting can return Nothing.
             Try
                 '共通一覧表示部   
-                mDisplayBitmap = reg.ExMF.IndexRegister(lPanelIndex, &H9F00).BitString()
+                mDisplayBitmap = reg.ExMF(lPanelIndex, &H9F00).BitString()
                 lStr = ""
                 For lNum = 0 To &H5
                     ' Six registers from 0x9F01 are joined in order into the EOR bitmap. 0x9F00
                     ' alone gives the display bitmap.
-                    lStr = lStr & reg.ExMF.IndexRegister(lPanelIndex, &H9F01 + lNum).BitString
+                    lStr = lStr & reg.ExMF(lPanelIndex, &H9F01 + lNum).BitString
                 Next
                 mEorDataBitmap = lStr
                 ' The twelve colours sit one per register at 0x9F10..0x9F1B, read unsigned.
-                mNotFastenColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F10).Value
-                mNextFastenColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F11).Value
-                mFasteningColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F12).Value
-                mLoosingColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F13).Value
-                mSysErrorColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F14).Value
-                mResetColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F15).Value
-                mOkColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F16).Value
-                mNgColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F17).Value
-                mJobOkColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F18).Value
-                mJobNgColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F19).Value
-                mnxOkColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F1A).Value
-                mnxNgColor = reg.ExMF.IndexRegister(lPanelIndex, &H9F1B).Value
+                mNotFastenColor = reg.ExMF(lPanelIndex, &H9F10).Value
+                mNextFastenColor = reg.ExMF(lPanelIndex, &H9F11).Value
+                mFasteningColor = reg.ExMF(lPanelIndex, &H9F12).Value
+                mLoosingColor = reg.ExMF(lPanelIndex, &H9F13).Value
+                mSysErrorColor = reg.ExMF(lPanelIndex, &H9F14).Value
+                mResetColor = reg.ExMF(lPanelIndex, &H9F15).Value
+                mOkColor = reg.ExMF(lPanelIndex, &H9F16).Value
+                mNgColor = reg.ExMF(lPanelIndex, &H9F17).Value
+                mJobOkColor = reg.ExMF(lPanelIndex, &H9F18).Value
+                mJobNgColor = reg.ExMF(lPanelIndex, &H9F19).Value
+                mnxOkColor = reg.ExMF(lPanelIndex, &H9F1A).Value
+                mnxNgColor = reg.ExMF(lPanelIndex, &H9F1B).Value
 
                 '個別一覧表示部
                 For lPanelNo = 0 To 2
@@ -723,18 +723,18 @@ Public Class mbTraceFastenMonitor
                         ' The panel name uses 13 registers from 0xA000 + base, high byte first, at
                         ' most 26 bytes. The first 0x00 or 0xFF byte ends it, so registers holding
                         ' 0xFFFF decode to an empty name.
-                        If reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte = &HFF Or _
-                                    reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte = 0 Then
+                        If reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte = &HFF Or _
+                                    reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte = 0 Then
                             Exit For
                         End If
-                        lBuff(lIndex * 2) = reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte
+                        lBuff(lIndex * 2) = reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).HiByte
                         lPos = lPos + 1
 
-                        If reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte = &HFF Or _
-                           reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte = 0 Then
+                        If reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte = &HFF Or _
+                           reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte = 0 Then
                             Exit For
                         End If
-                        lBuff(lIndex * 2 + 1) = reg.ExMF.IndexRegister(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte
+                        lBuff(lIndex * 2 + 1) = reg.ExMF(lPanelIndex, &HA000 + lBaseAdr + lIndex).LoByte
                         lPos = lPos + 1
                     Next
                     ' If the first byte is already a terminator, lPos is 0, ReDim to -1 yields an
@@ -751,43 +751,43 @@ Public Class mbTraceFastenMonitor
                     For lIndex = 0 To 127
                         ' Same rule as the name, over 128 registers from 0xA020, so at most 256
                         ' bytes.
-                        If reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte = &HFF Or _
-                                    reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte = 0 Then
+                        If reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte = &HFF Or _
+                                    reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte = 0 Then
                             Exit For
                         End If
 
-                        lBuff(lIndex * 2) = reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte
+                        lBuff(lIndex * 2) = reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).HiByte
                         lPos = lPos + 1
 
-                        If reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte = &HFF Or _
-                           reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte = 0 Then
+                        If reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte = &HFF Or _
+                           reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte = 0 Then
                             Exit For
                         End If
 
-                        lBuff(lIndex * 2 + 1) = reg.ExMF.IndexRegister(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte
+                        lBuff(lIndex * 2 + 1) = reg.ExMF(lPanelIndex, &HA020 + lBaseAdr + lIndex).LoByte
                         lPos = lPos + 1
                     Next
                     ReDim Preserve lBuff(lPos - 1)
                     lPanelSettingData.ImagePath = lEncode.GetString(lBuff)  ' バイト列から文字列へデコード
 
                     '--- イメージ設定 ------------------------------------------------------
-                    lPanelSettingData.ImagePosX = reg.ExMF.IndexRegister(lPanelIndex, &HA0A0 + lBaseAdr).SValue()
-                    lPanelSettingData.ImagePosY = reg.ExMF.IndexRegister(lPanelIndex, &HA0A1 + lBaseAdr).SValue()
-                    lPanelSettingData.ImageWidth = reg.ExMF.IndexRegister(lPanelIndex, &HA0A2 + lBaseAdr).Value()
-                    lPanelSettingData.ImageHeight = reg.ExMF.IndexRegister(lPanelIndex, &HA0A3 + lBaseAdr).Value()
+                    lPanelSettingData.ImagePosX = reg.ExMF(lPanelIndex, &HA0A0 + lBaseAdr).SValue()
+                    lPanelSettingData.ImagePosY = reg.ExMF(lPanelIndex, &HA0A1 + lBaseAdr).SValue()
+                    lPanelSettingData.ImageWidth = reg.ExMF(lPanelIndex, &HA0A2 + lBaseAdr).Value()
+                    lPanelSettingData.ImageHeight = reg.ExMF(lPanelIndex, &HA0A3 + lBaseAdr).Value()
 
                     '--- パネルの設定 ------------------------------------------------------
-                    lPanelSettingData.JobJudgePosX = reg.ExMF.IndexRegister(lPanelIndex, &HA0A4 + lBaseAdr).SValue()
-                    lPanelSettingData.JobJudgePosY = reg.ExMF.IndexRegister(lPanelIndex, &HA0A5 + lBaseAdr).SValue()
+                    lPanelSettingData.JobJudgePosX = reg.ExMF(lPanelIndex, &HA0A4 + lBaseAdr).SValue()
+                    lPanelSettingData.JobJudgePosY = reg.ExMF(lPanelIndex, &HA0A5 + lBaseAdr).SValue()
                     ' Start and end job share one register: high byte start, low byte end, each
                     ' 0..255.
-                    lPanelSettingData.AssignStartJobNo = reg.ExMF.IndexRegister(lPanelIndex, &HA0A6 + lBaseAdr).HiByte()
-                    lPanelSettingData.AssignEndJobNo = reg.ExMF.IndexRegister(lPanelIndex, &HA0A6 + lBaseAdr).LoByte()
+                    lPanelSettingData.AssignStartJobNo = reg.ExMF(lPanelIndex, &HA0A6 + lBaseAdr).HiByte()
+                    lPanelSettingData.AssignEndJobNo = reg.ExMF(lPanelIndex, &HA0A6 + lBaseAdr).LoByte()
                     lStr = ""
                     For lNum = 0 To 6
                         ' Seven registers of 16 bits give a 112-character bitmap, the length
                         ' SetRegister writes back.
-                        lStr = lStr & reg.ExMF.IndexRegister(lPanelIndex, &HA0A7 + lBaseAdr + lNum).BitString
+                        lStr = lStr & reg.ExMF(lPanelIndex, &HA0A7 + lBaseAdr + lNum).BitString
                     Next
                     lPanelSettingData.AssignPosBitmap = lStr
 
@@ -797,14 +797,14 @@ Public Class mbTraceFastenMonitor
                     For lIndex = 0 To 98
                         Dim lOffset As Integer
                         lOffset = lBaseAdr + lIndex * &H10
-                        lPanelSettingData.PosSetting(lIndex).PosX = reg.ExMF.IndexRegister(lPanelIndex, &HA100 + lOffset).SValue
-                        lPanelSettingData.PosSetting(lIndex).PosY = reg.ExMF.IndexRegister(lPanelIndex, &HA101 + lOffset).SValue
-                        lPanelSettingData.PosSetting(lIndex).EorPosX = reg.ExMF.IndexRegister(lPanelIndex, &HA102 + lOffset).SValue
-                        lPanelSettingData.PosSetting(lIndex).EorPosY = reg.ExMF.IndexRegister(lPanelIndex, &HA103 + lOffset).SValue
+                        lPanelSettingData.PosSetting(lIndex).PosX = reg.ExMF(lPanelIndex, &HA100 + lOffset).SValue
+                        lPanelSettingData.PosSetting(lIndex).PosY = reg.ExMF(lPanelIndex, &HA101 + lOffset).SValue
+                        lPanelSettingData.PosSetting(lIndex).EorPosX = reg.ExMF(lPanelIndex, &HA102 + lOffset).SValue
+                        lPanelSettingData.PosSetting(lIndex).EorPosY = reg.ExMF(lPanelIndex, &HA103 + lOffset).SValue
                         ' Job and step share register 0xA104 + offset: high byte job, low byte
                         ' step.
-                        lPanelSettingData.PosSetting(lIndex).AssignJobNo = reg.ExMF.IndexRegister(lPanelIndex, &HA104 + lOffset).HiByte
-                        lPanelSettingData.PosSetting(lIndex).AssignStepNo = reg.ExMF.IndexRegister(lPanelIndex, &HA104 + lOffset).LoByte
+                        lPanelSettingData.PosSetting(lIndex).AssignJobNo = reg.ExMF(lPanelIndex, &HA104 + lOffset).HiByte
+                        lPanelSettingData.PosSetting(lIndex).AssignStepNo = reg.ExMF(lPanelIndex, &HA104 + lOffset).LoByte
                     Next
 
                     '------------------------------------------------------------------------------------------
@@ -845,7 +845,7 @@ Public Class mbTraceFastenMonitor
                 ' False.
                 If lStr.Length < 16 * lNumReg Then lStr = Left(lStr & New String("0"c, 16 * lNumReg), 16 * lNumReg)
                 For lPos = 0 To lNumReg - 1
-                    reg.ExMF.IndexRegister(lPanelIndex, lAdr + lPos).BitString = lStr.Substring(lPos * 16, 16)
+                    reg.ExMF(lPanelIndex, lAdr + lPos).BitString = lStr.Substring(lPos * 16, 16)
                 Next
 
                 lNumReg = &H6
@@ -853,23 +853,23 @@ Public Class mbTraceFastenMonitor
                 lStr = Me.mEorDataBitmap
                 If lStr.Length < 16 * lNumReg Then lStr = Left(lStr & New String("0"c, 16 * lNumReg), 16 * lNumReg)
                 For lPos = 0 To lNumReg - 1
-                    reg.ExMF.IndexRegister(lPanelIndex, lAdr + lPos).BitString = lStr.Substring(lPos * 16, 16)
+                    reg.ExMF(lPanelIndex, lAdr + lPos).BitString = lStr.Substring(lPos * 16, 16)
                 Next
 
                 ' CUShort throws OverflowException outside 0..65535, which ends the whole encoding
                 ' with False.
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F10).Value = CUShort(Me.mNotFastenColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F11).Value = CUShort(Me.mNextFastenColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F12).Value = CUShort(Me.mFasteningColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F13).Value = CUShort(Me.mLoosingColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F14).Value = CUShort(Me.mSysErrorColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F15).Value = CUShort(Me.mResetColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F16).Value = CUShort(Me.mOkColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F17).Value = CUShort(Me.mNgColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F18).Value = CUShort(Me.mJobOkColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F19).Value = CUShort(Me.mJobNgColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F1A).Value = CUShort(Me.mnxOkColor)
-                reg.ExMF.IndexRegister(lPanelIndex, &H9F1B).Value = CUShort(Me.mnxNgColor)
+                reg.ExMF(lPanelIndex, &H9F10).Value = CUShort(Me.mNotFastenColor)
+                reg.ExMF(lPanelIndex, &H9F11).Value = CUShort(Me.mNextFastenColor)
+                reg.ExMF(lPanelIndex, &H9F12).Value = CUShort(Me.mFasteningColor)
+                reg.ExMF(lPanelIndex, &H9F13).Value = CUShort(Me.mLoosingColor)
+                reg.ExMF(lPanelIndex, &H9F14).Value = CUShort(Me.mSysErrorColor)
+                reg.ExMF(lPanelIndex, &H9F15).Value = CUShort(Me.mResetColor)
+                reg.ExMF(lPanelIndex, &H9F16).Value = CUShort(Me.mOkColor)
+                reg.ExMF(lPanelIndex, &H9F17).Value = CUShort(Me.mNgColor)
+                reg.ExMF(lPanelIndex, &H9F18).Value = CUShort(Me.mJobOkColor)
+                reg.ExMF(lPanelIndex, &H9F19).Value = CUShort(Me.mJobNgColor)
+                reg.ExMF(lPanelIndex, &H9F1A).Value = CUShort(Me.mnxOkColor)
+                reg.ExMF(lPanelIndex, &H9F1B).Value = CUShort(Me.mnxNgColor)
 
                 '--- パネル設定 --------------------------------------------------------------------------------
                 For lPanelNo = 0 To 2
@@ -890,12 +890,12 @@ Public Class mbTraceFastenMonitor
                         ' become 0, which the constructor treats as the end. Only the first 26
                         ' bytes are stored. Example: a 3-byte name fills both bytes of register 0
                         ' and the high byte of register 1, leaving its low byte 0.
-                        reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).Value = 0
+                        reg.ExMF(lPanelIndex, lAdr + lNum).Value = 0
                         If lNum * 2 < lBuff.Length Then
-                            reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).HiByte = lBuff(lNum * 2)
+                            reg.ExMF(lPanelIndex, lAdr + lNum).HiByte = lBuff(lNum * 2)
                         End If
                         If lNum * 2 + 1 < lBuff.Length Then
-                            reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).LoByte = lBuff(lNum * 2 + 1)
+                            reg.ExMF(lPanelIndex, lAdr + lNum).LoByte = lBuff(lNum * 2 + 1)
                         End If
                     Next
 
@@ -908,36 +908,36 @@ Public Class mbTraceFastenMonitor
                     For lNum = 0 To 127
                         ' The image path uses 128 registers, so at most 256 bytes, with the same
                         ' clearing and cut-off as the name.
-                        reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).Value = 0
+                        reg.ExMF(lPanelIndex, lAdr + lNum).Value = 0
                         If lNum * 2 < lBuff.Length Then
-                            reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).HiByte = lBuff(lNum * 2)
+                            reg.ExMF(lPanelIndex, lAdr + lNum).HiByte = lBuff(lNum * 2)
                         End If
                         If lNum * 2 + 1 < lBuff.Length Then
-                            reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).LoByte = lBuff(lNum * 2 + 1)
+                            reg.ExMF(lPanelIndex, lAdr + lNum).LoByte = lBuff(lNum * 2 + 1)
                         End If
                     Next
 
                     '--- イメージ設定 ------------------------------------------------------
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A0 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).ImagePosX)
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A1 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).ImagePosY)
+                    reg.ExMF(lPanelIndex, &HA0A0 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).ImagePosX)
+                    reg.ExMF(lPanelIndex, &HA0A1 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).ImagePosY)
                     ' Width and height pass through CUShort (0..65535), and the X/Y values through
                     ' CShort (-32768..32767). Anything outside throws, and the method returns
                     ' False.
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A2 + lBaseAdr).Value = CUShort(Me.mPanelSetting(lPanelNo).ImageWidth)
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A3 + lBaseAdr).Value = CUShort(Me.mPanelSetting(lPanelNo).ImageHeight)
+                    reg.ExMF(lPanelIndex, &HA0A2 + lBaseAdr).Value = CUShort(Me.mPanelSetting(lPanelNo).ImageWidth)
+                    reg.ExMF(lPanelIndex, &HA0A3 + lBaseAdr).Value = CUShort(Me.mPanelSetting(lPanelNo).ImageHeight)
 
                     '--- パネルの設定 ------------------------------------------------------
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A4 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).JobJudgePosX)
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A5 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).JobJudgePosY)
+                    reg.ExMF(lPanelIndex, &HA0A4 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).JobJudgePosX)
+                    reg.ExMF(lPanelIndex, &HA0A5 + lBaseAdr).SValue = CShort(Me.mPanelSetting(lPanelNo).JobJudgePosY)
                     ' Byte values packed high/low into one register, mirroring the constructor.
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A6 + lBaseAdr).HiByte = Me.mPanelSetting(lPanelNo).AssignStartJobNo
-                    reg.ExMF.IndexRegister(lPanelIndex, &HA0A6 + lBaseAdr).LoByte = Me.mPanelSetting(lPanelNo).AssignEndJobNo
+                    reg.ExMF(lPanelIndex, &HA0A6 + lBaseAdr).HiByte = Me.mPanelSetting(lPanelNo).AssignStartJobNo
+                    reg.ExMF(lPanelIndex, &HA0A6 + lBaseAdr).LoByte = Me.mPanelSetting(lPanelNo).AssignEndJobNo
                     lNumReg = &H7
                     lAdr = &HA0A7 + lBaseAdr
                     lStr = Me.mPanelSetting(lPanelNo).AssignPosBitmap
                     If lStr.Length < 16 * lNumReg Then lStr = Left(lStr & New String("0"c, 16 * lNumReg), 16 * lNumReg)
                     For lNum = 0 To lNumReg - 1
-                        reg.ExMF.IndexRegister(lPanelIndex, lAdr + lNum).BitString = lStr.Substring(lNum * 16, 16)
+                        reg.ExMF(lPanelIndex, lAdr + lNum).BitString = lStr.Substring(lNum * 16, 16)
                     Next
 
                     For lPos = 0 To 98
@@ -945,12 +945,12 @@ Public Class mbTraceFastenMonitor
                         lOffset = lBaseAdr + lPos * &H10
                         ' PosSetting is 1-based, so lPos + 1 reaches entry lPos, the slot the
                         ' constructor filled from offset lPos * 0x10.
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA100 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).PosX)
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA101 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).PosY)
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA102 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).EorPosX)
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA103 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).EorPosY)
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA104 + lOffset).HiByte = Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).AssignJobNo
-                        reg.ExMF.IndexRegister(lPanelIndex, &HA104 + lOffset).LoByte = Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).AssignStepNo
+                        reg.ExMF(lPanelIndex, &HA100 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).PosX)
+                        reg.ExMF(lPanelIndex, &HA101 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).PosY)
+                        reg.ExMF(lPanelIndex, &HA102 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).EorPosX)
+                        reg.ExMF(lPanelIndex, &HA103 + lOffset).SValue = CShort(Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).EorPosY)
+                        reg.ExMF(lPanelIndex, &HA104 + lOffset).HiByte = Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).AssignJobNo
+                        reg.ExMF(lPanelIndex, &HA104 + lOffset).LoByte = Me.mPanelSetting(lPanelNo).PosSetting(lPos + 1).AssignStepNo
                     Next
                 Next
 

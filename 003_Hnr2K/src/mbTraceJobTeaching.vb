@@ -122,9 +122,9 @@ Public Class mbTraceJobTeaching
 
         ' Teaching is not started while this fastening check fails. No coil is written in that
         ' case.
-        If CheckFastenExecFlag(id, True) <> TRUE_FALSE.TRUE Then
+        If CheckFastenExecFlag(id, True) <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "FASTENING")
-            Return FEND_FUNCTION_NO.FASTENING
+            Return FASTENING
         End If
 
         ' Only one coil is set here. EndTeaching clears both regardless of which one was chosen.
@@ -134,7 +134,7 @@ Public Class mbTraceJobTeaching
             iAddr = 721
         End If
         ret = WriteCoilFlagOn(id, iAddr)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:Error")
             Return ret
         End If
@@ -142,7 +142,7 @@ Public Class mbTraceJobTeaching
         ' The address is stored only after the coil write succeeds. A failed start leaves the
         ' guarded methods blocked.
         pID = id
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
     ''' <summary>
     ''' 教示モード手動入力の終了指示
@@ -154,12 +154,12 @@ Public Class mbTraceJobTeaching
         ' With no open session, nothing is written and the call still reports success.
         If pID <> -1 Then
             ret = WriteCoilFlagOff(pID, 720)
-            If ret <> TRUE_FALSE.TRUE Then
+            If ret <> OK Then
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:COIL_TEACHING_ALL")
                 Return ret
             End If
             ret = WriteCoilFlagOff(pID, 721)
-            If ret <> TRUE_FALSE.TRUE Then
+            If ret <> OK Then
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:COIL_TEACHING_POINT")
                 Return ret
             End If
@@ -167,7 +167,7 @@ Public Class mbTraceJobTeaching
             ' so EndTeaching can be called again.
             pID = -1
         End If
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
     ''' <summary>
     ''' 教示モードのビジー確認(ジョブ実施中確認)
@@ -197,7 +197,7 @@ Public Class mbTraceJobTeaching
             pBusy = False
         End If
 
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
     ''' <summary>
     ''' 教示モード手動入力中のジョブ番号設定(1~99)
@@ -220,11 +220,11 @@ Public Class mbTraceJobTeaching
         ' coils off.
         If JobNo > 99 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "PARAM_ERR")
-            Return FEND_FUNCTION_NO.PARAM_ERR
+            Return PARAM_ERR
         End If
 
         ret = CheckFastenExecFlag(pID, True)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "CheckFastenExecFlag:Error:" + ret.ToString())
             Return ret
         End If
@@ -237,13 +237,13 @@ Public Class mbTraceJobTeaching
             If JobNo \ iBitVal > 0 Then
                 ' A failed write returns at once, leaving the higher bits already written.
                 ret = WriteCoilFlagOn(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
             Else
                 ret = WriteCoilFlagOff(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
@@ -252,7 +252,7 @@ Public Class mbTraceJobTeaching
             iBitVal = iBitVal \ 2
             iAddr = iAddr - 1
         Loop While iAddr >= 736
-        Return TRUE_FALSE.TRUE
+        Return OK
 
     End Function
     ''' <summary>
@@ -274,11 +274,11 @@ Public Class mbTraceJobTeaching
 
         If JobNo > 99 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "PARAM_ERR")
-            Return FEND_FUNCTION_NO.PARAM_ERR
+            Return PARAM_ERR
         End If
 
         ret = CheckFastenExecFlag(pID, True)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "CheckFastenExecFlag:Error:" + ret.ToString())
             Return ret
         End If
@@ -288,13 +288,13 @@ Public Class mbTraceJobTeaching
         Do
             If JobNo \ iBitVal > 0 Then
                 ret = WriteCoilFlagOn(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
             Else
                 ret = WriteCoilFlagOff(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
@@ -303,7 +303,7 @@ Public Class mbTraceJobTeaching
             iBitVal = iBitVal \ 2
             iAddr = iAddr - 1
         Loop While iAddr >= 736
-        Return TRUE_FALSE.TRUE
+        Return OK
 
     End Function
     ''' <summary>
@@ -325,11 +325,11 @@ Public Class mbTraceJobTeaching
         ' Six bits, so 63 is the limit. Only the upper bound is checked.
         If StepNo > 63 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "PARAM_ERR")
-            Return FEND_FUNCTION_NO.PARAM_ERR
+            Return PARAM_ERR
         End If
 
         ret = CheckFastenExecFlag(pID, True)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "CheckFastenExecFlag:Error:" + ret.ToString())
             Return ret
         End If
@@ -341,13 +341,13 @@ Public Class mbTraceJobTeaching
         Do
             If StepNo \ iBitVal > 0 Then
                 ret = WriteCoilFlagOn(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
             Else
                 ret = WriteCoilFlagOff(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:iAddr=" + iAddr.ToString())
                     Return ret
                 End If
@@ -356,7 +356,7 @@ Public Class mbTraceJobTeaching
             iBitVal = iBitVal \ 2
             iAddr = iAddr - 1
         Loop While iAddr >= 728
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
     ''' <summary>
     '''  教示中のジョブ応答ジョブ番号(1~99)のリード(パルスモードのジョブ番号応答)
@@ -408,7 +408,7 @@ Public Class mbTraceJobTeaching
         End If
 
         ret = CheckFastenExecFlag(pID, True)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "CheckFastenExecFlag:Error:" + ret.ToString())
             Return ret
         End If
@@ -416,26 +416,26 @@ Public Class mbTraceJobTeaching
         ' Both the session check and the fastening check run before the argument is validated, so
         ' a bad argument can still report those errors first.
         Select Case WriteOnOff
-            Case OffOn.OFF
+            Case COIL_OFF
                 iAddr = 723
                 ret = WriteCoilFlagOff(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:COIL_POSITION_WRITE")
                     Return ret
                 End If
-            Case OffOn.ON
+            Case COIL_ON
                 iAddr = 723
                 ret = WriteCoilFlagOn(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:COIL_POSITION_WRITE")
                     Return ret
                 End If
             Case Else
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "PARAM_ERR")
-                Return FEND_FUNCTION_NO.PARAM_ERR
+                Return PARAM_ERR
         End Select
 
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
     ''' <summary>
     ''' 教示モード教示完了の応答(パルスモード限定)
@@ -453,33 +453,33 @@ Public Class mbTraceJobTeaching
         End If
 
         ret = CheckFastenExecFlag(pID, True)
-        If ret <> TRUE_FALSE.TRUE Then
+        If ret <> OK Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "CheckFastenExecFlag:Error:" + ret.ToString())
             Return ret
         End If
 
         ' Same on/off handling as WritePosition, but on coil 725.
         Select Case WriteOnOff
-            Case OffOn.OFF
+            Case COIL_OFF
                 iAddr = 725
                 ret = WriteCoilFlagOff(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:COIL_TEACHING_STEP_COMP_ANS")
                     Return ret
                 End If
-            Case OffOn.ON
+            Case COIL_ON
                 iAddr = 725
                 ret = WriteCoilFlagOn(pID, iAddr)
-                If ret <> TRUE_FALSE.TRUE Then
+                If ret <> OK Then
                     MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:COIL_TEACHING_STEP_COMP_ANS")
                     Return ret
                 End If
             Case Else
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "PARAM_ERR")
-                Return FEND_FUNCTION_NO.PARAM_ERR
+                Return PARAM_ERR
         End Select
 
-        Return TRUE_FALSE.TRUE
+        Return OK
     End Function
 
 End Class

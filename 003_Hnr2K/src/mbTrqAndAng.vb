@@ -56,7 +56,7 @@ Public Class mbTrqAndAng
             mCurrTrq = pData.IReg(390).Value
             mCurrAng = pMbHnr.ConvIRegToSLong(id, 391)
             mVolMon = pData.IReg(395).SValue
-            Return TRUE_FALSE.TRUE
+            Return OK
         Else
             Return 0
         End If
@@ -87,7 +87,7 @@ Public Class mbTrqAndAng
             bit64 = bit64 + (pData.HReg(171).Value And &HFFFF&)
         End If
         mCheckValue = bit64
-        Return TRUE_FALSE.TRUE
+        Return OK
 
     End Function
 End Class

@@ -521,6 +521,245 @@ Public Class mbTrqCurve
         End Sub
 
         ''' <summary>
+        ''' Decodes one result. idx 0 with a negative tightId takes the latest fastening from the
+        ''' input registers (INPUT_LAST_FASTEN_*, INPUT_TIGHTENING_ID or, for cordless,
+        ''' INPUT_TOOL_TIGHTENING_ID), as MonitorTrcInfo reads them. Otherwise the result comes from
+        ''' file EMF_LAST_TRC_AREA: idx 0 is the last-trace block, and idx n is record n of the OK or
+        ''' NG list, whose two parts hold the last-trace fields without the tightening ID. Fields a
+        ''' block does not hold stay 0.
+        ''' </summary>
+        Public Sub New(ByVal id As Integer, ByVal mbHnr As mbHnr2K, ByVal reg As Modbus.modMbRegister, ByVal isOk As Boolean, ByVal idx As Integer, ByVal tightId As Long, ByVal cordless As Boolean)
+            If idx = 0 And tightId < 0 Then
+                SetFromInputReg(id, mbHnr, reg, cordless)
+                Exit Sub
+            End If
+
+            ' Start of the first and second part of the record, or -1 for the last-trace block.
+            Dim base1 As Integer = -1
+            Dim base2 As Integer = -1
+            If idx > 0 Then
+                If isOk Then
+                    base1 = EMF_OK_TRC1_POINTER + (idx - 1) * EMF_OK_TRC_NUM
+                    base2 = EMF_OK_TRC1_RESULT_BIT2 + (idx - 1) * EMF_OK_TRC_NUM2
+                Else
+                    base1 = EMF_NG_TRC1_POINTER + (idx - 1) * EMF_NG_TRC_NUM
+                    base2 = EMF_NG_TRC1_RESULT_BIT2 + (idx - 1) * EMF_NG_TRC_NUM2
+                End If
+            End If
+            Dim fno As Integer = EMF_LAST_TRC_AREA
+            Dim adr = Function(lastAdr As Integer) As Integer
+                          ' Maps a last-trace address to the same field of the record.
+                          If base1 < 0 Then Return lastAdr
+                          If lastAdr >= EMF_LAST_TRC_POINTER And lastAdr <= EMF_LAST_TRC_RUNDOWN_ANGLE Then Return base1 + lastAdr - EMF_LAST_TRC_POINTER
+                          If lastAdr >= EMF_LAST_TRC_RESULT_BIT2 And lastAdr <= EMF_LAST_TRC_Z_POSITION_DATA Then Return base2 + lastAdr - EMF_LAST_TRC_RESULT_BIT2
+                          Return -1
+                      End Function
+            Dim u16 = Function(lastAdr As Integer) As Integer
+                          Dim a As Integer = adr(lastAdr)
+                          If a < 0 Then Return 0
+                          Return reg.ExMF(fno, a).Value
+                      End Function
+            Dim u32 = Function(lastAdr As Integer) As Long
+                          Dim a As Integer = adr(lastAdr)
+                          If a < 0 Then Return 0
+                          Return mbHnr.ConvExMFToULong(id, fno, a)
+                      End Function
+            Dim s32 = Function(lastAdr As Integer) As Long
+                          Dim a As Integer = adr(lastAdr)
+                          If a < 0 Then Return 0
+                          Return mbHnr.ConvExMFToSLong(id, fno, a)
+                      End Function
+
+            If tightId >= 0 Then
+                mTightningId = tightId
+            Else
+                mTightningId = mbHnr.ConvExMFToULong(id, fno, EMF_LAST_TRC_TIGHTENING_ID)
+            End If
+            mTrcPointer = u16(EMF_LAST_TRC_POINTER)
+            mCycFlag = u16(EMF_LAST_TRC_FLAG)
+            mSampleTime = u16(EMF_LAST_TRC_SAMPLE_TIME)
+            Dim a1 As Integer = adr(EMF_LAST_TRC_YEAR_MONTH)
+            mYMDhms = ToDateTime(reg.ExMF(fno, a1), reg.ExMF(fno, a1 + 1), reg.ExMF(fno, a1 + 2))
+            mJob = u16(EMF_LAST_TRC_JOB)
+            mChannel = u16(EMF_LAST_TRC_CHANNEL)
+            mCounter = u16(EMF_LAST_TRC_COUNTER)
+            mStartTrq = u16(EMF_LAST_TRC_START_TORQUE)
+            mMonitorTrq = u16(EMF_LAST_TRC_MON_TORQUE)
+            mMonitorAngle = s32(EMF_LAST_TRC_MON_ANGLE)
+            mMonitorTime = u32(EMF_LAST_TRC_MON_TIME)
+            mPlsStartTrq = u16(EMF_LAST_TRC_PULSE_START_TORQUE)
+            mPlsStartAngle = s32(EMF_LAST_TRC_PULSE_START_ANGLE)
+            mPlsStartTime = u32(EMF_LAST_TRC_PULSE_START_TIME)
+            mSeatTrq = u16(EMF_LAST_TRC_SEAT_TORQUE)
+            mSeatAngle = s32(EMF_LAST_TRC_SEAT_ANGLE)
+            mSeatTime = u32(EMF_LAST_TRC_SEAT_TIME)
+            mSeatPeakTrq = u16(EMF_LAST_TRC_SEAT_PEAK_TORQUE)
+            mSeatPeakAngle = s32(EMF_LAST_TRC_SEAT_PEAK_ANGLE)
+            mSeatPeakTime = u32(EMF_LAST_TRC_SEAT_PEAK_TIME)
+            mAngleStartTrq = u16(EMF_LAST_TRC_ANGLE_START_TORQUE)
+            mAngleStartAngle = s32(EMF_LAST_TRC_ANGLE_START_ANGLE)
+            mAngleStartTime = u32(EMF_LAST_TRC_ANGLE_START_TIME)
+            mSnugTrq = u16(EMF_LAST_TRC_SNUG_TORQUE)
+            mSnugAngle = s32(EMF_LAST_TRC_SNUG_ANGLE)
+            mSnugTime = u32(EMF_LAST_TRC_SNUG_TIME)
+            mFinalTrq = u16(EMF_LAST_TRC_FINAL_TORQUE)
+            mFinalAngle = s32(EMF_LAST_TRC_FINAL_ANGLE)
+            mFinalTime = u32(EMF_LAST_TRC_FINAL_TIME)
+            mFinalTrqAngle = s32(EMF_LAST_TRC_FINAL_TORQUE_ANGLE)
+            mFinalTrqTime = u32(EMF_LAST_TRC_FINAL_TORQUE_TIME)
+            mPeakTrq = u16(EMF_LAST_TRC_PEAK_TORQUE)
+            mPeakAngle = s32(EMF_LAST_TRC_PEAK_ANGLE)
+            mPeakTime = u32(EMF_LAST_TRC_PEAK_TIME)
+            mLastFastenTR1Max = u16(EMF_LAST_TRC_TORQUE_RATE_1)
+            mLastFastenTR2Max = u16(EMF_LAST_TRC_TORQUE_RATE_2)
+            mLastFastenBTRMax = u16(EMF_LAST_TRC_BACK_RATE)
+            mYieldAngle = s32(EMF_LAST_TRC_YIELD_ANGLE)
+            mSectionCurMon = u16(EMF_LAST_TRC_SECTION_CUR_MON)
+            mFinalCurMon = u16(EMF_LAST_TRC_FINAL_CUR_MON)
+            mTotalTime = u32(EMF_LAST_TRC_TOTAL_TIME)
+            mResultBit = u32(EMF_LAST_TRC_RESULT_BIT)
+            mTargetTrq = u16(EMF_LAST_TRC_TARGET_TORQUE)
+            mLastTrqMin = u16(EMF_LAST_TRC_LAST_TORQUE_MIN)
+            mLastTrqMax = u16(EMF_LAST_TRC_LAST_TORQUE_MAX)
+            mPeakTrqMin = u16(EMF_LAST_TRC_PEAK_TORQUE_MIN)
+            mPeakTrqMax = u16(EMF_LAST_TRC_PEAK_TORQUE_MAX)
+            mTargetAngle = u16(EMF_LAST_TRC_TARGET_ANGLE)
+            mFinalAngleMin = u16(EMF_LAST_TRC_FINAL_ANGLE_MIN)
+            mFinalAngleMax = u16(EMF_LAST_TRC_FINAL_ANGLE_MAX)
+            mPreSeatTrqTime = u16(EMF_LAST_TRC_PRE_SEAT_TRQ_TIME)
+            mFinalTimeMin = u16(EMF_LAST_TRC_FINAL_TIME_MIN)
+            mFinalTimeMax = u16(EMF_LAST_TRC_FINAL_TIME_MAX)
+            Dim ids(EMF_LAST_TRC_ID_NUMBER_LEN - 1) As AbstractRegisterEntity
+            a1 = adr(EMF_LAST_TRC_ID_NUMBER)
+            For i As Integer = 0 To ids.Length - 1
+                ids(i) = reg.ExMF(fno, a1 + i)
+            Next
+            mIdNumber = ToText(ids)
+            mJobStep = u16(EMF_LAST_TRC_JOB_STEP)
+            mJobTotalJudge = u16(EMF_LAST_TRC_JOB_TOTAL_JUDGE)
+            mFastenMethod = u16(EMF_LAST_TRC_FASTENING_METHOD)
+            mStartPoint = u16(EMF_LAST_TRC_START_POINT)
+            mRundownAngle = s32(EMF_LAST_TRC_RUNDOWN_ANGLE)
+            mResultBit2 = u32(EMF_LAST_TRC_RESULT_BIT2)
+            mSelfTapPeakTrq = u16(EMF_LAST_TRC_SELF_TAP_PEAK_TRQ)
+            mSelfTapPeakAngle = s32(EMF_LAST_TRC_SELF_TAP_PEAK_ANGLE)
+            mSelfTapPeakTime = u32(EMF_LAST_TRC_SELF_TAP_PEAK_TIME)
+            mCompensateTrq = u16(EMF_LAST_TRC_COMPENSATE_TRQUE)
+            mSeatTrqMin = u16(EMF_LAST_TRC_SEAT_TRQUE_MIN)
+            mSeatTrqMax = u16(EMF_LAST_TRC_SEAT_TRQUE_MAX)
+            mAngleStartTrqMin = u16(EMF_LAST_TRC_ANGLE_START_TRQUE_MIN)
+            mAngleStartTrqMax = u16(EMF_LAST_TRC_ANGLE_START_TRQUE_MAX)
+            mF_MonTrq = u16(EMF_LAST_TRC_F_MON_TORQUE)
+            mF_MonAngle = s32(EMF_LAST_TRC_F_MON_ANGLE)
+            mF_MonTime = u32(EMF_LAST_TRC_F_MON_TIME)
+            mResultBit3 = u32(EMF_LAST_TRC_RESULT_BIT3)
+            mMchNo = u16(EMF_LAST_TRC_MCH_NO)
+            mPositionData1 = u16(EMF_LAST_TRC_X_POSITION_DATA)
+            mPositionData2 = u16(EMF_LAST_TRC_Y_POSITION_DATA)
+            mPositionData3 = u16(EMF_LAST_TRC_Z_POSITION_DATA)
+            mLastFastenTR1Min = u16(EMF_LAST_TRC_LAST_FASTEN_TR1MIN)
+            mLastFastenTR2Min = u16(EMF_LAST_TRC_LAST_FASTEN_TR2MIN)
+            mLastFastenBTRMin = u16(EMF_LAST_TRC_LAST_FASTEN_BTRMIN)
+            mLastFastenSnugTR = u16(EMF_LAST_TRC_LAST_FASTEN_SNUGTR)
+            mLastFastenYieldTR = u16(EMF_LAST_TRC_LAST_FASTEN_YIELDTR)
+        End Sub
+
+        ''' <summary>
+        ''' The input registers carry the judges, torques and limits, one angle pair each for the
+        ''' final and yield angle and the rundown angle, and no trace pointer, so those stay 0.
+        ''' </summary>
+        Private Sub SetFromInputReg(ByVal id As Integer, ByVal mbHnr As mbHnr2K, ByVal reg As Modbus.modMbRegister, ByVal cordless As Boolean)
+            If cordless Then
+                mTightningId = mbHnr.ConvIRegToULong(id, INPUT_TOOL_TIGHTENING_ID)
+            Else
+                mTightningId = mbHnr.ConvIRegToULong(id, INPUT_TIGHTENING_ID)
+            End If
+            mYMDhms = ToDateTime(reg.IReg(INPUT_LAST_FASTEN_YEAR_MONTH), reg.IReg(INPUT_LAST_FASTEN_DAY_HOUR), reg.IReg(INPUT_LAST_FASTEN_MINUTE_SECOND))
+            mJob = reg.IReg(INPUT_LAST_FASTEN_JOB).Value
+            mChannel = reg.IReg(INPUT_LAST_FASTEN_CHANNEL).Value
+            mJobStep = reg.IReg(INPUT_LAST_FASTEN_STEP).Value
+            mCounter = reg.IReg(INPUT_LAST_FASTEN_COUNTER).Value
+            mResultBit = mbHnr.ConvIRegToULong(id, INPUT_LAST_FASTEN_JUDGE)
+            mStartTrq = reg.IReg(INPUT_LAST_FASTEN_START_TORQUE).Value
+            mMonitorTrq = reg.IReg(INPUT_LAST_FASTEN_MON_TORQUE).Value
+            mPlsStartTrq = reg.IReg(INPUT_LAST_FASTEN_PULSE_START_TORQUE).Value
+            mSeatTrq = reg.IReg(INPUT_LAST_FASTEN_SEAT_TORQUE).Value
+            mAngleStartTrq = reg.IReg(INPUT_LAST_FASTEN_ANGLE_START_TORQUE).Value
+            mSnugTrq = reg.IReg(INPUT_LAST_FASTEN_SNUG_TORQUE).Value
+            mFinalTrq = reg.IReg(INPUT_LAST_FASTEN_FINAL_TORQUE).Value
+            mFinalAngle = mbHnr.ConvIRegToSLong(id, INPUT_LAST_FASTEN_FINAL_ANGLE)
+            mFinalTime = reg.IReg(INPUT_LAST_FASTEN_FINAL_TIME).Value
+            mPeakTrq = reg.IReg(INPUT_LAST_FASTEN_PEAK_TORQUE).Value
+            mLastFastenTR1Max = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_TR1MAX).Value
+            mLastFastenTR2Max = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_TR2MAX).Value
+            mLastFastenBTRMax = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_BTRMAX).Value
+            mYieldAngle = mbHnr.ConvIRegToSLong(id, INPUT_LAST_FASTEN_YIELD_ANGLE)
+            mSectionCurMon = reg.IReg(INPUT_LAST_FASTEN_SECTION_CUR_MON).Value
+            mFinalCurMon = reg.IReg(INPUT_LAST_FASTEN_FINAL_CUR_MON).Value
+            mPreSeatTrqTime = reg.IReg(INPUT_LAST_FASTEN_FINAL_PRE_SEAT_TIME).Value
+            mTotalTime = reg.IReg(INPUT_LAST_FASTEN_TOTAL_TIME).Value
+            mTargetTrq = reg.IReg(INPUT_LAST_FASTEN_TARGET_TORQUE).Value
+            mLastTrqMin = reg.IReg(INPUT_LAST_FASTEN_FINAL_TORQUE_MIN).Value
+            mLastTrqMax = reg.IReg(INPUT_LAST_FASTEN_FINAL_TORQUE_MAX).Value
+            mPeakTrqMin = reg.IReg(INPUT_LAST_FASTEN_PEAK_TORQUE_MIN).Value
+            mPeakTrqMax = reg.IReg(INPUT_LAST_FASTEN_PEAK_TORQUE_MAX).Value
+            mTargetAngle = reg.IReg(INPUT_LAST_FASTEN_TARGET_ANGLE).Value
+            mFinalAngleMin = reg.IReg(INPUT_LAST_FASTEN_FINAL_ANGLE_MIN).Value
+            mFinalAngleMax = reg.IReg(INPUT_LAST_FASTEN_FINAL_ANGLE_MAX).Value
+            Dim ids(INPUT_LAST_FASTEN_ID_NUMBER_LEN - 1) As AbstractRegisterEntity
+            For i As Integer = 0 To ids.Length - 1
+                ids(i) = reg.IReg(INPUT_LAST_FASTEN_ID_NUMBER + i)
+            Next
+            mIdNumber = ToText(ids)
+            mJobTotalJudge = reg.IReg(INPUT_LAST_FASTEN_JOB_JUDGE).Value
+            mSystemError = reg.IReg(INPUT_LAST_FASTEN_SYSTEM_ERROR_NO).Value
+            mRundownAngle = mbHnr.ConvIRegToSLong(id, INPUT_LAST_FASTEN_RUNDOWN_ANGLE)
+            mResultBit2 = mbHnr.ConvIRegToULong(id, INPUT_LAST_FASTEN_JUDGE2)
+            mSelfTapPeakTrq = reg.IReg(INPUT_LAST_FASTEN_SELF_TAP_PEAK_TRQUE).Value
+            mCompensateTrq = reg.IReg(INPUT_LAST_FASTEN_COMPENSATE_TRQUE).Value
+            mSeatTrqMin = reg.IReg(INPUT_LAST_FASTEN_SEAT_TRQUE_MIN).Value
+            mSeatTrqMax = reg.IReg(INPUT_LAST_FASTEN_SEAT_TRQUE_MAX).Value
+            mAngleStartTrqMin = reg.IReg(INPUT_LAST_FASTEN_ANGLE_START_TORQUE_MIN).Value
+            mAngleStartTrqMax = reg.IReg(INPUT_LAST_FASTEN_ANGLE_START_TORQUE_MAX).Value
+            mF_MonTrq = reg.IReg(INPUT_LAST_FASTEN_F_MON_TORQUE).Value
+            mResultBit3 = mbHnr.ConvIRegToULong(id, INPUT_LAST_FASTEN_JUDGE3)
+            mLastFastenBatchSize = reg.IReg(INPUT_LAST_FASTEN_BATCH_SIZE).Value
+            mPositionData1 = reg.IReg(INPUT_LAST_FASTEN_X_POSITION_DATA).Value
+            mPositionData2 = reg.IReg(INPUT_LAST_FASTEN_Y_POSITION_DATA).Value
+            mPositionData3 = reg.IReg(INPUT_LAST_FASTEN_Z_POSITION_DATA).Value
+            mLastFastenTR1Min = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_TR1MIN).Value
+            mLastFastenTR2Min = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_TR2MIN).Value
+            mLastFastenBTRMin = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_BTRMIN).Value
+            mLastFastenSnugTR = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_SNUGTR).Value
+            mLastFastenYieldTR = reg.IReg(INPUT_LAST_FASTEN_LAST_FASTEN_YIELDTR).Value
+        End Sub
+
+        ''' <summary>
+        ''' One byte per field, high byte first: year from 2000, month, day, hour, minute, second.
+        ''' An impossible date gives Nothing (DateTime.MinValue).
+        ''' </summary>
+        Private Shared Function ToDateTime(ByVal ym As AbstractRegisterEntity, ByVal dh As AbstractRegisterEntity, ByVal ms As AbstractRegisterEntity) As DateTime
+            Try
+                Return New DateTime(2000 + ym.HiByte, ym.LoByte, dh.HiByte, dh.LoByte, ms.HiByte, ms.LoByte)
+            Catch ex As Exception
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' Shift_JIS, two bytes per register, high byte first. The whole fixed-length field is
+        ''' kept, zero bytes included; callers trim them.
+        ''' </summary>
+        Private Shared Function ToText(ByVal regs() As AbstractRegisterEntity) As String
+            Dim buf(regs.Length * 2 - 1) As Byte
+            For i As Integer = 0 To regs.Length - 1
+                buf(i * 2) = regs(i).HiByte
+                buf(i * 2 + 1) = regs(i).LoByte
+            Next
+            Return System.Text.Encoding.GetEncoding("Shift_JIS").GetString(buf)
+        End Function
+
+        ''' <summary>
         ''' MemberwiseClone is shallow, but every field is a value type or a String, so the copy
         ''' shares nothing that can change.
         ''' </summary>

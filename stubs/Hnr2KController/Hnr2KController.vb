@@ -1,0 +1,238 @@
+' Stand-in for the screw-fastening controller, a device that is not in the repository: a Modbus
+' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
+' written, fills the system-information and status registers the Hnr2K classes read, and clears
+' each handshake coil once it has served the request.
+Imports System.Threading
+Imports Modbus
+
+''' <summary>
+''' One controller on a loopback port: Start(port) serves until [Stop]. Main does the same for the
+''' port given on the command line.
+''' </summary>
+Public Class Hnr2KController
+
+    ''' <summary>
+    ''' Register map sizes, as the program sizes its own cache (MdlHNRHeader FOR_MODBUS_CLASS_*).
+    ''' </summary>
+    Public Const COIL_ADR_MAX As Integer = &H802F
+    Public Const INPUT_STATUS_ADR_MAX As Integer = &H4FF
+    Public Const INPUT_REGISTER_ADR_MAX As Integer = &H810F
+    Public Const HOLD_REGISTER_ADR_MAX As Integer = &H8100
+    Public Const EXTMF_FNO_MAX As Integer = &H52
+    Public Const EXTMF_ADR_MAX As Integer = &HFFFF
+
+    ''' <summary>
+    ''' System information that the program checks when it connects: a Lite H8S version, an SH
+    ''' version of type 1 (first digit) and level &amp;H14, a controller model with a bus part after
+    ''' the hyphen, and one spindle.
+    ''' </summary>
+    Public Const STR_H8S_VERSION As String = "HA"
+    Public Const STR_SH_VERSION As String = "1400"
+    Public Const STR_CONTROLLER_TYPE As String = "CTRL-FB"
+    Public Const STR_TOOL_TYPE As String = "TOOL"
+    Public Const STR_SERIAL_NO As String = "0001"
+    Public Const SPINDLE_COUNT As Integer = 1
+
+    ' Coils that hold a state rather than a request, inside the handshake range
+    Private Const COIL_CAL_CONTROL_ON As Integer = &H103
+    Private Const COIL_CAL_CONTROL_OFF As Integer = &H104
+    Private Const COIL_SQ_STOP As Integer = &H14D
+    Private Const COIL_CLR_SYS_ERR As Integer = &H120
+    Private Const COIL_READ_CLOCK As Integer = &H122
+    Private Const COIL_WRITE_CLOCK As Integer = &H123
+    ' Holding registers of the clock and input registers of the system-error list
+    Private Const HOLD_NOW_YEAR_MONTH As Integer = &H100
+    Private Const INPUT_SYS_ERR_POINT As Integer = &H201
+    Private Const INPUT_SYS_ERR_FLAG As Integer = &H202
+
+    Private pData As modMbRegister
+    Private pPort As Integer
+    Private pThread As Thread
+    Private pStopReq As Boolean = False
+    Private pReady As New ManualResetEvent(False)
+    Private pStartError As Exception
+    Private pHandshake As New List(Of Integer)
+    ' Clock of the controller, as an offset from this machine's clock
+    Private pClockOffset As TimeSpan = TimeSpan.Zero
+
+    ''' <summary>
+    ''' The controller's register map. Fill it to give the controller stored data (results,
+    ''' curves, statistics, errors) before a client reads them.
+    ''' </summary>
+    Public ReadOnly Property Register() As modMbRegister
+        Get
+            Return pData
+        End Get
+    End Property
+
+    Public ReadOnly Property Port() As Integer
+        Get
+            Return pPort
+        End Get
+    End Property
+
+    Private Sub New(ByVal port As Integer)
+        pPort = port
+        pData = New modMbRegister(COIL_ADR_MAX, INPUT_STATUS_ADR_MAX, INPUT_REGISTER_ADR_MAX, HOLD_REGISTER_ADR_MAX, EXTMF_FNO_MAX, EXTMF_ADR_MAX)
+        ' Request coils of the system area (&HF0 to &H161), teaching and Zigbee
+        For i As Integer = &HF0 To &H161
+            If i <> COIL_CAL_CONTROL_ON And i <> COIL_SQ_STOP Then pHandshake.Add(i)
+        Next
+        ' A new clock is taken before a read of it that follows in the same pass.
+        pHandshake.Remove(COIL_WRITE_CLOCK)
+        pHandshake.Insert(0, COIL_WRITE_CLOCK)
+        pHandshake.Add(&H2D4)
+        For Each i As Integer In New Integer() {&H8010, &H8011, &H8012, &H8013, &H8018, &H8019, &H801A}
+            pHandshake.Add(i)
+        Next
+        For i As Integer = &H8020 To &H8026
+            pHandshake.Add(i)
+        Next
+        SetSystemInfo()
+    End Sub
+
+    ''' <summary>
+    ''' Starts a controller listening on port (TCP), serving on a thread of its own. Throws when
+    ''' the port cannot be opened.
+    ''' </summary>
+    Public Shared Function Start(ByVal port As Integer) As Hnr2KController
+        Dim ctl As New Hnr2KController(port)
+        ctl.pThread = New Thread(AddressOf ctl.ServeProc)
+        ctl.pThread.IsBackground = True
+        ctl.pThread.SetApartmentState(ApartmentState.STA)
+        ctl.pThread.Start()
+        ctl.pReady.WaitOne()
+        If ctl.pStartError IsNot Nothing Then
+            ctl.pThread.Join()
+            Throw New InvalidOperationException("Port " & port.ToString & " cannot be opened", ctl.pStartError)
+        End If
+        Return ctl
+    End Function
+
+    ''' <summary>
+    ''' Closes the port and ends the serving thread.
+    ''' </summary>
+    Public Sub [Stop]()
+        pStopReq = True
+        If pThread IsNot Nothing Then pThread.Join(15000)
+    End Sub
+
+    ''' <summary>
+    ''' Usage: Hnr2KController PORT. Serves unit 1 until Ctrl+C.
+    ''' </summary>
+    Public Shared Sub Main(ByVal args() As String)
+        Dim port As Integer
+        If args.Length < 1 OrElse Not Integer.TryParse(args(0), port) Then
+            Console.Error.WriteLine("usage: Hnr2KController PORT")
+            Environment.Exit(2)
+        End If
+        Dim ctl As Hnr2KController = Start(port)
+        Console.WriteLine("Hnr2KController: unit 1 on 127.0.0.1:" & port.ToString & " (Ctrl+C ends)")
+        Dim done As New ManualResetEvent(False)
+        AddHandler Console.CancelKeyPress, Sub(sender, e)
+                                               e.Cancel = True
+                                               done.Set()
+                                           End Sub
+        done.WaitOne()
+        ctl.Stop()
+    End Sub
+
+    ' The slave, its communication form and this loop share one thread, which also pumps the
+    ' form's messages.
+    Private Sub ServeProc()
+        Dim slave As modMbSlave = Nothing
+        Try
+            slave = New modMbSlave(pData, modMbSlave.MODE_TCP_LISTENER)
+            slave.LoopInterval = 1
+            ' A base port above any port used keeps every reply on this connection (no UDP relay).
+            slave.SetTcpPortParam(pPort.ToString, 65535)
+            slave.OpenPort()
+        Catch ex As Exception
+            pStartError = ex
+            pReady.Set()
+            If slave IsNot Nothing Then slave.Dispose()
+            Exit Sub
+        End Try
+        pReady.Set()
+
+        Try
+            Do Until pStopReq
+                ' The listener takes one client; once that client leaves, listen again.
+                If slave.GetPortStatus() = 0 Then slave.OpenPort()
+                ServeHandshake()
+                Application.DoEvents()
+                Thread.Sleep(5)
+            Loop
+        Finally
+            slave.ClosePort()
+            For i As Integer = 1 To 20
+                Application.DoEvents()
+                Thread.Sleep(10)
+            Next
+            slave.Dispose()
+        End Try
+    End Sub
+
+    ' Serves each request coil that a client has set, then clears it.
+    Private Sub ServeHandshake()
+        For Each adr As Integer In pHandshake
+            If pData.Coil(adr).Value = 0 Then Continue For
+            Select Case adr
+                Case COIL_READ_CLOCK
+                    SetClock(DateTime.Now + pClockOffset)
+                Case COIL_WRITE_CLOCK
+                    Dim ym As modMbRegister.HRegEntity = pData.HReg(HOLD_NOW_YEAR_MONTH)
+                    Dim dh As modMbRegister.HRegEntity = pData.HReg(HOLD_NOW_YEAR_MONTH + 1)
+                    Dim ms As modMbRegister.HRegEntity = pData.HReg(HOLD_NOW_YEAR_MONTH + 2)
+                    Try
+                        pClockOffset = New DateTime(2000 + ym.HiByte, ym.LoByte, dh.HiByte, dh.LoByte, ms.HiByte, ms.LoByte) - DateTime.Now
+                    Catch ex As ArgumentException
+                    End Try
+                Case COIL_CAL_CONTROL_OFF
+                    pData.Coil(COIL_CAL_CONTROL_ON).Value = 0
+                Case COIL_CLR_SYS_ERR
+                    pData.IReg(INPUT_SYS_ERR_POINT).Value = 0
+                    pData.IReg(INPUT_SYS_ERR_FLAG).Value = 0
+            End Select
+            pData.Coil(adr).Value = 0
+        Next
+    End Sub
+
+    ' Clock registers: one byte per field, year from 2000.
+    Private Sub SetClock(ByVal value As DateTime)
+        pData.HReg(HOLD_NOW_YEAR_MONTH).HiByte = CByte(value.Year - 2000)
+        pData.HReg(HOLD_NOW_YEAR_MONTH).LoByte = CByte(value.Month)
+        pData.HReg(HOLD_NOW_YEAR_MONTH + 1).HiByte = CByte(value.Day)
+        pData.HReg(HOLD_NOW_YEAR_MONTH + 1).LoByte = CByte(value.Hour)
+        pData.HReg(HOLD_NOW_YEAR_MONTH + 2).HiByte = CByte(value.Minute)
+        pData.HReg(HOLD_NOW_YEAR_MONTH + 2).LoByte = CByte(value.Second)
+    End Sub
+
+    ' Texts of the tool and controller block (holding registers), the versions (input registers)
+    ' and the spindle count.
+    Private Sub SetSystemInfo()
+        SetText(pData.HReg, &H0, STR_SERIAL_NO)
+        SetText(pData.HReg, &H10, STR_TOOL_TYPE)
+        SetText(pData.HReg, &HD0, STR_TOOL_TYPE)
+        SetText(pData.HReg, &H500, STR_TOOL_TYPE)
+        SetText(pData.HReg, &H510, STR_CONTROLLER_TYPE)
+        SetText(pData.IReg, &H0, STR_H8S_VERSION)
+        SetText(pData.IReg, &H4, STR_SH_VERSION)
+        SetText(pData.IReg, &H170, "0001")
+        ' Spindles in use and spindles available
+        pData.IReg(1546).Value = SPINDLE_COUNT
+        pData.IReg(1547).Value = SPINDLE_COUNT
+        SetClock(DateTime.Now)
+    End Sub
+
+    ' Shift_JIS, two bytes per register, high byte first, ended by a zero byte.
+    Private Shared Sub SetText(ByVal regs() As modMbRegister.AbstractRegisterEntity, ByVal adr As Integer, ByVal text As String)
+        Dim b() As Byte = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(text)
+        For i As Integer = 0 To b.Length \ 2
+            regs(adr + i).Value = 0
+            If i * 2 < b.Length Then regs(adr + i).HiByte = b(i * 2)
+            If i * 2 + 1 < b.Length Then regs(adr + i).LoByte = b(i * 2 + 1)
+        Next
+    End Sub
+
+End Class
