@@ -6,7 +6,7 @@ Option Explicit On
 ''' when the version string has the wrong format or range, and -8 when the firmware is older than
 ''' the tool needs. The isOver* functions treat a missing stored version as "supported".
 ''' </summary>
-Module MdlFileAndCtrVer
+Public Module MdlFileAndCtrVer
 
     ''' <summary>
     ''' The numeric order matters. Checks such as "isFileVer &lt;= HNR2K3 And &lt;&gt; NONE" rely on
@@ -635,7 +635,7 @@ isLiteMoreVer13_Error:
 
     End Function
     'Mod 2021/06/30
-    Public Function isLiteMoreVer14(ByRef pro As MdlHNRHeader.STR_PROJECT, ByVal SpindleIndex As Integer, Optional SH As String = "") As Boolean
+    Public Function isLiteMoreVer14(ByRef pro As MdlHNRHeader.STR_PROJECT, Optional ByVal SpindleIndex As Integer = 0, Optional SH As String = "") As Boolean
 
         On Error GoTo isLiteMoreVer14_Error
 
@@ -690,7 +690,7 @@ isLiteMoreVer14_Error:
     End Function
 
     Public Function checkUnit_inlbs(sysPara As MdlHNRHeader.STR_SYSPARA) As Boolean
-        If sysPara.S_PRM_UNIT = MdlHNRHeader.Enum_Unit.inlbs Then
+        If sysPara.S_PRM_UNIT = MdlHNRHeader.enmUnit.inlbs Then
             ' Message 184 is shown before returning False, so callers should not show their own
             ' message.
             gMsgOut(184, "")

@@ -321,7 +321,7 @@ Partial Module MdlHNRCommon
             If ToPro.Spindle(iSp).TraceArmSysPara.S_PRM_Z_PULS <> FromPro.Spindle(iSp).TraceArmSysPara.S_PRM_Z_PULS Then SetVerifyTraceArmSysPara(iSp, 11, Format(FromPro.Spindle(iSp).TraceArmSysPara.S_PRM_Z_PULS, "0"), Format(ToPro.Spindle(iSp).TraceArmSysPara.S_PRM_Z_PULS, "0"), Pidx)
 
             ' Called with the whole projects and no spindle index, once for each TYPE_L spindle.
-            If ToPro.Spindle(iSp).Type = HNRCommon.enumTool.TYPE_L Then
+            If ToPro.Spindle(iSp).Type = DEF_SP_TYPE_HG Then
                 Call CheckSTraySettings(ToPro, FromPro, Pidx)
             End If
 
@@ -381,7 +381,7 @@ Partial Module MdlHNRCommon
             If ToPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Color <> FromPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Color Then Call SetVerifyToolLedAssign(iSp, 49, Format(CInt(FromPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Color), "0"), Format(CInt(ToPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Color), "0"), Pidx)
             If ToPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Flash <> FromPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Flash Then Call SetVerifyToolLedAssign(iSp, 50, Format(CInt(FromPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Flash), "0"), Format(CInt(ToPro.Spindle(iSp).ToolLedAssign.S_PRM_SOCKET_TRAY_NOT_READY_LED.Flash), "0"), Pidx)
             '作業プログラム
-            If ToPro.Spindle(iSp).Type = HNRCommon.enumTool.TYPE_L Then
+            If ToPro.Spindle(iSp).Type = DEF_SP_TYPE_HG Then
                 RESULT_Verify = True
                 For i = 0 To 98
                     ' Channels 0 to 98 are checked. When both sides use a channel, its kind
@@ -447,7 +447,7 @@ Partial Module MdlHNRCommon
 
 
             '----------------ジョブプログラムパラメータのチェック----------------------------
-            If ToPro.Spindle(iSp).Type = HNRCommon.enumTool.TYPE_L Then
+            If ToPro.Spindle(iSp).Type = DEF_SP_TYPE_HG Then
                 RESULT_Verify = True
                 For i = 0 To 98
                     ' JobUse is compared only as 1 and 0; any other value on either side matches
@@ -815,7 +815,7 @@ Partial Module MdlHNRCommon
             Loop
 
             'トレースファステニングモニターパラメータのチェック----------------------------
-            If ToPro.Spindle(iSp).Type = HNRCommon.enumTool.TYPE_L Then
+            If ToPro.Spindle(iSp).Type = DEF_SP_TYPE_HG Then
                 ' Trace fastening monitor settings are checked only for TYPE_L spindles whose
                 ' ToPro table select is nonzero.
                 If ToPro.Spindle(iSp).TraceArmSysPara.S_PRM_TABLE_SELECT <> 0 Then

@@ -401,7 +401,7 @@ Partial Module MdlHNRCommon
         ' Only entries 2 and 4 have different type codes in the two fieldbus tables. A value
         ' stored with one table's code is mapped to the other table's code so it matches the
         ' controller type. Other values stay as they are.
-        If pro.ControllerType >= enmControllerType.Handy2000 Then
+        If pro.ControllerType >= Enum_ControllerType.Handy2000 Then
             If Syspara.S_PRM_FIELD_TYPE = geoSTR_FIELDBUS_TYPE(2).iTypeValue Then
                 Syspara.S_PRM_FIELD_TYPE = geoSTR_FIELDBUS_TYPE_Handy2000Lite(2).iTypeValue
             ElseIf Syspara.S_PRM_FIELD_TYPE = geoSTR_FIELDBUS_TYPE(4).iTypeValue Then

@@ -400,7 +400,7 @@ Partial Module MdlHNRCommon
     Public Function GetSysErrorMsg(ByVal No As Long, ByVal controllerType As ZenvaLia.Enum_ControllerType) As String
         Dim ret As String = ""
         Dim index, i As Integer
-        If controllerType >= Enum_ControllerType.HNRControllerLite1 Then
+        If controllerType >= Enum_ControllerType.Handy2000Lite Then
             For i = 0 To GL_SysErrorMsg_Lite.Length - 1
                 If No = GL_SysErrorMsg_Lite(i).No Then
                     Return GL_SysErrorMsg_Lite(i).Msg

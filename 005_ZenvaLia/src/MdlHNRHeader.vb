@@ -10,7 +10,7 @@ Public Module MdlHNRHeader
     ''' <summary>
     ''' True = Beta, False = Release
     ''' </summary>
-    Public CONST_TOGGLE_TYPE As HNR2K.clsHNR2KDataConstants.enmToggleType
+    Public CONST_TOGGLE_TYPE As clsHNR2KDataConstants.enmToggleType
     ''' <summary>  
     ''' VERSION FOR ENGINE TYPE
     ''' </summary>    
@@ -468,7 +468,7 @@ Public Module MdlHNRHeader
     Public gCHNameType As Integer
 
     '
-    Public gPLCLadderPageScale As Single
+    Public gPLCLadderPageScale As Single = 1.0!
     'Monitor display target drive display Java viewing applet parameters are not transmitted to the program 
     Public gVerifySystemInfo As Integer
 

@@ -62,7 +62,7 @@ Partial Module MdlHNRPrn
 			fio.Write(cnt & ",1.SOCKET TRAY SELECT" & vbNewLine)
 			
 			cnt = 11
-			fio.Write(cnt & "," & LIST_ON_SW.Item(.SocketTraySetupData.SocketTraySel) & vbNewLine)
+			fio.Write(cnt & "," & LIST_ON_SW(.SocketTraySetupData.SocketTraySel) & vbNewLine)
 			
 			'ソケットトレイ選択 = 有り
 			If .SocketTraySetupData.SocketTraySel = 1 Then
@@ -109,7 +109,7 @@ Partial Module MdlHNRPrn
                     ' 5, and the table never goes past 24 rows.
                     If .SocketTraySetupData.SocketNumber - 1 < i Then Exit For
                     strLine = ""
-                    strLine = Hidarizume(LIST_VALID_SW.Item(.SocketTraySetupData.SocketPosSelTable(i)), 10, 0) & _
+                    strLine = Hidarizume(LIST_VALID_SW(.SocketTraySetupData.SocketPosSelTable(i)), 10, 0) & _
                               Hidarizume((i + 1).ToString(), 10, 0) & Hidarizume(.SocketTraySetupData.SocketName(i), 32, 0)
                     'ModeSelect,＝1
                     If (.SocketTraySetupData.ModeSelect = 1) Then

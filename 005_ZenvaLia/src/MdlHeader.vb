@@ -13,30 +13,7 @@ Module MdlHeader
     Declare Function GetSystemMenu Lib "USER32.DLL" (ByVal hWnd As IntPtr, ByVal bRevert As Integer) As IntPtr
     Declare Function RemoveMenu Lib "USER32.DLL" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As Integer
 
-    ''' <summary>
-    ''' Auto marshals strings as Unicode on NT-based Windows; the StringBuilder capacity must be at
-    ''' least nSize, and the return value excludes the terminating null.
-    ''' </summary>
-    Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" (ByVal lpAppName As String, _
-                                                                      ByVal lpKeyName As String, _
-                                                                      ByVal lpDefault As String, _
-                                                                      ByVal lpReturnedString As Text.StringBuilder, _
-                                                                      ByVal nSize As Integer, _
-                                                                      ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' Without Auto, strings here are marshalled as ANSI.
-    ''' </summary>
-    Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" (ByVal lpAppName As String, _
-                                                                   ByVal lpKeyName As String, _
-                                                                   ByVal lpString As String, _
-                                                                   ByVal lpFileName As String) As Integer
-    ''' <summary>
-    ''' Returns nDefault when the key is not found.
-    ''' </summary>
-    Declare Auto Function GetPrivateProfileInt Lib "KERNEL32.DLL" (ByVal lpAppName As String, _
-                                                                   ByVal lpKeyName As String, _
-                                                                   ByVal nDefault As Integer, _
-                                                                   ByVal lpFileName As String) As Integer
+    ' GetPrivateProfileString, WritePrivateProfileString and GetPrivateProfileInt come from the Kernel32 stand-in (stubs/Kernel32).
 
     'Constanst for GetSystemMenu 
     Public Const SW_ONE_TO_MENY As Integer = &H0      'Change one to many language

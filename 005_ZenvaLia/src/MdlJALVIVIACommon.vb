@@ -1,6 +1,6 @@
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRHeader
 
-Partial Module MdlJALVIVIACommon
+Partial Module MdlHNRCommon
 
     ''' <summary>
     ''' Compares job j of spindle i between the two projects and records each differing field

@@ -45,7 +45,7 @@ Public Class clsSettings
 		''' <summary>
 		''' Only the spindle count is set; tm is ignored and every other field keeps its default.
 		''' </summary>
-		Public Sub Init(ByVal tm As MdlJALVIVIAHeader.STR_TOOLMODEL)
+		Public Sub Init(ByVal tm As MdlHNRHeader.STR_TOOLMODEL)
 			infSpindleCount = 1
 		End Sub
 

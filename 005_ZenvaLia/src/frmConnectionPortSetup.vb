@@ -308,8 +308,8 @@ Public Class frmConnectionPortSetup
             End If
             If PIdx <> -1 Then                   'ADD START 2011.08.26 FFT045
                 Dim f As Boolean = False
-                For idx1 = 0 To spdDataModelSheetCOM.RowCount - 1
-                    If spdDataModelSheetCOM.GetValue(idx1, enmColIP.CheckBox) = True Then  'UPD 2011.09.13 IP,COM優先順位
+                For idx1 = 0 To spdDataModelSheetIP.RowCount - 1
+                    If spdDataModelSheetIP.GetValue(idx1, enmColIP.CheckBox) = True Then  'UPD 2011.09.13 IP,COM優先順位
                         listFlag = 1
                         listIdx1 = idx1
                         f = True

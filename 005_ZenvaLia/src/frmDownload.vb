@@ -1046,7 +1046,7 @@ Public Class frmDownload
             ' Every slot is set to &H80000000 first, because entries are written only at the bit
             ' offsets worked out below. The slots in between must read as unused, not keep old
             ' data.
-            For j = 0 To DEF_MAX_FIELDBUS_VARIABLE_CNT - 1               '      フィールドバスの変数を使ってマップされる外部入力回線のバッファの要素番号の最大値。トリックだ。
+            For j = 0 To FIELDBUSINBITMAPCNTMAX - 1               '      フィールドバスの変数を使ってマップされる外部入力回線のバッファの要素番号の最大値。トリックだ。
                 fieldbus.FIELDBUS_INPUT_BITMAP(j) = &H80000000UI         ' The trick that is H80000000 on 32-bit binary
             Next
 
@@ -1088,7 +1088,7 @@ Public Class frmDownload
 
             i = 0                                                '      次にマップされる中継データバッファの格納場所を記憶する出力用のオフセット
             ' The output table gets the same unused marker before it is filled sparsely.
-            For j = 0 To DEF_MAX_FIELDBUS_VARIABLE_CNT - 1       '      フィールドバスの変数を使ってマップされる外部出力回線のバッファの要素番号の最大値。トリックだ。
+            For j = 0 To FIELDBUSOUTBITMAPCNTMAX - 1       '      フィールドバスの変数を使ってマップされる外部出力回線のバッファの要素番号の最大値。トリックだ。
                 fieldbus.FIELDBUS_OUTPUT_BITMAP(j) = &H80000000UI    ' The trick that is H80000000 on 32-bit binary
             Next
 
@@ -1255,9 +1255,9 @@ cleanup:
                     If pro.RESULTASSIGNINFO.HistDef(i) = True Then res.DataA(i) = i + 1    'Make ResultAssign From Header
                 End If
             Next
-            ' The DEVICE_MODEL place is always cleared after the mapping, whatever the controller
+            ' The RA_TOOL_MODEL place is always cleared after the mapping, whatever the controller
             ' reported.
-            res.DataA(DEVICE_MODEL) = 0
+            res.DataA(RA_TOOL_MODEL) = 0
         Else
             ' A failed read logs the reader's message; the cancel check below still runs.
             RetVal = -1
@@ -1314,7 +1314,7 @@ cleanup:
 
             ' If the controller reported no entry with IdNo 3, this area is taken as unset and is
             ' filled again with the defaults for this controller type. The MonUse filter and the
-            ' DEVICE_MODEL clear below still apply to those defaults.
+            ' RA_TOOL_MODEL clear below still apply to those defaults.
             If res.DataA(0) = 0 Then
                 res.Init(pro, INSPECTION_AREA_FAS, ControlType, enSelectResultAssign.None)
             End If
@@ -1323,7 +1323,7 @@ cleanup:
                     res.DataA(i) = 0
                 End If
             Next
-            res.DataA(DEVICE_MODEL) = 0
+            res.DataA(RA_TOOL_MODEL) = 0
         Else
             ' A failed read logs the reader's message and returns -1.
             RetVal = -1
@@ -1382,7 +1382,7 @@ cleanup:
                     res.DataA(i) = 0
                 End If
             Next
-            res.DataA(DEVICE_MODEL) = 0
+            res.DataA(RA_TOOL_MODEL) = 0
         Else
             ' A failed read logs the reader's message and returns -1.
             RetVal = -1
@@ -1441,7 +1441,7 @@ cleanup:
                     res.DataA(i) = 0
                 End If
             Next
-            res.DataA(DEVICE_MODEL) = 0
+            res.DataA(RA_TOOL_MODEL) = 0
         Else
             ' A failed read logs the reader's message and returns -1.
             RetVal = -1
@@ -1489,44 +1489,44 @@ cleanup:
 
         If rid = 1 Then
             '--- 装置 Control I/O 割り付け情報 ------------------------
-            For ii = 0 To DEF_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To CNTIOINCNTMAX - 1
                 ioa.IO_ALLOCATION_CNTIN01(ii) = pMbHnr.Item.CntIn(ii)
             Next
-            For ii = 0 To DEF_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To CNTIOOUTCNTMAX - 1
                 ioa.IO_ALLOCATION_CNTOUT01(ii) = pMbHnr.Item.CntOut(ii)
             Next
-            For ii = 0 To DEF_EX_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To EXIOINCNTMAX - 1
                 ioa.IO_ALLOCATION_EXIN01(ii) = pMbHnr.Item.ExIn(ii)
             Next
             ioa.IO_ALLOCATION_RY01(0) = pMbHnr.Item.RY01
             ioa.IO_ALLOCATION_RY01(1) = pMbHnr.Item.RY02
 
             '--- リモートＩＯボード Control I/O 割り付け情報 ---------
-            For ii = 0 To DEF_OPTIONA_IN - 1
+            For ii = 0 To RMIOINCNTMAX - 1
                 ioa.IO_ALLOCATION_RMIN01(ii) = pMbHnr.Item.RmIn(ii)
             Next
-            For ii = 0 To DEF_OPTIONA_OUT - 1
+            For ii = 0 To RMIOOUTCNTMAX - 1
                 ioa.IO_ALLOCATION_RMOUT01(ii) = pMbHnr.Item.RmOut(ii)
             Next
 
             '--- TCU３ Control I/O 割り付け情報 -----------------------
-            For ii = 0 To DEF_TCU_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUIOINCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_IN01(ii) = pMbHnr.Item.TcuIn(ii)
             Next
-            For ii = 0 To DEF_TCU_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUIOOUTCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_OUT01(ii) = pMbHnr.Item.TcuOut(ii)
             Next
-            For ii = 0 To DEF_EX_TCU_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUEXIOINCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_EXIN01(ii) = pMbHnr.Item.TcuExIn(ii)
             Next
-            For ii = 0 To DEF_EX_TCU_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUEXIOOUTCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_EXOUT01(ii) = pMbHnr.Item.TcuExOut(ii)
             Next
             '--- TCU   SW LED -----------------------
-            For ii = 0 To DEF_TCU_SW_NUM - 1
+            For ii = 0 To TCUSWCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_SW1(ii) = pMbHnr.Item.TcuSw(ii)
             Next
-            For ii = 0 To DEF_TCU_LED_NUM - 1
+            For ii = 0 To TCULEDCNTMAX - 1
                 ioa.IO_ALLOCATION_TCU_LED1(ii) = pMbHnr.Item.TcuLed(ii)
             Next
 
@@ -1542,26 +1542,26 @@ cleanup:
             tmpData6 = 0
 
             'CntIn0
-            For ii = 0 To DEF_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To CNTIOINCNTMAX - 1
                 tmpData1 = ioa.IO_ALLOCATION_CNTIN01(ii)
                 ' The conversion is done in place, so it must run exactly once on the raw values
                 ' read above. Running it again would convert values that are already converted.
                 ioa.IO_ALLOCATION_CNTIN01(ii) = IOAssignCtrlToIO(tmpData1, CTR_INPUT0)
             Next
             'CntOut0
-            For ii = 0 To DEF_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To CNTIOOUTCNTMAX - 1
                 tmpData2 = ioa.IO_ALLOCATION_CNTOUT01(ii)
                 ioa.IO_ALLOCATION_CNTOUT01(ii) = IOAssignCtrlToIO(tmpData2, CTR_OUTPUT0)
             Next
             'ExIn0
-            For ii = 0 To DEF_EX_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To EXIOINCNTMAX - 1
                 tmpData3 = ioa.IO_ALLOCATION_EXIN01(ii)
                 ioa.IO_ALLOCATION_EXIN01(ii) = IOAssignCtrlToIO(tmpData3, CTR_INPUT0)
             Next
 
             'ryout 3out
 
-            For ii = 0 To DEF_RY_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To EXIOOUTCNTMAX - 1
                 ' The relay outputs are converted with the output base, like the other output
                 ' tables.
                 ioa.IO_ALLOCATION_RY01(ii) = IOAssignCtrlToIO(ioa.IO_ALLOCATION_RY01(ii), CTR_OUTPUT0)
@@ -1569,46 +1569,46 @@ cleanup:
 
             'リモートＩＯボード(現在は、入力のみ）
             'RMIn
-            For ii = 0 To DEF_OPTIONA_IN - 1
+            For ii = 0 To RMIOINCNTMAX - 1
                 tmpData4 = ioa.IO_ALLOCATION_RMIN01(ii)
                 ioa.IO_ALLOCATION_RMIN01(ii) = IOAssignCtrlToIO(tmpData4, CTR_INPUT0)
             Next
             'RMOut
-            For ii = 0 To DEF_OPTIONA_OUT - 1
+            For ii = 0 To RMIOOUTCNTMAX - 1
                 tmpData5 = ioa.IO_ALLOCATION_RMOUT01(ii)
                 ioa.IO_ALLOCATION_RMOUT01(ii) = IOAssignCtrlToIO(tmpData5, CTR_OUTPUT0)
             Next
 
             'tcu
             'TcuIn
-            For ii = 0 To DEF_TCU_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUIOINCNTMAX - 1
                 tmpData1 = ioa.IO_ALLOCATION_TCU_IN01(ii)
                 ioa.IO_ALLOCATION_TCU_IN01(ii) = IOAssignCtrlToIO(tmpData1, CTR_INPUT0)
             Next
             'TcuOut
-            For ii = 0 To DEF_TCU_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUIOOUTCNTMAX - 1
                 tmpData2 = ioa.IO_ALLOCATION_TCU_OUT01(ii)
                 ioa.IO_ALLOCATION_TCU_OUT01(ii) = IOAssignCtrlToIO(tmpData2, CTR_OUTPUT0)
             Next
             'TcuExIn
-            For ii = 0 To DEF_EX_TCU_IN_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUEXIOINCNTMAX - 1
                 tmpData3 = ioa.IO_ALLOCATION_TCU_EXIN01(ii)
                 ioa.IO_ALLOCATION_TCU_EXIN01(ii) = IOAssignCtrlToIO(tmpData3, CTR_INPUT0)
             Next
             'TcuExOut
-            For ii = 0 To DEF_EX_TCU_OUT_CONTROL_IO_NUM - 1
+            For ii = 0 To TCUEXIOOUTCNTMAX - 1
                 tmpData4 = ioa.IO_ALLOCATION_TCU_EXOUT01(ii)
                 ioa.IO_ALLOCATION_TCU_EXOUT01(ii) = IOAssignCtrlToIO(tmpData4, CTR_OUTPUT0)
             Next
 
             'to LED switch
             'TcuSw
-            For ii = 0 To DEF_TCU_SW_NUM - 1
+            For ii = 0 To TCUSWCNTMAX - 1
                 tmpData5 = ioa.IO_ALLOCATION_TCU_SW1(ii)
                 ioa.IO_ALLOCATION_TCU_SW1(ii) = IOAssignCtrlToIO(tmpData5, CTR_INPUT0)
             Next
             'TcuLed
-            For ii = 0 To DEF_TCU_LED_NUM - 1
+            For ii = 0 To TCULEDCNTMAX - 1
                 tmpData6 = ioa.IO_ALLOCATION_TCU_LED1(ii)
                 ioa.IO_ALLOCATION_TCU_LED1(ii) = IOAssignCtrlToIO(tmpData6, CTR_OUTPUT0)
             Next
@@ -1652,7 +1652,7 @@ cleanup:
 
         pMbHnr = New Hnr2K.mbJobParam(Me.pMbHnr, 1)
 
-        For job = 0 To CHANNEL_NUM_MAX - 1
+        For job = 0 To CHCNTMAX - 1
             'Read Job Param
             If use(jb.Job(job).No - 1) = 1 Then
 
@@ -1720,7 +1720,7 @@ cleanup:
 
         pMbHnr = New Hnr2K.mbTraceJobParam(Me.pMbHnr, 1)
 
-        For job = 0 To CHANNEL_NUM_MAX - 1
+        For job = 0 To CHCNTMAX - 1
             'Read Job Param
             If use(spdl.TraceJobPara.Job(job).No - 1) = 1 Then
                 MdlHNRCommon.SetLogMessageSystemArea(GL_System.swLogMessage.Elapsed.ToString & " :   Read Traace Job=" & spdl.TraceJobPara.Job(job).No.ToString)
@@ -1797,7 +1797,7 @@ cleanup:
 
         pMbHnr = New Hnr2K.mbProgParam(Me.pMbHnr, AreaUnLimitFlag, 1)
 
-        For ch = 0 To CHANNEL_NUM_MAX - 1
+        For ch = 0 To CHCNTMAX - 1
             ' The use flags are looked up by the channel's own No, not by the loop index. No must
             ' be from 1 to 100.
             If use(prog.CH(ch).No - 1) = 1 Then
@@ -2008,7 +2008,7 @@ cleanup:
 
         pMbHnr = New Hnr2K.mbMultiCh(Me.pMbHnr, 1)
 
-        For ch = 0 To CHANNEL_NUM_MAX - 1
+        For ch = 0 To CHCNTMAX - 1
             ' Here the use flags are looked up by the loop index itself, unlike downloadSpProg. A
             ' used channel's flag is set to 1 in the caller's array.
             If use(ch) <> DEF_USE_FALSE Then
@@ -2218,7 +2218,7 @@ cleanup:
 
             ' LED assignments are read only for file version VER3 or later, or when no version is
             ' set. Otherwise ToolLedAssignp is left as it was.
-            If pro.isFileVer >= MdlFileAndCtrVer.CONTROLLER_TYPE.VER3 OrElse pro.isFileVer = MdlFileAndCtrVer.CONTROLLER_TYPE.NONE Then
+            If pro.isFileVer >= MdlFileAndCtrVer.CONTROLLER_TYPE.HNR2K3 OrElse pro.isFileVer = MdlFileAndCtrVer.CONTROLLER_TYPE.NONE Then
 
                 With pMbHnr.Item
                     ' The final True is passed to every LED conversion in this block.
@@ -2458,13 +2458,13 @@ cleanup:
 
         If rid = 1 Then
             ' The table holds 48 socket entries. The socket table is filled per channel, up to
-            ' CHANNEL_NUM_MAX.
+            ' CHCNTMAX.
             For i As Integer = 0 To 47
                 SocketTray.SocketName(i) = pMbHnr.Item.SocketName(i)
                 SocketTray.ChannelTable(i) = pMbHnr.Item.ChannelTable(i)
                 SocketTray.SocketPosSelTable(i) = pMbHnr.Item.SocketPosSelTable(i)
             Next
-            For i As Integer = 0 To CHANNEL_NUM_MAX - 1
+            For i As Integer = 0 To CHCNTMAX - 1
                 SocketTray.SocketTable(i) = pMbHnr.Item.SocketTable(i)
             Next
         Else
@@ -2750,14 +2750,14 @@ cleanup:
             eorCnt = 0
             ' EorDataBitmap is read right to left: bit position p (1-based) is the character at
             ' Length - p. For example, with an 8-character string, the item with BitPos 3 is the
-            ' 6th character from the left. Only items 6, 7, 9, 10 and DEVICE_MODEL are collected.
+            ' 6th character from the left. Only items 6, 7, 9, 10 and RA_TOOL_MODEL are collected.
             ' They are stored one after another in order of bit position, and each gets its item
             ' number or 0.
             For i = 0 To rtn.Length - 1
                 For j = 0 To pro.RESULTASSIGNCNTMAX - 1
                     If i + 1 = GL_ResultAssign(j).BitPos Then
                         Select Case (j + 1)
-                            Case 6, 7, 9, 10, DEVICE_MODEL
+                            Case 6, 7, 9, 10, RA_TOOL_MODEL
                                 ' The same right-to-left index as above.
                                 If rtn.Substring((rtn.Length - 1) - i, 1) = "1" Then
                                     pTraceFasteningMoniSetting.EorDispData(eorCnt) = j + 1

@@ -444,7 +444,7 @@ Public Class frmFasteningResultView
 
                             assign.DataA(38) = 0
 
-                            Call searchSet(resultAreaRead)
+                            Call frmTorqueCurveHistory.searchSet(resultAreaRead)
 
                             CheckPortBusy(GL_System.Project(PIdx), GL_System.Project(PIdx).Spindle(sp).SysPara.S_PRM_CODE_ADDRESS, "frmFasteningResultView_2")
                             LabelMoniCol.StartBlink()

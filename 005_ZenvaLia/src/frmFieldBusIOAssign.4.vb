@@ -8,12 +8,6 @@ Imports FarPoint.Win.Spread.Model
 Partial Public Class frmFieldBusIOAssign
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Slot limit per map. Placing and removing both warn through DispMsg74 when the count would
-    ''' exceed it.
-    ''' </summary>
-    Private Const ASSIGN_IN_OUT_MAX As Integer = (64)
-
     '割付数カウント
 
     Private Function GetWaritukesuu(ByRef shtSrc As SheetView, ByRef shtDst As SheetView, ByRef tData() As MdlHNRHeader.STR_FIELD, ByRef uData() As MdlHNRHeader.STR_FIELD) As Integer

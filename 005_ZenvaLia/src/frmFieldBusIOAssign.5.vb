@@ -355,7 +355,7 @@ Partial Public Class frmFieldBusIOAssign
 
         ' Per-bus address checks apply only from ECR controllers upward. Index 0 (none) has
         ' nothing to check.
-        If ctrControllerType >= Enum_ControllerType.ECR Then
+        If ctrControllerType >= Enum_ControllerType.Handy2000Lite Then
 
             Select Case ComboBoxType.SelectedIndex()
                 Case 0
@@ -521,7 +521,7 @@ Partial Public Class frmFieldBusIOAssign
         SysPara.S_PRM_FIELD_IN_BYTE_LENGTH = Convert.ToInt32(TextBoxInByteLen.Text)
         SysPara.S_PRM_FIELD_OUT_BYTE_LENGTH = Convert.ToInt32(TextBoxOutByteLen.Text)
 
-        If ctrControllerType >= Enum_ControllerType.ECR Then
+        If ctrControllerType >= Enum_ControllerType.Handy2000Lite Then
             Select Case ComboBoxType.SelectedIndex()
                 Case 0
                     'なし
@@ -756,7 +756,7 @@ Partial Public Class frmFieldBusIOAssign
             settingCheck = True
 
         End If
-        If ctrControllerType >= Enum_ControllerType.ECR Then
+        If ctrControllerType >= Enum_ControllerType.Handy2000Lite Then
             Select Case ComboBoxType.SelectedIndex()
                 Case 0
                     'なし

@@ -5,8 +5,8 @@ Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.Model
 
 Imports ZenvaLia.MdlHeader
-Imports ZenvaLia.MdlJALVIVIACommon
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRCommon
+Imports ZenvaLia.MdlHNRHeader
 Partial Public Class frmFieldBusIOAssign
     Inherits System.Windows.Forms.Form
 

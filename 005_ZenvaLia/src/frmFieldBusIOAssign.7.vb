@@ -144,7 +144,7 @@ Partial Public Class frmFieldBusIOAssign
 
         ' Enum order matters here: every controller type at or above CONTROLLER_HANDY_2000_LITE
         ' writes the Lite section. The loader uses the same test.
-        If GL_System.Project(PIdx).ControllerType >= Enum_ControllerType.CONTROLLER_HANDY_2000_LITE Then
+        If GL_System.Project(PIdx).ControllerType >= Enum_ControllerType.Handy2000Lite Then
             dataStr = ""
             dataStr = dataStr & SysPara.S_PRM_DVICENET_MACID.ToString("X4")
             dataStr = dataStr & SysPara.S_PRM_DVICENET_BAUDRATE.ToString("X4")
@@ -213,7 +213,7 @@ Partial Public Class frmFieldBusIOAssign
             i = i + 8
         Next
 
-        If GL_System.Project(PIdx).ControllerType >= Enum_ControllerType.CONTROLLER_HANDY_2000_LITE Then
+        If GL_System.Project(PIdx).ControllerType >= Enum_ControllerType.Handy2000Lite Then
             dataStr = ReadIniString("SYSTEM2_LITE", "EMF01#0080", "", FilePath)
             ' A missing Lite entry leaves the Lite fields at their Init values and raises
             ' blLiteInfoDialog instead. A non-empty entry shorter than 24 characters throws.
@@ -525,7 +525,7 @@ Partial Public Class frmFieldBusIOAssign
         Me.GroupBox_CCLink.Visible = False
         Me.GroupBox_EthernetIP.Visible = False
         Me.GroupBox_ProfiNet.Visible = False
-        If Me.ctrControllerType >= Enum_ControllerType.CONTROLLER_HANDY_2000_LITE Then
+        If Me.ctrControllerType >= Enum_ControllerType.Handy2000Lite Then
             ' DeviceNet's location is the shared anchor: the selected panel is moved there.
             Dim p As New Point()
             'Handy 2000lite Fieldbus情報をもとに画面設定

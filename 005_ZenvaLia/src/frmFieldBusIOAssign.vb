@@ -1,6 +1,6 @@
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.Model
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRHeader
 Imports System.ComponentModel
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -1,8 +1,8 @@
 Public Class frmIDAreaAssign_Control
-    Private prj As MdlJALVIVIAHeader.STR_PROJECT
+    Private prj As MdlHNRHeader.STR_PROJECT
     Dim SIdx As Integer
-    Private sp As MdlJALVIVIAHeader.STR_SPINDLE
-    Public Sub New(ByRef _STR_PROJECT As MdlJALVIVIAHeader.STR_PROJECT, _SIdx As Integer)
+    Private sp As MdlHNRHeader.STR_SPINDLE
+    Public Sub New(ByRef _STR_PROJECT As MdlHNRHeader.STR_PROJECT, _SIdx As Integer)
         prj = _STR_PROJECT
         SIdx = _SIdx
 

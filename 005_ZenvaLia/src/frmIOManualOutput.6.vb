@@ -5,12 +5,6 @@ Partial Public Class frmIOManualOutput
     Inherits System.Windows.Forms.Form
 
     'Field bus
-    ''' <summary>
-    ''' Masks the low seven bits of ByteNum, the byte count. BYTE_NUM_HI_BIT is a separate flag bit.
-    ''' </summary>
-    Private Const BYTE_NUM_HEX As Integer = &H7F
-    Private Const BYTE_NUM_HI_BIT As Integer = &H80
-
 #Region "Field bus Display"
     ''' <summary>
     ''' Rebuilds the fieldbus input grid from m_resultInputArr and the input map. Positions are

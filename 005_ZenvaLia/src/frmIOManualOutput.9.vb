@@ -3,7 +3,7 @@ Imports FarPoint.Win
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.CellType
 Imports Jalvivia2K.BitArray
-Imports Jalvivia2K.mbFieldBus
+Imports Hnr2K.mbFieldBus
 Imports ModbusUtility.Utility
 
 Partial Public Class frmIOManualOutput
@@ -18,7 +18,7 @@ Partial Public Class frmIOManualOutput
     'JALVIVIA_09
     'JALVIVIA_03
     'JALVIVIA_80
-    Private jalviviaFieldbus As Jalvivia2K.mbFieldBus
+    Private jalviviaFieldbus As Hnr2K.mbFieldBus
     '------------------------------------------------
     '   定数定義
     '------------------------------------------------
@@ -28,7 +28,7 @@ Partial Public Class frmIOManualOutput
     ''' can overwrite part of it before writing back.
     ''' </summary>
     Private Structure STR_BITMAPWRITEDATA
-        Dim BitmapData As Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
+        Dim BitmapData As Hnr2K.mbFieldBus.FieldbusBitMapEntity
         Dim iCol As Integer
         Dim iRow As Integer
         Dim strCharAll As String
@@ -37,7 +37,7 @@ Partial Public Class frmIOManualOutput
         ''' -1 in iCol and iRow marks an entry not yet placed on a grid cell.
         ''' </summary>
         Sub Init() 'JALVIVIA_90
-            BitmapData = New Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
+            BitmapData = New Hnr2K.mbFieldBus.FieldbusBitMapEntity
             iCol = -1
             iRow = -1
             strCharAll = ""
@@ -72,9 +72,9 @@ Partial Public Class frmIOManualOutput
             Dim blnWriteCheck As Boolean = False
             Dim buff As New ArrayList
             Dim sendBuff As New ArrayList
-            Dim EntityOut1 As Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
-            Dim EntityOut2 As Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
-            Dim EntityOut3 As Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
+            Dim EntityOut1 As Hnr2K.mbFieldBus.FieldbusBitMapEntity
+            Dim EntityOut2 As Hnr2K.mbFieldBus.FieldbusBitMapEntity
+            Dim EntityOut3 As Hnr2K.mbFieldBus.FieldbusBitMapEntity
             ' strChangeData of a changed entry must hold numeric text in range for its type. Empty
             ' or out-of-range text makes Convert throw.
             For cnt = 0 To blnChangeFlag.Length - 1
@@ -83,9 +83,9 @@ Partial Public Class frmIOManualOutput
                     ' taken from cnt, cnt+1 and cnt+2, so two more entries must follow cnt in both
                     ' arrays.
                     If (CheckDateTypeAddr(BitmapWriteData(cnt).BitmapData.RegisterType, BitmapWriteData(cnt).BitmapData.Address) = True) Then 'JALVIVIA_92
-                        EntityOut1 = New Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
-                        EntityOut2 = New Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
-                        EntityOut3 = New Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
+                        EntityOut1 = New Hnr2K.mbFieldBus.FieldbusBitMapEntity
+                        EntityOut2 = New Hnr2K.mbFieldBus.FieldbusBitMapEntity
+                        EntityOut3 = New Hnr2K.mbFieldBus.FieldbusBitMapEntity
                         EntityOut1.DataType = BitmapWriteData(cnt).BitmapData.DataType
                         EntityOut1.RegisterType = BitmapWriteData(cnt).BitmapData.RegisterType
                         EntityOut1.ByteNum = BitmapWriteData(cnt).BitmapData.ByteNum
@@ -112,7 +112,7 @@ Partial Public Class frmIOManualOutput
                         strChangeData(cnt + 2) = ""
                     Else
                         'JALVIVIA_90
-                        Dim EntityOut As New Jalvivia2K.mbFieldBus.FieldbusBitMapEntity
+                        Dim EntityOut As New Hnr2K.mbFieldBus.FieldbusBitMapEntity
                         EntityOut.DataType = BitmapWriteData(cnt).BitmapData.DataType
                         EntityOut.RegisterType = BitmapWriteData(cnt).BitmapData.RegisterType
                         EntityOut.ByteNum = BitmapWriteData(cnt).BitmapData.ByteNum
@@ -170,7 +170,7 @@ Partial Public Class frmIOManualOutput
 
                     ' WriteValue is called once for each changed entry, with everything added to
                     ' sendBuff so far.
-                    ret = jalviviaFieldbus.WriteValue(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, sendBuff)
+                    ret = hnrFieldbus.WriteValue(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, sendBuff)
                     ret = PortError(ret, GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name) 'JALVIVIA_SOP_01
 
                     ' Stop at the first failed write. Later changes keep their flags and are sent
@@ -187,7 +187,7 @@ Partial Public Class frmIOManualOutput
 
 
         intInputLength = GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_FIELD_IN_BYTE_LENGTH
-        m_resultInputArr = jalviviaFieldbus.ReadInpMonitor(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, intInputLength) 'JALVIVIA_90
+        m_resultInputArr = hnrFieldbus.ReadInpMonitor(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, intInputLength) 'JALVIVIA_90
 
         ' ReadInpMonitor returns Nothing on failure. This is turned into the 1/0 result that
         ' PortError expects.
@@ -202,7 +202,7 @@ Partial Public Class frmIOManualOutput
             timerFlag = False
         Else
             If bNodisp = False Then
-                Call fieldbusInDisp(jalviviaFieldbus)
+                Call fieldbusInDisp(hnrFieldbus)
             End If
 
         End If
@@ -218,7 +218,7 @@ Partial Public Class frmIOManualOutput
     ''' Reads one field from m_resultOutputArr and advances intOutBufIdx by the number of words it
     ''' uses. Every type except long and string uses exactly one word.
     ''' </summary>
-    Private Sub EditFieldbusOutValue(ByRef intOutBufIdx As Integer, ByRef fieldbusOutBitmap As Jalvivia2K.mbFieldBus.FieldbusBitMapEntity) 'JALVIVIA_90
+    Private Sub EditFieldbusOutValue(ByRef intOutBufIdx As Integer, ByRef fieldbusOutBitmap As Hnr2K.mbFieldBus.FieldbusBitMapEntity) 'JALVIVIA_90
         If fieldbusOutBitmap.DataType = 0 Then
             fieldbusOutBitmap.Value = m_resultOutputArr(intOutBufIdx)
             intOutBufIdx += 1
@@ -290,7 +290,7 @@ Partial Public Class frmIOManualOutput
             End If
             iIdx += 1
             ck = CType(ck >> 1, UInt16)
-            If jalviviaFieldbus.InpMapList.Count - 1 < iIdx Then
+            If hnrFieldbus.InpMapList.Count - 1 < iIdx Then
                 Exit For
             End If
         Next

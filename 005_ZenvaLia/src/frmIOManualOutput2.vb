@@ -107,7 +107,7 @@ Public Class frmIOManualOutput2
     '   返り値    :なし
     '   機能説明  :
     '   備考      :
-    Private Sub settingDisp(ByVal SysPara As MdlJALVIVIAHeader.STR_SYSPARA)
+    Private Sub settingDisp(ByVal SysPara As MdlHNRHeader.STR_SYSPARA)
         With Me.FpSpread_Bit
 
             Dim DM As FarPoint.Win.Spread.Model.DefaultSheetDataModel = .Models.Data

@@ -52,7 +52,7 @@ Public Class frmIOManualOutput3
         End With
     End Sub
 
-    Private Sub settingDisp(ByVal SysPara As MdlJALVIVIAHeader.STR_SYSPARA)
+    Private Sub settingDisp(ByVal SysPara As MdlHNRHeader.STR_SYSPARA)
         Dim style As DefaultSheetStyleModel
         Dim info As StyleInfo
         Dim data As DefaultSheetDataModel

@@ -546,7 +546,7 @@ Partial Public Class frmMdiMain
                 End If
 
 
-            Case frmImport.enmProjectImportExportMode.None
+            Case frmImport.enmProjectImportExportMode.Cancel
                 Exit Sub
 
         End Select

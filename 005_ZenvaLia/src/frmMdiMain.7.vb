@@ -72,9 +72,9 @@ Partial Public Class frmMdiMain
                                     ' settings are written back before re-sorting.
                                     n = CInt(TabControlProject.TabPages(m).Tag)
 
-                                    If GL_System.Project(n).Spindle(0).Port.Sw = MODE_LAN Then
+                                    If GL_System.Project(n).Spindle(0).Port.Sw = PORT_MODE_LAN Then
                                         port = GL_System.Project(n).Spindle(0).Port.Lan.IPAddress
-                                    ElseIf GL_System.Project(n).Spindle(0).Port.Sw = MODE_USB Then
+                                    ElseIf GL_System.Project(n).Spindle(0).Port.Sw = PORT_MODE_USB Then
                                         port = "USB"
                                     Else
                                         port = "COM" & Format(GL_System.Project(n).Spindle(0).Port.Com.Port + 1, "0")
@@ -129,9 +129,9 @@ Partial Public Class frmMdiMain
 
         GL_System.Project(newpro - 1).PFileName = "1"
 
-        If GL_System.Project(newpro - 1).Spindle(0).Port.Sw = MODE_LAN Then
+        If GL_System.Project(newpro - 1).Spindle(0).Port.Sw = PORT_MODE_LAN Then
             port = GL_System.Project(newpro - 1).Spindle(0).Port.Lan.IPAddress
-        ElseIf GL_System.Project(newpro - 1).Spindle(0).Port.Sw = MODE_USB Then
+        ElseIf GL_System.Project(newpro - 1).Spindle(0).Port.Sw = PORT_MODE_USB Then
             port = "USB"
         Else
             port = "COM" & Format(GL_System.Project(newpro - 1).Spindle(0).Port.Com.Port + 1, "0")
@@ -146,9 +146,9 @@ Partial Public Class frmMdiMain
             GL_System.Project(newpro - 1).iniFile = GL_StartIni
 
             GL_System.Project(newpro - 1).iniFile.COMM_FLAG = GL_System.Project(newpro - 1).Spindle(0).Port.Sw
-            If GL_System.Project(newpro - 1).Spindle(0).Port.Sw = MODE_LAN Then
+            If GL_System.Project(newpro - 1).Spindle(0).Port.Sw = PORT_MODE_LAN Then
                 GL_System.Project(newpro - 1).iniFile.COMM_IP = GL_System.Project(newpro - 1).Spindle(0).Port.Lan.IPAddress
-            ElseIf GL_System.Project(newpro - 1).Spindle(0).Port.Sw = MODE_USB Then
+            ElseIf GL_System.Project(newpro - 1).Spindle(0).Port.Sw = PORT_MODE_USB Then
                 GL_System.Project(newpro - 1).iniFile.COMM_USB = CInt(GL_System.Project(newpro - 1).Spindle(0).Port.USB.Port)
             Else
                 GL_System.Project(newpro - 1).iniFile.COMM_COMPORT = GL_System.Project(newpro - 1).Spindle(0).Port.Com.Port
@@ -270,7 +270,7 @@ Partial Public Class frmMdiMain
                 If pos_i = 0 Then
                     .Spindle(pos_i).Port.Sw = GL_InitIni.COMM_FLAG
                 Else
-                    .Spindle(pos_i).Port.Sw = MODE_LAN
+                    .Spindle(pos_i).Port.Sw = PORT_MODE_LAN
                 End If
                 .Spindle(pos_i).Port.Com.Port = GL_InitIni.COMM_COMPORT '  sw_xxx.COMM_COMPORT "0" based
                 .Spindle(pos_i).Port.Com.Bps = GL_InitIni.COMM_BAUDRATE

@@ -1,4 +1,4 @@
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRHeader
 Imports ZenvaLia.MdlStringDefine
 Imports ZenvaLia.MdlCalculate
 Imports ZenvaLia.Handy2000wpf

@@ -1,4 +1,4 @@
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRHeader
 Imports FarPoint.Win
 Imports FarPoint.Win.Spread
 Imports FarPoint.Win.Spread.Model

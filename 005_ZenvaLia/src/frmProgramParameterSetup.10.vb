@@ -4,7 +4,7 @@ Imports ZenvaLia.Settings
 Imports C1.Win.C1Chart.DataBinding
 Imports ZenvaLia.Models
 Imports ZenvaLia.frmProgramParameterSetup_Control
-Imports ZenvaLia.MdlJALVIVIAHeader
+Imports ZenvaLia.MdlHNRHeader
 Imports ZenvaLia.MdlFileAndCtrVer
 
 Imports ElmeRio

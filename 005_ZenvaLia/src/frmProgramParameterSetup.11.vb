@@ -59,7 +59,7 @@ Partial Public Class frmProgramParameterSetup
 			Dim blnRet As Boolean
 			' The range check depends on the linked column's drive control and on the tool's pulse
 			' flags.
-			blnRet = _MyControl.checkNumCheck(uctParaSet(0), _
+			blnRet = _MyControl.checkNumCheck(uctParaSet.LinkedRow(0), _
 																				uctParaSet.Value, _
 																				spdDataModelSheet.GetValue(50, uctParaSet.LinkedColumn(0)), _
 																				blnPulseTool, _

@@ -54,7 +54,7 @@ Partial Public Class frmProgramParameterSetup
             idx = GL_System.Project(PIdx).Spindle(SIdx).IdInfo.IDInfoArea(i).ID_AREA1_CHANNEL - 1
 
             ' Matches only an EasyTool channel that is saved as in use but unticked in wkChUse.
-            If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE And wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
+            If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE AndAlso wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
                 wStr = ""
                 ' The fifth comma-separated field of the message text is a format string taking
                 ' the 1-based channel number. With fewer than five fields, the message shows no
@@ -75,7 +75,7 @@ Partial Public Class frmProgramParameterSetup
         For ch = 0 To 98
             For st = 0 To 29
                 idx = GL_System.Project(PIdx).Spindle(SIdx).JobPara.Job(ch).JobStep(st).JOB01_STEP01_CH - 1
-                If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE And wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
+                If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE AndAlso wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
                     wStr = ""
                     wkSTR = Split(gMsgBoxData(eMsg.cnsERR_ReUseChannelJob), ",")
                     If UBound(wkSTR) > 3 Then
@@ -92,7 +92,7 @@ Partial Public Class frmProgramParameterSetup
         For ch = 0 To 98
             For st = 0 To 7
                 idx = GL_System.Project(PIdx).Spindle(SIdx).MuChPara(ch).iStageCh(st) - 1
-                If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE And wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
+                If idx >= 0 AndAlso GL_System.Project(PIdx).Spindle(SIdx).MuChPara(idx).iChannel = CH_ENB.CH_ENB_EasyTool AndAlso GL_System.Project(PIdx).Spindle(SIdx).ChUse(idx) = CH_USE.CH_USE_USE AndAlso wkChUse(idx) = CH_USE.CH_USE_NOUSE Then
                     wStr = ""
                     wkSTR = Split(gMsgBoxData(eMsg.cnsERR_ReUseChannelMultiChannel), ",")
                     If UBound(wkSTR) > 3 Then
@@ -165,7 +165,7 @@ Partial Public Class frmProgramParameterSetup
             GL_System.Project(PIdx).Spindle(SIdx).frmMultiChannelParameterSetup_W.LoadForm(frmMultiChannelParameterSetup.DispType.CallUpdate)
         End If
         If GL_System.Project(PIdx).Spindle(SIdx).frmIDAreaAssign_Flag Then
-            GL_System.Project(PIdx).Spindle(SIdx).frmIDAreaAssign_W.LoadForm(frmIDAreaAssign_New.DispType.CallUpdate)
+            GL_System.Project(PIdx).Spindle(SIdx).frmIDAreaAssign_W.LoadForm(frmIDAreaAssign.DispType.CallUpdate)
         End If
         If GL_System.Project(PIdx).Spindle(SIdx).frmJobParameterSetup_Flag Then
             GL_System.Project(PIdx).Spindle(SIdx).frmJobParameterSetup_W.LoadForm(frmJobParameterSetup.DispType.CallUpdate)

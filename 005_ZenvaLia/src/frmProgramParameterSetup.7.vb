@@ -96,7 +96,7 @@ Partial Public Class frmProgramParameterSetup
             With .NamedStyles.Find("ComboBase")
                 With CType(.CellType, FarPoint.Win.Spread.CellType.ComboBoxCellType)
                     Dim lst1 As New ArrayList
-                    .EditorValue = EditorValue.String
+                    .EditorValue = EditorValue.Index
                     ' hd3 must be assigned. An empty array gives UBound -1 and leaves the list
                     ' empty.
                     For i = 0 To UBound(hd3) 'Array
@@ -297,10 +297,10 @@ Partial Public Class frmProgramParameterSetup
             uctParaEasy_P03_11.Init(Color.Cyan, unit, Me.FpSpread1_Sheet1.Cells(19, 3))
 
             'メインの矩形範囲(Γ2)
-            uctParaEasy_P04_2.Init(Color.Gold, uctParaSetting.enmUnitDef.DEG, Me.FpSpread1_Sheet1.Cells(26, 3))
+            uctParaEasy_P04_2.Init(Color.Gold, uctParaSetting.enmUnitDef.Angle, Me.FpSpread1_Sheet1.Cells(26, 3))
 
             '初期位相幅(Γ2)
-            uctParaEasy_P04_4.Init(Color.Gold, uctParaSetting.enmUnitDef.DEG, Me.FpSpread1_Sheet1.Cells(28, 3))
+            uctParaEasy_P04_4.Init(Color.Gold, uctParaSetting.enmUnitDef.Angle, Me.FpSpread1_Sheet1.Cells(28, 3))
 
             '最大吸収トルク(Γ3)
             uctParaEasy_P06_2.Init(Color.Blue, uctParaSetting.enmUnitDef.Angle, Me.FpSpread1_Sheet1.Cells(39, 3))

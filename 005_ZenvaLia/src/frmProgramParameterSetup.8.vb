@@ -200,7 +200,7 @@ Partial Public Class frmProgramParameterSetup
             ChangeFontStyle(row, ChannelTypeNo + idx, 137, IIf(.GetValue(137, ChannelTypeNo + idx) = ProgParaPrev.CH(idx).CH38_EASY_PULSE_OUTPUT_ADJUST, False, True))
 
             'Hnr2k.16
-            If _ModelFunctionLimit.ModeInspectionTorque AndAlso Hnr2K.MdlFileAndCtrVer.isLiteMoreVer14(GL_System.Project(PIdx), 0, "") Then
+            If _ModelFunctionLimit.ModeInspectionTorque AndAlso MdlFileAndCtrVer.isLiteMoreVer14(GL_System.Project(PIdx), 0, "") Then
                 ' Rows 140–156 are compared only when _ModelFunctionLimit.ModeInspectionTorque is
                 ' set and isLiteMoreVer14 returns True for the project. Otherwise this method
                 ' leaves their fonts as they were.

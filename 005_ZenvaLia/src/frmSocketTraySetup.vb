@@ -59,8 +59,8 @@ Partial Public Class frmSocketTraySetup
     Public PIdx As Integer
     Public SIdx As Integer
 
-    Private datSocketTraySetup As Hnr2K.MdlHNRHeader.STR_SOCKET_TRAY_SETUP
-    Private datSocketTraySetUpPrev As Hnr2K.MdlHNRHeader.STR_SOCKET_TRAY_SETUP
+    Private datSocketTraySetup As MdlHNRHeader.STR_SOCKET_TRAY_SETUP
+    Private datSocketTraySetUpPrev As MdlHNRHeader.STR_SOCKET_TRAY_SETUP
     Private MaxSocketCnt As Integer
 
     '-------------------------

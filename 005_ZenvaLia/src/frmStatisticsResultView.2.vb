@@ -20,7 +20,7 @@ Partial Public Class frmStatisticsResultView
     '
     '備　考　　：
     '************************************************************************************************
-    Private Sub frmStatisticsResultView_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmStatisticsResultView_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
 
         GL_System.Project(PIdx).Spindle(SIdx).frmStatisticsResultView_Flag = False
@@ -38,7 +38,7 @@ Partial Public Class frmStatisticsResultView
     '
     '備　考　　：
     '************************************************************************************************
-    Private Sub frmStatisticsResultView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmStatisticsResultView_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' If the method seven frames up the call stack is named DefFrameProc and the form has a
         ' parent, the handler returns at once. Nothing is cancelled and the splitter positions are
         ' not saved. This depends on the exact call depth, so extra calls in the close path shift
@@ -84,7 +84,7 @@ Partial Public Class frmStatisticsResultView
         End If
     End Sub
 
-    Private Sub frmStatisticsResultView_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmStatisticsResultView_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' Restored in Shown so the containers already have their real size when the distance is
         ' applied.
         splitIni(Me, 0)
@@ -329,7 +329,7 @@ Partial Public Class frmStatisticsResultView
             pStsCheck.AbortReq = False
 
             'EEPROMデータの取得
-            If pStsCheck.AbortReq() = False Then
+            If pStsCheck.AbortReq = False Then
                 LabelMoniCol.PauseBlink()
                 ' Each read is bracketed by CheckPortBusy and ReleasePortBusy on port 0. Each read
                 ' passes a distinct tag to CheckPortBusy.
@@ -347,7 +347,7 @@ Partial Public Class frmStatisticsResultView
                 End If
             End If
 
-            If pStsCheck.AbortReq() = False Then
+            If pStsCheck.AbortReq = False Then
                 LabelMoniCol.PauseBlink()
                 CheckPortBusy(GL_System.Project(PIdx), 0, "frmStatisticsResultView_2")
 
@@ -362,7 +362,7 @@ Partial Public Class frmStatisticsResultView
                 End If
             End If
 
-            If pStsCheck.AbortReq() = False Then
+            If pStsCheck.AbortReq = False Then
                 LabelMoniCol.PauseBlink()
                 CheckPortBusy(GL_System.Project(PIdx), 0, "frmStatisticsResultView_3")
 

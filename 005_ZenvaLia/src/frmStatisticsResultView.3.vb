@@ -8,12 +8,6 @@ Partial Public Class frmStatisticsResultView
     Inherits System.Windows.Forms.Form
 
     'Add 2013.07.16
-    ''' <summary>
-    ''' Integer.MinValue, written as a sum because the literal 2147483648 does not fit in an
-    ''' Integer; it marks an ID, channel or unit with no value.
-    ''' </summary>
-    Private Const INT_NODATA As Integer = -2147483647 - 1
-
     Private Sub ButtonFW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonFW.Click
         Dim dt As DateTime
         Dim strRight As String

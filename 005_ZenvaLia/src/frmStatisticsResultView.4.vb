@@ -8,11 +8,6 @@ Partial Public Class frmStatisticsResultView
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Marks a value as not loaded, kept apart from the 0/1 flag values.
-    ''' </summary>
-    Private Const INT_NODATA As Integer = Integer.MinValue
-
-    ''' <summary>
     ''' Sets the titles for chart nIndex (0 or 1) and fills all six series with holes at x = 1 to
     ''' 10, so an empty chart shows before any data. The X window matches SetChartData with a scroll
     ''' of 0.

@@ -4,12 +4,6 @@ Imports JALVIVIACommon
 Partial Public Class frmStatisticsResultView
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Integer.MinValue marks "no data", so a genuine value of -2147483648 is treated as missing
-    ''' and shown as empty text.
-    ''' </summary>
-    Private Const INT_NODATA As Integer = Integer.MinValue
-
     'DateTimeNoData
 
     ' <COMMENT>

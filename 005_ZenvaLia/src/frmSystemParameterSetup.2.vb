@@ -6,7 +6,7 @@ Partial Public Class frmSystemParameterSetup
 
 
 #Region "System parameter input"
-    Private Sub sysparaPut(ByRef Sys As MdlJALVIVIAHeader.STR_SYSPARA)
+    Private Sub sysparaPut(ByRef Sys As MdlHNRHeader.STR_SYSPARA)
         'System parameter
 
         Dim Right As Integer

@@ -599,7 +599,7 @@ Partial Public Class frmTorqueCurveHistory
     '''検索条件を設定する
     '''</summary>
     '''<remarks></remarks>
-    Private Sub searchSet(ByRef hnrResult As mbResultArea)
+    Friend Shared Sub searchSet(ByRef hnrResult As mbResultArea)
         ' Every position of the ID, job and channel search strings is set to "1", and job number 0
         ' is allowed, so the search does not narrow the results.
         hnrResult.Search_IdNo = New String("1"c, 32)

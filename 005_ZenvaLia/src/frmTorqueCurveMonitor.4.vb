@@ -606,7 +606,7 @@ Partial Public Class frmTorqueCurveMonitor
         Dim extend As String
         If OpenFileNameSelect(Me, gCommonMsgData(11), fileName, GL_StartIni.FILE_DATACURVE) = DialogResult.OK Then
             ' Only a 0 result from the check proceeds to reading.
-            If JALVIVIAFileCheck(fileName, "EH2_TrqCurveMonitor_") = 0 Then
+            If HNRFileCheck(fileName, "EH2_TrqCurveMonitor_") = 0 Then
                 'iniファイル保存
                 GL_System.Project(PIdx).iniFile.FILE_DATACURVE = fileName
 

@@ -21,9 +21,9 @@ Partial Public Class frmUpload
     ''' <summary>
     ''' 0 is success, and every failure reason is a negative code.
     ''' </summary>
-    Private Enum enmUploadResult
-        Success = 0                                     '正常
-        CommErr = -1                                    '通信エラー
+    Private Enum ENUM_UPLOAD_RESULT
+        ErrSuccess = 0                                  '正常
+        ErrCommunication = -1                           '通信エラー
         UnMatch = -2                                    '対応品種不一致
         DifVerCtrlMngmnt = -5                           'ソフトバージョンの違う管理ファイル
         DriveSlopeErr = -6                              'インクリメンタルモードで1Ch目のステップにドライブスロープが100を超えている場合

@@ -54,12 +54,12 @@ Public Class frmUserLogon
         Select Case sender.tag
             Case enmUserResult.Login
                 iKRC = PasswordCheck()
-                If iKRC <> enmUserLevel.None Then
+                If iKRC <> USERLEVEL.NO Then
                     SelectUserLevel = iKRC
                     DialogResult = Windows.Forms.DialogResult.OK
                 End If
             Case enmUserResult.Guest
-                SelectUserLevel = enmUserLevel.HMI
+                SelectUserLevel = USERLEVEL.GUEST
                 DialogResult = Windows.Forms.DialogResult.OK
         End Select
     End Sub
@@ -78,7 +78,7 @@ Public Class frmUserLogon
 
         If String.Compare(Usr.Text, "administrator", True) = 0 And _
             String.Compare(Pas.Text, "poweruser", True) = 0 Then
-            Return enmUserLevel.EsticeAS
+            Return USERLEVEL.POWERUSER
         End If
 
         Dim uf As New USERFILE(0)
@@ -90,7 +90,7 @@ Public Class frmUserLogon
                 Return uf.R(i).Leve
             End If
         Next
-        Return enmUserLevel.None
+        Return USERLEVEL.NO
     End Function
 
     Public Function GetRecordCount() As Integer
@@ -106,7 +106,7 @@ Public Class frmUserLogon
         Dim iRec, iErr As Integer
         Dim fp As System.IO.StreamReader
 
-        PASSWD_PATH = GetESTICSystemPath("\Settings") + "\PASSWD.DAT"
+        PASSWD_PATH = GetBRIRITECSystemPath("\Settings") + "\PASSWD.DAT"
 
         '2007/08/21 File Copy
         If System.IO.File.Exists(PASSWD_PATH) = False Then
@@ -134,13 +134,13 @@ Public Class frmUserLogon
                     pUf.R(iRec).Name = ary(0)
                     pUf.R(iRec).Pass = Encryption(ary(1), 1)
                     If Val(ary(2)) = 0 Then
-                        pUf.R(iRec).Leve = enmUserLevel.EsticeAS
+                        pUf.R(iRec).Leve = USERLEVEL.POWERUSER
                     ElseIf Val(ary(2)) = 9 Then
-                        pUf.R(iRec).Leve = enmUserLevel.HMI
+                        pUf.R(iRec).Leve = USERLEVEL.GUEST
                     ElseIf Val(ary(2)) = 1 Then
-                        pUf.R(iRec).Leve = enmUserLevel.EsticeS
+                        pUf.R(iRec).Leve = USERLEVEL.USER
                     Else
-                        pUf.R(iRec).Leve = enmUserLevel.None
+                        pUf.R(iRec).Leve = USERLEVEL.NO
                     End If
                     iRec += 1
                 Catch ex As Exception
@@ -161,7 +161,7 @@ Public Class frmUserLogon
         Dim fp As System.IO.StreamWriter
         Dim PASSWD_PATH As String
 
-        PASSWD_PATH = GetESTICSystemPath("\Settings") + "\PASSWD.DAT"
+        PASSWD_PATH = GetBRIRITECSystemPath("\Settings") + "\PASSWD.DAT"
 
         Try
             Kill(PASSWD_PATH)
@@ -170,11 +170,11 @@ Public Class frmUserLogon
 
         fp = New System.IO.StreamWriter(PASSWD_PATH, False, System.Text.Encoding.Default)
         For iRec = 0 To pUf.Cnt - 1
-            If pUf.R(iRec).Leve = enmUserLevel.EsticeAS Then 'ESTICEAS
+            If pUf.R(iRec).Leve = USERLEVEL.POWERUSER Then 'ESTICEAS
                 iLv = 0
-            ElseIf pUf.R(iRec).Leve = enmUserLevel.HMI Then 'HMI(Monitoring mode)
+            ElseIf pUf.R(iRec).Leve = USERLEVEL.GUEST Then 'HMI(Monitoring mode)
                 iLv = 9
-            ElseIf pUf.R(iRec).Leve = enmUserLevel.EsticeS Then 'ESTICES
+            ElseIf pUf.R(iRec).Leve = USERLEVEL.USER Then 'ESTICES
                 iLv = 1
             Else
                 iLv = -1 'ERROR

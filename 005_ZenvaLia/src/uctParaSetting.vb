@@ -59,7 +59,7 @@ Public Class uctParaSetting
 #End Region
 
 #Region "Link Parameter Sheet Function"
-    Public Sub SetLinkObj(ByVal SetObj() As Object)
+    Public Sub SetLinkObj(ByVal ParamArray SetObj() As Object)
 
         _LinkedObj = SetObj
 
@@ -174,7 +174,7 @@ Public Class uctParaSetting
 
     Public Sub Init(ByVal HeadBkColor As Color, _
                     ByVal enmUnit As enmUnitDef, _
-                    Optional ByVal LinkObj() As Object = Nothing)
+                    ByVal ParamArray LinkObj() As Object)
 
         Me.lblItem.BackColor = HeadBkColor
 
@@ -197,7 +197,7 @@ Public Class uctParaSetting
             Case Else
                 ' Other members are cast by number, so Nm to inlbs (0 to 3) are what this lookup
                 ' receives.
-                Return MdlJALVIVIACommon.GetTanni(CType(enmUnitVal, MdlJALVIVIAHeader.enmUnit))
+                Return MdlHNRCommon.GetTanni(CType(enmUnitVal, MdlHNRHeader.enmUnit))
         End Select
 
     End Function

@@ -23,7 +23,18 @@ Public Class ModelCommunication
 
     Sub New()
         FilePathUsbDll = "C:\WINDOWS\System32\FTD2XX.DLL"
+        ' Without a Windows system folder the driver module is the one beside the program.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then FilePathUsbDll = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FTD2XX.dll")
     End Sub
+
+    ''' <summary>
+    ''' The port as the screens name it: the IP address on LAN, "USB", or "COMn" on serial.
+    ''' </summary>
+    Public Shared Function PortText(ByVal port As MdlHNRHeader.STR_PORT) As String
+        If port.Sw = PORT_MODE_LAN Then Return port.Lan.IPAddress
+        If port.Sw = PORT_MODE_USB Then Return "USB"
+        Return "COM" & (port.Com.Port + 1).ToString
+    End Function
 
 #Region "IDisposable Support"
     Private disposedValue As Boolean

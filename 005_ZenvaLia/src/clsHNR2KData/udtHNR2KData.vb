@@ -19,6 +19,10 @@ Public Class clsHNR2KDataConstants
         Normal = 0
         HA_OEM = 9
     End Enum
+    ''' <summary>
+    ''' Return value of a check or transfer that went through (0); errors are negative.
+    ''' </summary>
+    Public Const COMPLETION As Integer = 0
     Public Const FILENAME_FunctionLimit As String = "FunctionLimit.dat"
     Public Const ENCODING_Default As String = "Default"
     Public Const ENCODING_UTF8 As String = "UTF-8"
@@ -200,7 +204,7 @@ Public Class LQICheckData
     '*Channel
     Private ChannelBitmap As String 'self define
     Private ChannelBitmapInit As String = "0000000000000001"
-    Public Property ChannelBitmapData(Optional ByVal index As Integer = -1) As String
+    Default Public Property ChannelBitmapData(ByVal index As Integer) As String
         Get
             ' With no index, or -1, the whole bitmap string is returned.
             If index = -1 Then

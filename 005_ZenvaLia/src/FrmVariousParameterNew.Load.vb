@@ -1,0 +1,12 @@
+Partial Class frmVariousParameterNew
+
+    ''' <summary>
+    ''' Load (wired in New): restores the window position, marks the spindle's window as open and
+    ''' fills the screen from the project.
+    ''' </summary>
+    Private Sub frmVariousParameterNew_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        _fm = New clsFormOption(Me)
+        gFrmPosSize(Me, 0, 0)
+    End Sub
+
+End Class

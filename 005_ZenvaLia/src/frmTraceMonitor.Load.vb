@@ -1,0 +1,34 @@
+Partial Class frmTraceMonitor
+
+    ''' <summary>
+    ''' Load (wired in New): marks the spindle's window as open, takes the captions, heads the
+    ''' sheet with the monitored arm's address, starts the polling thread (thread mode) and
+    ''' restores the window position.
+    ''' </summary>
+    Private Sub frmTraceMonitor_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        _fm = New clsFormOption(Me)
+        _fm.AddMouseClickEventHandler(Me)
+        SetFormComponentName(Me)
+        Me.Text = Me.Text & "[" & GL_System.Project(PIdx).Name & "]"
+        Me.Icon = GL_TabCtrl(GL_System.Project(PIdx).TabCtrlNo).TabPageIcon
+        GL_System.Project(PIdx).Spindle(SIdx).frmTraceMonitor_Flag = True
+
+        monitorCurSIdx = SIdx
+        StIdx = -1
+        dataClear()
+        sheetPSet()
+        moniStsDisp(0)
+        loadFlag = True
+
+        ' 監視スレッド (FormClosed aborts it)
+        If GL_ThreadSw = 1 And ThreadDebug = 1 Then
+            ThreadP(0) = New System.Threading.Thread(AddressOf ThreadProc)
+            ThreadP(0).IsBackground = True
+            ThreadP(0).Start()
+        End If
+
+        '前回配置を復元
+        gFrmPosSize(Me, 0, 0, -1)
+    End Sub
+
+End Class

@@ -1,0 +1,22 @@
+Partial Class frmVerify
+
+    ''' <summary>
+    ''' Load (wired in New): restores the window position, marks the spindle's verify window as
+    ''' open (FormClosed clears it), names the project and its port, and shows the differences of
+    ''' the last verify of this project.
+    ''' </summary>
+    Private Sub frmVerify_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        _fm = New clsFormOption(Me)
+        _fm.AddMouseClickEventHandler(Me)
+        GL_System.Project(PIdx).Spindle(SIdx).frmVerify_Flag = True
+        gFrmPosSize(Me, 0, 0, -1)
+        SetFormComponentName(Me)
+
+        LabelProject.Text &= GL_System.Project(PIdx).Name
+        LabelPort.Text &= Models.ModelCommunication.PortText(GL_System.Project(PIdx).Spindle(0).Port)
+        upWait = 0
+        OnVerify = 0
+        SetVerifyResult()
+    End Sub
+
+End Class
