@@ -615,9 +615,9 @@ Module PrintCommon
         Dim line() As String
 
         Try
-            ' The file is read as code page 932 so byte counts from LenB match. If the file cannot
-            ' be opened, pDataArr keeps its previous value.
-            objParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(path, System.Text.Encoding.GetEncoding(932))
+            ' The file is read in the code page the program writes it in (Encoding.Default). If the
+            ' file cannot be opened, pDataArr keeps its previous value.
+            objParser = New Microsoft.VisualBasic.FileIO.TextFieldParser(path, System.Text.Encoding.Default)
         Catch ex As System.Exception
             Return
         End Try

@@ -1667,9 +1667,9 @@ Partial Module MdlHNRCommon
                     HeaderStr = "SOCKETTRAY_INFO"
                     DecStr = Pro.iniFile.FILE_FILEDIRECTORY
                     For kLoop = 0 To 11
-                        WriteIniString(HeaderStr, "SOCKETTRAY_TYPE" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
-                        WriteIniString(HeaderStr, "SOCKETTRAY_SERIAL" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
-                        WriteIniString(HeaderStr, "SOCKETTRAY_SOFT_VESION" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
+                        WriteIniString(HeaderStr, "SOCKETTRAY_TYPE" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
+                        WriteIniString(HeaderStr, "SOCKETTRAY_SERIAL" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
+                        WriteIniString(HeaderStr, "SOCKETTRAY_SOFT_VESION" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop), Pro.iniFile.FILE_FILEDIRECTORY)
                     Next
 
 

@@ -129,6 +129,17 @@ Partial Module MdlHNRCommon
             Pro.Spindle(iLoop).SysInfo.strH8SVer = ReadIniValue("SYSTEM1" & (iLoop + 1).ToString, DecStr, Pro.Spindle(iLoop).SysInfo.strH8SVer, Pro.iniFile.FILE_FILEDIRECTORY, "s")
             DecStr = ReadIniString("SYSTEM1", "SH_SOFT_VERSION", "NOADD", Application.StartupPath & "\ini\AddressDEF.ini")
             Pro.Spindle(iLoop).SysInfo.strSHVer = ReadIniValue("SYSTEM1" & (iLoop + 1).ToString, DecStr, Pro.Spindle(iLoop).SysInfo.strSHVer, Pro.iniFile.FILE_FILEDIRECTORY, "s")
+            ' The file keeps the tool's model, type and ratios; the rest (cordless, pulse ...)
+            ' comes from the tool model list, found by the type as the program finds it elsewhere
+            Dim rdTool As STR_TOOLMODEL = Pro.Spindle(iLoop).Tool
+            If GetToolModel(rdTool.strType, Pro.Spindle(iLoop).Tool) <> -1 Then
+                Pro.Spindle(iLoop).Tool = Pro.Spindle(iLoop).Tool.clone
+                Pro.Spindle(iLoop).Tool.strModel = rdTool.strModel
+                Pro.Spindle(iLoop).Tool.dblGearRatio = rdTool.dblGearRatio
+                Pro.Spindle(iLoop).Tool.dblExtRatio = rdTool.dblExtRatio
+                Pro.Spindle(iLoop).Tool.lngRateTRQ = rdTool.lngRateTRQ
+                Pro.Spindle(iLoop).Tool.lngMotorSpeed = rdTool.lngMotorSpeed
+            End If
             If Pro.Spindle(iLoop).Tool.isZigbee Then
                 DecStr = ReadIniString("SYSTEM1", "WIRELESS_MODULE_SOFT_VERSION", "NOADD", Application.StartupPath & "\ini\AddressDEF.ini")
                 Pro.Spindle(iLoop).CordlessInfo.WirelessModuleSoftVer = ReadIniValue("SYSTEM1" & (iLoop + 1).ToString, DecStr, Pro.Spindle(iLoop).CordlessInfo.WirelessModuleSoftVer, Pro.iniFile.FILE_FILEDIRECTORY, "s")
@@ -706,6 +717,13 @@ Partial Module MdlHNRCommon
                 Next
             End If
         Next
+        ' The result layouts follow the controller type and version just read, as projectNew makes them
+        For iLoop = 0 To Pro.SpindleCnt - 1
+            Pro.Spindle(iLoop).ResultAssign.Init(Pro, 0, Pro.ControllerType, enSelectResultAssign.None)
+            Pro.Spindle(iLoop).ResultAssign4.Init(Pro, 3, Pro.ControllerType, enSelectResultAssign.None)
+            Pro.Spindle(iLoop).ResultAssign2.Init(Pro, 1, Pro.ControllerType, enSelectResultAssign.None)
+            Pro.Spindle(iLoop).ResultAssign3.Init(Pro, 2, Pro.ControllerType, enSelectResultAssign.None)
+        Next iLoop
         Dim BlkCnt As Integer
         Dim BlkCntNum As Integer
         Dim BufLen As Integer
@@ -786,7 +804,7 @@ Partial Module MdlHNRCommon
             Else
                 DecStr = (iLoop + 1).ToString("00") & "#" & "DATAASSIGN"
             End If
-            rdWkStr = ReadIniString("FIELDBUSINPUTBITMAPLIST", DecStr, "", Pro.iniFile.FILE_FILEDIRECTORY) : posWkStr = 0
+            rdWkStr = ReadLongIniString("FIELDBUSINPUTBITMAPLIST", DecStr, Pro.iniFile.FILE_FILEDIRECTORY) : posWkStr = 0
             For kLoop = 0 To 1007
                 Pro.Spindle(iLoop).FieldbusIOAssign.FIELDBUS_INPUT_BITMAP(kLoop) = TakeHex(rdWkStr, posWkStr, 8, Pro.Spindle(iLoop).FieldbusIOAssign.FIELDBUS_INPUT_BITMAP(kLoop))
             Next
@@ -795,7 +813,7 @@ Partial Module MdlHNRCommon
             Else
                 DecStr = (iLoop + 1).ToString("00") & "#" & "DATAASSIGN"
             End If
-            rdWkStr = ReadIniString("FIELDBUSOUTPUTBITMAPLIST", DecStr, "", Pro.iniFile.FILE_FILEDIRECTORY) : posWkStr = 0
+            rdWkStr = ReadLongIniString("FIELDBUSOUTPUTBITMAPLIST", DecStr, Pro.iniFile.FILE_FILEDIRECTORY) : posWkStr = 0
             For kLoop = 0 To 1007
                 Pro.Spindle(iLoop).FieldbusIOAssign.FIELDBUS_OUTPUT_BITMAP(kLoop) = TakeHex(rdWkStr, posWkStr, 8, Pro.Spindle(iLoop).FieldbusIOAssign.FIELDBUS_OUTPUT_BITMAP(kLoop))
             Next
@@ -898,7 +916,8 @@ Partial Module MdlHNRCommon
                 Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).AssignEndJobNo = ReadIniValue("TRACEFASTENMONITOR_PANEL" & (kLoop + 1).ToString, "ASSIGNENDJOBNO", Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).AssignEndJobNo, Pro.iniFile.FILE_FILEDIRECTORY, "s")
                 HeaderStr = "TRACEFASTENMONITOR_PANEL" & (kLoop + 1).ToString & "_POSASSIGN"
                 For jLoop = 0 To 98
-                    If (Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).JobNo > 0) And (Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).StepNo > 0) Then
+                    ' Only positions assigned a job and step were written, each in its own section
+                    If ReadIniString(HeaderStr & (jLoop + 1).ToString, "ASSIGNJOBNO", "", Pro.iniFile.FILE_FILEDIRECTORY) <> "" Then
                         Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).LayoutAssign = ReadIniValue(HeaderStr & (jLoop + 1).ToString, "ASSIGN", Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).LayoutAssign, Pro.iniFile.FILE_FILEDIRECTORY, "s")
                         rdWkStr = ReadIniString(HeaderStr & (jLoop + 1).ToString, "POINTPOS", "", Pro.iniFile.FILE_FILEDIRECTORY) : posWkStr = 0
                         Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).PointLayoutPos.X = TakeCsv(rdWkStr, posWkStr, Pro.Spindle(iLoop).TraceFastenMonitorData.PanelData(kLoop).PosData(jLoop).PointLayoutPos.X)
@@ -938,9 +957,9 @@ Partial Module MdlHNRCommon
             HeaderStr = "SOCKETTRAY_INFO"
             DecStr = Pro.iniFile.FILE_FILEDIRECTORY
             For kLoop = 0 To 11
-                Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_TYPE" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
-                Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_SERIAL" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
-                Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_SOFT_VESION" & (iLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
+                Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_TYPE" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTrayType(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
+                Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_SERIAL" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySerial(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
+                Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop) = ReadIniValue(HeaderStr, "SOCKETTRAY_SOFT_VESION" & (kLoop + 1).ToString, Pro.Spindle(0).SocketTrayInfo.SocketTraySVer(kLoop), Pro.iniFile.FILE_FILEDIRECTORY, "s")
             Next
             HeaderStr = "SOCKETTRAY_SYS_PARAM"
             With Pro.Spindle(0).SocketTraySetupData
@@ -1093,6 +1112,16 @@ Partial Module MdlHNRCommon
     End Function
 
     ''' <summary>
+    ''' One key of the project file whose value is longer than ReadIniString's buffer (the fieldbus
+    ''' bit map lists, 8064 characters); "" when it is missing.
+    ''' </summary>
+    Private Function ReadLongIniString(ByVal section As String, ByVal key As String, ByVal file As String) As String
+        Dim sBuf As New System.Text.StringBuilder(16384)
+        GetPrivateProfileString(section, key, "", sBuf, sBuf.Capacity, file)
+        Return sBuf.ToString()
+    End Function
+
+    ''' <summary>
     ''' A use bit map (16 bits a hex group, first entry the highest bit) into its 0/1 entries.
     ''' </summary>
     Private Sub ReadBitmap(ByVal hex As String, ByVal arr() As Integer)
@@ -1121,16 +1150,16 @@ Partial Module MdlHNRCommon
         plc.PlcComment = New ArrayList
         Dim no As Integer = 16
         Do
-            Dim line As String = ReadIniString("PLC_COMMENT", prefix & "EMF38#" & no.ToString("X4"), "", file)
-            If line = "" Then Exit Do
+            Dim line As String = ReadIniString("PLC_COMMENT", prefix & "EMF38#" & no.ToString("X4"), ChrW(1), file)
+            If line = ChrW(1) Then Exit Do
             plc.PlcComment.Add(line)
             no += 32
         Loop
         plc.PlcLadderImage = New ArrayList
         no = 8192
         Do
-            Dim line As String = ReadIniString("PLC_LADDER", prefix & "EMF38#" & no.ToString("X4"), "", file)
-            If line = "" Then Exit Do
+            Dim line As String = ReadIniString("PLC_LADDER", prefix & "EMF38#" & no.ToString("X4"), ChrW(1), file)
+            If line = ChrW(1) Then Exit Do
             plc.PlcLadderImage.Add(line)
             no += 40
         Loop

@@ -823,8 +823,8 @@ Public Module MdlHNRHeader
     Public Const COL_NG_POS As Integer = 10
     Public gGridColor() As Drawing.Color
 
-    Public TREND_MONITOR() As String
-    Public COUNT_METHOD_B() As String
+    Public TREND_MONITOR() As String = {"OFF", "ON"}
+    Public COUNT_METHOD_B() As String = {"OFF", "ON"}
 
     ''' <summary>
     ''' Socket Tray sheet position

@@ -16,7 +16,7 @@ Partial Module MdlHNRPrn
     ''' row a step with channel, tolerances and position, as PrintDataOutJobPara does for jobs.
     ''' </summary>
     Public Function PrintDataOutTraceJobPara(ByVal pro As STR_PROJECT, ByVal SIdx As Integer, ByVal jobNo As Integer) As Boolean
-        Const size As Integer = 14
+        Const size As Integer = 26
         Dim dt As String = GetBRIRITECSystemPath("\Temp") & "\Print_TraceJob.dat"
         If jobNo < 1 OrElse jobNo > pro.Spindle(SIdx).TraceJobPara.Job.Length Then Return False
         Dim jb As STR_TRACEJOB = pro.Spindle(SIdx).TraceJobPara.Job(jobNo - 1)
@@ -42,7 +42,7 @@ Partial Module MdlHNRPrn
             For i As Integer = 0 To jb.JobStep.Length - 1
                 If jb.JobStep(i).JOB01_STEP01_CH = 0 Then Continue For
                 With jb.JobStep(i)
-                    sw.Write("11," & Hidarizume((i + 1).ToString, 8, 0) & Hidarizume(.JOB01_STEP01_CH.ToString, 6, 0) &
+                    sw.Write("16," & Hidarizume((i + 1).ToString, 8, 0) & Hidarizume(.JOB01_STEP01_CH.ToString, 6, 0) &
                              Hidarizume(.JOB01_STEP01_TOLERANCE1.ToString, 8, 0) & Hidarizume(.JOB01_STEP01_TOLERANCE2.ToString, 8, 0) &
                              Hidarizume(.JOB01_STEP01_XPOS.ToString, 8, 0) & Hidarizume(.JOB01_STEP01_YPOS.ToString, 8, 0) &
                              Hidarizume(.JOB01_STEP01_ZPOS.ToString, 8, 0) & vbCrLf)

@@ -716,11 +716,11 @@ Public Class frmConnectionPortSetup
         If PIdx <> -1 Then GL_System.Project(PIdx).Update = 1
         sheetDataGet()
 
-        ' OkFlag is set after DialogResult. The modal dialog closes only after this handler
-        ' returns, so FormClosing sees 1 and skips the unsaved-change prompt. Every early Exit Sub
-        ' above leaves DialogResult unset and the dialog open.
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        ' OkFlag is set before DialogResult, which may close the dialog at once (Mono), so
+        ' FormClosing sees 1 and skips the unsaved-change prompt. Every early Exit Sub above
+        ' leaves DialogResult unset and the dialog open.
         OkFlag = 1
+        Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
     Private Sub ButtonDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonDel.Click

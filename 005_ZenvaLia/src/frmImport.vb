@@ -139,7 +139,8 @@ Public Class frmImport
         cmbCntrlType.DataSource = dtset.Tables(0)
         cmbCntrlType.DisplayMember = "DataLang"
         cmbCntrlType.ValueMember = "Value"
-        cmbCntrlType.SelectedValue = CInt(myControllerType)
+        ' Value is a text column, so the value looked for is text as well
+        cmbCntrlType.SelectedValue = CInt(myControllerType).ToString
     End Sub
     Private Function setDriveData() As Boolean
         Dim Drivenum As Integer

@@ -21,6 +21,10 @@ Partial Public Class frmMdiMain
         "Trace monitor", "Trace arm offset", "Trace arm system information", "PFCS", "Network",
         "ToolsNet", "Socket tray"}
 
+    ''' <summary>
+    ''' The program's start: the set-up tables, MdlHNRCommon.Start (database, settings, the
+    ''' projects' store), the tables from the database, the menus for no project and the timers.
+    ''' </summary>
     Private Sub frmMdiMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         SetupTables()
         Start()
@@ -45,6 +49,8 @@ Partial Public Class frmMdiMain
     ''' </summary>
     Private Sub SetupTables()
         CONST_TOGGLE_TYPE = clsHNR2KDataConstants.enmToggleType.Normal
+        ' The monitors' worker threads run (0 = stop, 1 = start)
+        GL_ThreadSw = 1
         ' File format of this program: major 5 (2, 3 and 4 are the Type2/3/4 export formats)
         CONST_MAJOR = 5
         CONST_MINOR = 0
@@ -87,6 +93,16 @@ Partial Public Class frmMdiMain
                 fi.SetValue(Nothing, vals)
             End If
         Next fi
+        ' Virtual I/O signals: the names (0: unused) and the signal lists (ReadVIOListDB rows)
+        ghd_VIO_IN = ConstandDataReadDB("ghd_VIO_IN")
+        ghd_VIO_OUT = ConstandDataReadDB("ghd_VIO_OUT")
+        ReDim geoSTR_VIO_IN(-1)
+        ReDim geoSTR_VIO_OUT(-1)
+        ReadVIOListDB("geoSTR_VIO_IN", geoSTR_VIO_IN)
+        ReadVIOListDB("geoSTR_VIO_OUT", geoSTR_VIO_OUT)
+        ' Fieldbus types of the controllers (ReadFieldbusTypeDB rows)
+        ReadFieldbusTypeDB("geoSTR_FIELDBUS_TYPE", geoSTR_FIELDBUS_TYPE)
+        ReadFieldbusTypeDB("geoSTR_FIELDBUS_TYPE_Handy2000Lite", geoSTR_FIELDBUS_TYPE_Handy2000Lite)
     End Sub
 
     Private Sub frmMdiMain_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
@@ -104,6 +120,7 @@ Partial Public Class frmMdiMain
             If GL_System.Project(i).Update <> 1 AndAlso ChkUpdate(i) = False Then Continue For
             Dim msgboxForm As New frmMsgBox
             msgboxForm.idx = i
+            ' Message 1 (as on closing a project): the project changed, save it? Yes / No / Cancel
             msgboxForm.MsgNo = 1
             MsgRtn = msgboxForm.ShowDialog()
             msgboxForm.Dispose()

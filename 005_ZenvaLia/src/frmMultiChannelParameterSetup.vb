@@ -440,7 +440,7 @@ Public Class frmMultiChannelParameterSetup
                 channel = GL_System.Project(PIdx).Spindle(SIdx).IdInfo.IDInfoArea(i).ID_AREA1_MULTI_CHANNEL - 1
                 If (channel >= 0) AndAlso _
                    (GL_System.Project(PIdx).Spindle(SIdx).MuChPara(channel).iChannel = 1) AndAlso _
-                   (GL_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) And (wkChUse(channel) = 0) Then
+                   (GL_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) AndAlso (wkChUse(channel) = 0) Then
                     ReUseChannelIdInfoName = ""
                     ReUseChannelIdInfoArray = Split(gMsgBoxData(88), ",")
                     ' Field 4 of the comma-separated message is used as a format string for the
@@ -466,7 +466,7 @@ Public Class frmMultiChannelParameterSetup
                     channel = GL_System.Project(PIdx).Spindle(SIdx).JobPara.Job(job).JobStep(jobStep).JOB01_STEP01_CH - 1
                     If (channel >= 0) AndAlso _
                        (GL_System.Project(PIdx).Spindle(SIdx).MuChPara(channel).iChannel = 1) AndAlso _
-                       (GL_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) And (wkChUse(channel) = 0) Then
+                       (GL_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) AndAlso (wkChUse(channel) = 0) Then
                         ReUseChannelJobName = ""
                         ReUseChannelJobArray = Split(gMsgBoxData(132), ",")
                         If (UBound(ReUseChannelJobArray) > 3) Then
@@ -1239,7 +1239,7 @@ Public Class frmMultiChannelParameterSetup
             channel = gl_System.Project(PIdx).Spindle(SIdx).IdInfo.IDInfoArea(i).ID_AREA1_MULTI_CHANNEL - 1
             If (channel >= 0) AndAlso _
                (gl_System.Project(PIdx).Spindle(SIdx).MuChPara(channel).iChannel = 1) AndAlso _
-               (gl_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) And (wkChUse(channel) = 0) Then
+               (gl_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) AndAlso (wkChUse(channel) = 0) Then
                 ' The channel is marked as in use again in the work arrays. Its columns are hidden
                 ' here, and the next chDisp pass, which rebuilds only hidden in-use columns,
                 ' redraws them.
@@ -1262,7 +1262,7 @@ Public Class frmMultiChannelParameterSetup
                 channel = gl_System.Project(PIdx).Spindle(SIdx).JobPara.Job(i).JobStep(j).JOB01_STEP01_CH - 1
                 If (channel >= 0) AndAlso _
                    (gl_System.Project(PIdx).Spindle(SIdx).MuChPara(channel).iChannel = 1) AndAlso _
-                   (gl_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) And (wkChUse(channel) = 0) Then
+                   (gl_System.Project(PIdx).Spindle(SIdx).ChUse(channel) = 1) AndAlso (wkChUse(channel) = 0) Then
                     ' This is the same restoration as in ReUseChannelIdInfoCheck, for channels
                     ' still used by a job step.
                     spdAxisModelCol.SetVisible((SHEET_ST_COL + (channel * 2)), False)

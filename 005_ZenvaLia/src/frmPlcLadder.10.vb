@@ -1,9 +1,3 @@
-Imports FarPoint.Win.Spread
-
-''' <summary>
-''' Core piece of the PLC ladder screen: form events, the ladder sheet's cell work and the
-''' shared flags the other pieces (.2 to .9) call.
-''' </summary>
 Partial Public Class frmPlcLadder
     Inherits System.Windows.Forms.Form
 

@@ -12,7 +12,6 @@ Partial Class frmPrint
 
         ' hd: heading of the number column, caption of ALL, caption of an item's tick
         hd = ConstandDataReadDB("frmPrint")
-        If hd.Length < 3 Then hd = New String() {"No.", "ALL", CType(FpSpread_SheetJOB.Cells(1, 1).CellType, FarPoint.Win.Spread.CellType.CheckBoxCellType).Caption}
 
         With GL_System.Project(PIdx)
             ComboBoxNumber.Items.Clear()

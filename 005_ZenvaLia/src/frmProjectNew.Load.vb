@@ -24,18 +24,13 @@ Partial Class frmProjectNew
         Next i
         spdDataModelSheet = CType(FpSpread_Sheet1.Models.Data, FarPoint.Win.Spread.Model.DefaultSheetDataModel)
 
-        ' Controller types by Enum_ControllerType, named from the database where it has them
-        Dim names() As String = ConstandDataReadDB("frmProjectNew_cmbController")
-        Dim table As New DataTable()
-        table.Columns.Add("Value", GetType(Integer))
-        table.Columns.Add("Name")
-        For Each t As Enum_ControllerType In [Enum].GetValues(GetType(Enum_ControllerType))
-            table.Rows.Add(CInt(t), If(CInt(t) < names.Length, names(CInt(t)), t.ToString))
-        Next t
-        cmbController.DataSource = table
-        cmbController.DisplayMember = "Name"
+        ' Controller types as the database lists them (No 0 is its "(select)" entry); the values
+        ' are Enum_ControllerType numbers held as text
+        Dim dsCtrl As DataSet = ModelDataBase.GetInstance().selectConstantDataListData("ControllerType_ComboList", gLang, " AND No <> 0 ")
+        cmbController.DataSource = dsCtrl.Tables(0)
+        cmbController.DisplayMember = "DataLang"
         cmbController.ValueMember = "Value"
-        cmbController.SelectedValue = CInt(Enum_ControllerType.Handy2000)
+        cmbController.SelectedValue = CInt(Enum_ControllerType.Handy2000).ToString
 
         ComboBoxUnit.Items.Clear()
         For Each u As enmUnit In [Enum].GetValues(GetType(enmUnit))
@@ -48,6 +43,8 @@ Partial Class frmProjectNew
         For n As Integer = 2 To 10
             ComboBoxNumber.Items.Add(n.ToString)
         Next n
+        ' A count is chosen from the start, so switching to multi-spindle has one to show
+        ComboBoxNumber.SelectedIndex = 0
 
         RadioButtonType01.Checked = True
         ComboBoxNumber.Enabled = False

@@ -336,6 +336,7 @@ Public Class frmProjectNew
         Me.ComboBoxTool.ValueMember = "Index"
         ' Stays -1 with no selection when no model fits, so OK is refused until a controller with
         ' models is chosen.
-        Me.ComboBoxTool.SelectedValue = nowIdx
+        ' The Index column holds text, so the value looked for is text as well
+        Me.ComboBoxTool.SelectedValue = nowIdx.ToString
     End Sub
 End Class

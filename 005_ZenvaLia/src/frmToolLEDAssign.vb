@@ -20,6 +20,7 @@ Public Class frmToolLEDAssign
         Me.OK_Button = New Button
         Me.Cancel_Button = New Button
         Me.SuspendLayout()
+        Me.GridLed.Name = "GridLed"
         Me.GridLed.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         Me.GridLed.SetBounds(8, 8, 424, 400)
         Me.GridLed.AllowUserToAddRows = False
@@ -31,9 +32,11 @@ Public Class frmToolLEDAssign
         Dim colFlash As New DataGridViewComboBoxColumn With {.HeaderText = "Flash", .Width = 90}
         colFlash.Items.AddRange([Enum].GetNames(GetType(LED_ASSIGN_FLASH)))
         Me.GridLed.Columns.AddRange(New DataGridViewColumn() {colName, colColor, colFlash})
+        Me.OK_Button.Name = "OK_Button"
         Me.OK_Button.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         Me.OK_Button.SetBounds(276, 416, 75, 25)
         Me.OK_Button.Text = "OK"
+        Me.Cancel_Button.Name = "Cancel_Button"
         Me.Cancel_Button.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
         Me.Cancel_Button.SetBounds(357, 416, 75, 25)
         Me.Cancel_Button.Text = "Cancel"
@@ -64,7 +67,7 @@ Public Class frmToolLEDAssign
         GridLed.Rows.Clear()
         For i As Integer = 0 To ledFields.Count - 1
             Dim a As STR_LEDASSIGN = CType(ledFields(i).GetValue(led), STR_LEDASSIGN)
-            Dim caption As String = If(i < names.Count, CStr(names(i)), ledFields(i).Name)
+            Dim caption As String = If(i < names.Count, CType(names(i), String())(1), ledFields(i).Name)
             GridLed.Rows.Add(caption, a.Color.ToString, a.Flash.ToString)
         Next i
         GL_System.Project(PIdx).Spindle(SIdx).frmToolLEDAssign_Edit = False
@@ -76,7 +79,8 @@ Public Class frmToolLEDAssign
 
     Private Sub OK_Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles OK_Button.Click
         GridLed.EndEdit()
-        Dim led As Object = GL_System.Project(PIdx).Spindle(SIdx).ToolLedAssign
+        ' a ValueType box: an Object one is copied on each use and would lose the SetValue
+        Dim led As ValueType = GL_System.Project(PIdx).Spindle(SIdx).ToolLedAssign
         For i As Integer = 0 To ledFields.Count - 1
             Dim a As STR_LEDASSIGN
             a.Color = CType([Enum].Parse(GetType(LED_ASSIGN_COLOR), CStr(GridLed.Rows(i).Cells(1).Value)), LED_ASSIGN_COLOR)

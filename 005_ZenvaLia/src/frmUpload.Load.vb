@@ -6,6 +6,7 @@ Partial Public Class frmUpload
     ''' </summary>
     Private Sub frmUpload_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         _fm = New clsFormOption(Me)
+        _ModelFunctionLimit = Models.ModelFunctionLimit.GetInstance()
         SetFormComponentName(Me)
 
         With GL_System.Project(PIdx)

@@ -2,8 +2,8 @@ Partial Class frmVerify
 
     ''' <summary>
     ''' Load (wired in New): restores the window position, marks the spindle's verify window as
-    ''' open (FormClosed clears it), names the project and its port, and shows the differences of
-    ''' the last verify of this project.
+    ''' open (FormClosed clears it), names the project and its port, heads the sheet from the
+    ''' database and shows the differences of the last verify of this project.
     ''' </summary>
     Private Sub frmVerify_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         _fm = New clsFormOption(Me)
@@ -14,6 +14,10 @@ Partial Class frmVerify
 
         LabelProject.Text &= GL_System.Project(PIdx).Name
         LabelPort.Text &= Models.ModelCommunication.PortText(GL_System.Project(PIdx).Spindle(0).Port)
+        hd = ConstandDataReadDB("frmVerify")
+        For i As Integer = 0 To hd.Length - 1
+            FpSpread_Verify.ColumnHeader.Cells(0, i).Value = hd(i)
+        Next i
         upWait = 0
         OnVerify = 0
         SetVerifyResult()

@@ -1013,10 +1013,12 @@ Namespace FarPoint.Win.Spread
                 End If
             End If
             AddHandler ed.KeyDown, AddressOf Editor_KeyDown
-            AddHandler ed.Leave, AddressOf Editor_Leave
             Dim cb = TryCast(ed, ComboBox)
             If cb IsNot Nothing Then AddHandler cb.SelectionChangeCommitted, AddressOf Combo_SelectionChangeCommitted
             ed.Focus()
+            ' Joined after the focus moves: on Mono the form's activation while the editor takes the
+            ' focus raises Leave on it, which would end the edit at once.
+            AddHandler ed.Leave, AddressOf Editor_Leave
             RaiseEvent EditModeOn(Me, EventArgs.Empty)
             If dropDown AndAlso cb IsNot Nothing AndAlso m_Editor Is cb Then cb.DroppedDown = True
             Invalidate()

@@ -635,7 +635,7 @@ Namespace FarPoint.Win.Spread
                 End Get
             End Property
 
-            Friend ReadOnly Property RowHeaderData As DefaultSheetDataModel
+            Public ReadOnly Property RowHeaderData As DefaultSheetDataModel
                 Get
                     Return m_Sheet.RowHeaderArea.Data
                 End Get

@@ -29,7 +29,7 @@ Public Class Hnr2KController
     Public Const STR_H8S_VERSION As String = "HA"
     Public Const STR_SH_VERSION As String = "1400"
     Public Const STR_CONTROLLER_TYPE As String = "CTRL-FB"
-    Public Const STR_TOOL_TYPE As String = "TOOL"
+    Public Const STR_TOOL_TYPE As String = "ETB-A050"
     Public Const STR_SERIAL_NO As String = "0001"
     Public Const SPINDLE_COUNT As Integer = 1
 

@@ -1,0 +1,406 @@
+Imports Xunit
+Imports ZenvaLia
+Imports ZenvaLia.MdlHNRHeader
+
+''' <summary>
+''' 005_ZenvaLia, the Online menu (issue 10): connection settings, read, write, verify, clear and
+''' time, through the program's main window and its dialogs against the controller stand-in
+''' (stubs/Hnr2KController) on a free loopback port. The program's own connection settings
+''' (GL_InitIni: LAN, 127.0.0.1 and the port; the LAN list) point it there. A timer on the test
+''' thread plays the user: it fills and clicks the dialogs and answers the message boxes.
+''' </summary>
+Public Class OnlineTests
+    Implements IDisposable
+
+    Private Const ID As Integer = 1
+    Private ReadOnly ctl As Hnr2KController.Hnr2KController
+    ' Texts of the message boxes shown, in order
+    Private ReadOnly shown As New List(Of String)
+    ' Exceptions thrown in the program's event handlers
+    Private ReadOnly faults As New List(Of Exception)
+    Private ReadOnly onFault As Threading.ThreadExceptionEventHandler = Sub(s, e) faults.Add(e.Exception)
+
+    Private Shared ReadOnly Property Main As frmMdiMain
+        Get
+            Return Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+        End Get
+    End Property
+
+    Public Sub New()
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        ctl = Hnr2KController.Hnr2KController.Start(port)
+        AddHandler Application.ThreadException, onFault
+        ' The controller's tool is one of the program's tool models.
+        For Each adr As Integer In New Integer() {&H10, &HD0, &H500}
+            PutText(ctl.Register.HReg, adr, TOOL_TYPE)
+        Next adr
+        PutText(ctl.Register.HReg, 96, "1.0")
+        PutText(ctl.Register.HReg, 112, "1.0")
+        ' Load of the main window starts the program: database, settings, GL_System.
+        Main.Show()
+        If faults.Count > 0 Then Throw New Exception("in the program: " & faults(0).ToString, faults(0))
+        GL_UserLevel = 3
+        GL_InitIni.COMM_FLAG = PORT_MODE_LAN
+        GL_InitIni.COMM_IP = "127.0.0.1"
+        GL_InitIni.COMM_PORTHNR = ctl.Port
+        GL_StartIni.DOWNLOAD_PORT = PORT_MODE_LAN
+        GL_StartIni.DOWNLOAD_SEL = 0
+        ReDim GL_LanCfg(0)
+        GL_LanCfg(0).Name = "STAND-IN"
+        GL_LanCfg(0).IPAddress = "127.0.0.1"
+        GL_LanCfgCnt = 1
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' Closing asks to save each changed project: No.
+        Drive(Sub() Main.Close(), Reply(Of frmMsgBox)(Sub(f) f.DialogResult = DialogResult.No, optional:=True))
+        Main.Dispose()
+        RemoveHandler Application.ThreadException, onFault
+        ctl.Stop()
+    End Sub
+
+#Region "The user"
+
+    ' A step of the user: True once it has acted.
+    Private Delegate Function UserStep() As Boolean
+
+    ' Runs act, which may open modal dialogs and message boxes, while a timer on this thread takes
+    ' the steps in turn; a message box that no step takes is noted and answered Yes (OK). Waits
+    ' until every step has been taken (non-modal windows) or 60 s have passed.
+    Private Sub Drive(ByVal act As Action, ByVal ParamArray steps() As UserStep)
+        Dim i As Integer = 0
+        Dim until As DateTime = DateTime.Now.AddSeconds(60)
+        Dim late As Boolean = False
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               If i < steps.Length AndAlso steps(i)() Then
+                                   i += 1
+                               Else
+                                   Dim mb As Form = MessageBoxOpen()
+                                   If mb IsNot Nothing Then Answer(mb, DialogResult.Yes)
+                               End If
+                               ' Out of time: close what is open so the test ends
+                               If DateTime.Now > until AndAlso MessageBoxOpen() Is Nothing Then
+                                   late = True
+                                   For Each f As Form In OpenDialogs()
+                                       f.DialogResult = DialogResult.Cancel
+                                   Next f
+                               End If
+                           End Sub
+        t.Start()
+        Try
+            act()
+            Do While i < steps.Length AndAlso DateTime.Now < until
+                Application.DoEvents()
+                Threading.Thread.Sleep(10)
+            Loop
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        If faults.Count > 0 Then Throw New Exception("in the program: " & faults(0).ToString, faults(0))
+        Assert.True(i = steps.Length AndAlso Not late, "steps taken: " & i.ToString & " of " & steps.Length.ToString & "; messages: " & String.Join(" | ", shown))
+    End Sub
+
+    Private Shared Function OpenDialogs() As List(Of Form)
+        Dim l As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            If f.Visible AndAlso f.Modal AndAlso f.GetType.Name <> "MessageBoxForm" Then l.Add(f)
+        Next f
+        Return l
+    End Function
+
+    Private Shared Function MessageBoxOpen() As Form
+        For Each f As Form In Application.OpenForms
+            If f.GetType.Name = "MessageBoxForm" AndAlso f.Visible Then Return f
+        Next f
+        Return Nothing
+    End Function
+
+    Private Sub Answer(ByVal mb As Form, ByVal r As DialogResult)
+        shown.Add(CStr(mb.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(mb)))
+        mb.DialogResult = r
+    End Sub
+
+    ' The text of the program's message n (MsgBoxData: no, kind, type, caption, text)
+    Private Shared Function Msg(ByVal n As Integer) As String
+        Return gMsgBoxData(n).Split(","c)(4).Trim
+    End Function
+
+    ' Step: the open window of type T is handed to act (posted, so the step never blocks);
+    ' optional: also taken when no such window opens.
+    Private Function Reply(Of T As Form)(ByVal act As Action(Of T), Optional ByVal [optional] As Boolean = False) As UserStep
+        Return Function()
+                   For Each f As Form In Application.OpenForms
+                       If TypeOf f Is T AndAlso f.Visible AndAlso MessageBoxOpen() Is Nothing Then
+                           Dim g As T = CType(f, T)
+                           f.BeginInvoke(New MethodInvoker(Sub()
+                                                               Try
+                                                                   act(g)
+                                                               Catch ex As Exception
+                                                                   faults.Add(ex)
+                                                               End Try
+                                                           End Sub))
+                           Return True
+                       End If
+                   Next f
+                   Return [optional] AndAlso Application.OpenForms.Count <= 1
+               End Function
+    End Function
+
+    ' Step: a message box with the program's message n, answered r
+    Private Function Expect(ByVal n As Integer, Optional ByVal r As DialogResult = DialogResult.OK) As UserStep
+        Return Function()
+                   Dim mb As Form = MessageBoxOpen()
+                   If mb Is Nothing Then Return False
+                   Answer(mb, r)
+                   Return shown(shown.Count - 1).Trim = Msg(n)
+               End Function
+    End Function
+
+    ' Step: wait until cond holds
+    Private Shared Function Until(ByVal cond As Func(Of Boolean)) As UserStep
+        Return Function() cond()
+    End Function
+
+#End Region
+
+#Region "Reading the controller directly"
+
+    Private Const TOOL_TYPE As String = "ETB-A050"
+
+    ' Shift_JIS text into registers, two bytes each, high byte first, ended by a zero byte.
+    Private Shared Sub PutText(ByVal regs() As Modbus.modMbRegister.AbstractRegisterEntity, ByVal adr As Integer, ByVal text As String)
+        Dim b() As Byte = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(text)
+        For i As Integer = 0 To b.Length \ 2
+            regs(adr + i).Value = 0
+            If i * 2 < b.Length Then regs(adr + i).HiByte = b(i * 2)
+            If i * 2 + 1 < b.Length Then regs(adr + i).LoByte = b(i * 2 + 1)
+        Next i
+    End Sub
+
+    ' Runs body with a connection of its own to the controller (the program's port is closed).
+    Private Sub WithController(ByVal body As Action(Of Hnr2K.mbHnr2K))
+        Dim hnr As New Hnr2K.mbHnr2K(New Modbus.modMbRegister(&H802F, &H4FF, &H810F, &H8100, &H52, &HFFFF), Hnr2K.mbHnr2K.MODE_TCPIP)
+        Try
+            hnr.MbMaster.WaitRecvTimerT = 3000
+            hnr.SetTcpPortParam("127.0.0.1", ctl.Port.ToString)
+            Dim ok As Boolean = False
+            ' The controller takes the next client once the program has left.
+            For n As Integer = 1 To 20
+                If hnr.OpenPort() AndAlso New Hnr2K.mbSysInfo(hnr, ID).ReadSysInfo(ID) Then ok = True : Exit For
+                hnr.ClosePort()
+                Threading.Thread.Sleep(100)
+            Next n
+            Assert.True(ok)
+            body(hnr)
+        Finally
+            hnr.ClosePort()
+            hnr.Dispose()
+        End Try
+    End Sub
+
+#End Region
+
+    ' Online > Read with the stand-in chosen: a new project from the controller. Returns its index.
+    Private Function ReadNewProject() As Integer
+        Dim cnt As Integer = GL_System.ProjectCnt
+        Drive(Sub() Main.ONLINEMENU_READ.PerformClick(),
+              Reply(Of frmDownload)(Sub(f)
+                                        f.RadioButtonLAN.Checked = True
+                                        f.ComboBoxLan.SelectedIndex = 0
+                                        f.OK_Button.PerformClick()
+                                    End Sub))
+        Assert.True(cnt + 1 = GL_System.ProjectCnt, "no new project; messages: " & String.Join(" | ", shown))
+        Return CInt(Main.TabControlProject.TabPages(Main.TabControlProject.SelectedIndex).Tag)
+    End Function
+
+    ''' <summary>
+    ''' Job 1: the port settings take a new LAN device only with a valid IP address (message 3
+    ''' otherwise), and a project's port becomes the device ticked there.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionSettings()
+        Dim p As Integer = ReadNewProject()
+        Dim enter As Func(Of String, UserStep) = Function(ip) Reply(Of frmConnectionPortSetup1)(Sub(f)
+                                                                                                   f.TextBoxNm.Text = "SECOND"
+                                                                                                   f.TextBoxIP.Text = ip
+                                                                                                   f.OK_Button.PerformClick()
+                                                                                               End Sub)
+        Drive(Sub() Main.ONLINEMENU_PC.PerformClick(),
+              Reply(Of frmConnectionPortSetup)(Sub(f) f.ButtonAdd.PerformClick()),
+              enter("127.0.0"), Expect(3),
+              enter(""), Expect(3),
+              enter("127.0.0.2"),
+              Until(Function() Not Application.OpenForms.OfType(Of frmConnectionPortSetup1).Any),
+              Reply(Of frmConnectionPortSetup)(Sub(f)
+                                                   Assert.Equal(2, f.FpSpreadIP_Sheet1.RowCount)
+                                                   f.FpSpreadIP_Sheet1.Cells(1, 5).Value = True
+                                                   f.OK_Button.PerformClick()
+                                               End Sub))
+        Assert.Equal({"127.0.0.1", "127.0.0.2"}, GL_LanCfg.Select(Function(c) c.IPAddress))
+        With GL_System.Project(p)
+            Assert.Equal({PORT_MODE_LAN, PORT_MODE_LAN}, {.Spindle(0).Port.Sw, .iniFile.COMM_FLAG})
+            Assert.Equal({"127.0.0.2", "127.0.0.2", "SECOND"}, {.Spindle(0).Port.Lan.IPAddress, .iniFile.COMM_IP, .Spindle(0).Port.CName})
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Job 2: Online > Read fills a new project from the controller: its system information and
+    ''' system parameters are the stand-in's.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadFromController()
+        ctl.Register.ExMF(0, 1).Value = 2
+        Dim p As Integer = ReadNewProject()
+        With GL_System.Project(p)
+            Assert.Equal(Hnr2KController.Hnr2KController.STR_CONTROLLER_TYPE, .Spindle(0).SysInfo.strControllerType)
+            Assert.Equal(2, .Spindle(0).SysPara.S_PRM_UNIT)
+            Assert.Equal("127.0.0.1", .Spindle(0).Port.Lan.IPAddress)
+            Assert.Equal(ctl.Port, .iniFile.COMM_PORTHNR)
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Read over USB: the FTDI driver (stand-in) finds no device, so the port is reported as not
+    ''' opened and no project is made.
+    ''' </summary>
+    <Fact>
+    Public Sub ReadOverUsbFindsNoDevice()
+        Drive(Sub() Main.ONLINEMENU_READ.PerformClick(),
+              Reply(Of frmDownload)(Sub(f)
+                                        f.RadioButtonUSB.Checked = True
+                                        f.OK_Button.PerformClick()
+                                    End Sub),
+              Until(Function() shown.Count > 0),
+              Reply(Of frmDownload)(Sub(f) f.Cancel_Button.PerformClick()))
+        Assert.Equal(String.Format(gCommonMsgData(3), "USB"), shown(0).Trim)
+        Assert.Equal(0, GL_System.ProjectCnt)
+    End Sub
+
+
+    ''' <summary>
+    ''' Job 3: Online > Write, "send selected" with every offered group ticked: the changed system
+    ''' parameter, program, job and ID data reach the controller, the I/O lines are sent as
+    ''' unassigned, and every group's change mark is cleared.
+    ''' </summary>
+    <Fact>
+    Public Sub WriteToController()
+        Dim p As Integer = ReadNewProject()
+        With GL_System.Project(p).Spindle(0)
+            .SysPara.S_PRM_UNIT = 1
+            .ChUse(0) = 1
+            .ProgPara.CH(0).CH01_CHANNEL_NAME = "CH-ONE"
+            .JobUse(0) = 1
+            .JobPara.Job(0).JOB01_JOB_NAME = "JOB-ONE"
+            .IdInfo.IDInfoArea(0).ID_AREA1_ID = "VIN-1"
+            .IdInfo.IDInfoArea(0).ID_AREA1_JOB = 1
+        End With
+        ' The unit differs from the controller's (message 19: Yes) and the result assignment is
+        ' sent as well (message 144: Yes).
+        Drive(Sub() Main.ONLINEMENU_WRITE.PerformClick(),
+              Reply(Of frmUpload)(Sub(f)
+                                      f.RadioButtonManu.Checked = True
+                                      For Each cb As CheckBox In {f.CheckBoxSys, f.CheckBoxPro, f.CheckBoxJob, f.CheckBoxIO, f.CheckBoxAss, f.CheckBoxID,
+                                                                  f.CheckBoxFieldbus, f.CheckBoxTraceJob, f.CheckBoxTraceArmSysInfo, f.CheckBoxTraceFasteningMoni, f.CheckBoxSocketTray}
+                                          cb.Checked = cb.Visible
+                                      Next cb
+                                      f.OK_Button.PerformClick()
+                                  End Sub),
+              Expect(144, DialogResult.Yes),
+              Until(Function() Not Application.OpenForms.OfType(Of frmUpload).Any))
+        With GL_System.Project(p).Spindle(0)
+            Assert.Equal({0, 0, 0, 0, 0, 0}, {.SysPara.Update, .ProgPara.CH(0).Update, .JobPara.Job(0).Update, .IOAssign.Update, .ResultAssign.Update, .IdInfo.Update})
+        End With
+        WithController(Sub(hnr)
+                           Dim sp As New Hnr2K.mbSysParam(hnr, ID)
+                           Assert.Equal(1, sp.ReadSysParam(ID, Hnr2K.mbHnr2K.Enum_ControllerType.Handy2000Lite))
+                           Assert.Equal(1, sp.Item.Unit)
+                           Dim pp As New Hnr2K.mbProgParam(hnr, False, ID)
+                           Assert.Equal(1, pp.ReadProgParam(ID, 1))
+                           Assert.Equal("CH-ONE", pp.Item.ChannelName.TrimEnd(ControlChars.NullChar))
+                           Dim jp As New Hnr2K.mbJobParam(hnr, ID)
+                           Assert.Equal(1, jp.ReadJobParam(ID, 1))
+                           Assert.Equal("JOB-ONE", jp.Item.JobName.TrimEnd(ControlChars.NullChar))
+                           Dim io As New Hnr2K.mbIoAssign(hnr, ID)
+                           Assert.Equal(1, io.ReadIoAssign(ID))
+                           Assert.Equal(&HFFFF, io.Item.CntIn(0))
+                           Dim ida As New Hnr2K.mbIdAssign(hnr, False, ID)
+                           Assert.Equal(1, ida.ReadIdAssign(ID))
+                           Assert.Equal("VIN-1", ida.Item(1).Id.TrimEnd(ControlChars.NullChar))
+                       End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' Job 4: Online > Verify: the controller as read says "no differences" (message 82); after
+    ''' one value changed on the controller the difference is listed.
+    ''' </summary>
+    <Fact>
+    Public Sub VerifyWithController()
+        ctl.Register.ExMF(0, 1).Value = 2
+        Dim p As Integer = ReadNewProject()
+        Drive(Sub() Main.ONLINEMENU_VERIFY.PerformClick(), Reply(Of frmVerify)(Sub(f) f.ButtonCtlRead.PerformClick()), Expect(82))
+        ctl.Register.ExMF(0, 1).Value = 1
+        Dim frm As frmVerify = GL_System.Project(p).Spindle(0).frmVerify_W
+        Drive(Sub() frm.ButtonCtlRead.PerformClick(), Until(Function() frm.ButtonCtlRead.Enabled))
+        Assert.DoesNotContain(Msg(82), shown.Skip(1))
+        Assert.True(gVerifycnt(p) > 0)
+        Assert.Equal(gVerify(p).gVerifyDt(0).Name, frm.FpSpread_Verify.Cells(0, 4).Value)
+        frm.Close()
+        Assert.False(GL_System.Project(p).Spindle(0).frmVerify_Flag)
+    End Sub
+
+    ''' <summary>
+    ''' Job 5: Online > Clear with the system parameters ticked clears them on the controller
+    ''' (message 181) and marks the project's system parameters to be sent again; the trace-arm
+    ''' clear does the same for the trace jobs.
+    ''' </summary>
+    <Fact>
+    Public Sub ClearControllerData()
+        Dim p As Integer = ReadNewProject()
+        Drive(Sub() Main.ONLINEMENU_CLEAR.PerformClick(),
+              Reply(Of frmControlerDataClear)(Sub(f)
+                                                   f.FpSpreadClear_Sheet1.Cells(1, 0).Value = True
+                                                   f.OK_Button.PerformClick()
+                                               End Sub),
+              Expect(181))
+        Assert.Equal(1, GL_System.Project(p).Spindle(0).SysPara.Update)
+        Drive(Sub() Main.ONLINEMENU_TRACEARM_CLEAR.PerformClick(),
+              Reply(Of frmTraceArmControlerDataClear)(Sub(f)
+                                                           f.FpSpread1_Sheet1.Cells(0, 0).Value = True
+                                                           f.OK_Button.PerformClick()
+                                                       End Sub),
+              Until(Function() Not Application.OpenForms.OfType(Of frmTraceArmControlerDataClear).Any))
+        Assert.Equal(1, GL_System.Project(p).Spindle(0).TraceJobUseUpdate)
+    End Sub
+
+    ''' <summary>
+    ''' Job 6: Time setting: the monitor shows the controller's clock, and "Synchronous" sets it to
+    ''' the PC's time.
+    ''' </summary>
+    <Fact>
+    Public Sub TimeSetting()
+        Dim p As Integer = ReadNewProject()
+        WithController(Sub(hnr) Assert.Equal(1, New Hnr2K.mbDateTime(hnr, ID).WriteDateTime(ID, New DateTime(2020, 1, 2, 3, 4, 5))))
+        Dim fmt As String = If(gLang = "US_", "MM/dd/yyyy", "yyyy/MM/dd")
+        ' As the project tree opens it
+        Dim frm As New frmTimeSetup
+        frm.MdiParent = Main
+        frm.PIdx = p
+        frm.SIdx = 0
+        Drive(Sub() frm.Show(),
+              Reply(Of frmTimeSetup)(Sub(f) f.ButtonSt.PerformClick()),
+              Until(Function() frm.LabelCtlDate.Text = New DateTime(2020, 1, 2).ToString(fmt)),
+              Reply(Of frmTimeSetup)(Sub(f) f.ButtonExec.PerformClick()),
+              Until(Function() frm.LabelCtlDate.Text = DateTime.Now.ToString(fmt)),
+              Reply(Of frmTimeSetup)(Sub(f) f.ButtonEn.PerformClick()),
+              Until(Function() frm.ButtonSt.Enabled))
+        frm.Close()
+        Assert.False(GL_System.Project(p).Spindle(0).frmTimeSetup_Flag)
+        WithController(Sub(hnr) Assert.InRange((New Hnr2K.mbDateTime(hnr, ID).ReadDateTime(ID) - DateTime.Now).TotalSeconds, -10, 10))
+    End Sub
+
+End Class

@@ -1,0 +1,282 @@
+Imports Xunit
+Imports ZenvaLia
+Imports ZenvaLia.MdlHNRHeader
+
+' The run starts by putting the program's data where the program looks for it (ZenvaLiaTestHost)
+<Assembly: Xunit.TestFramework("Tests.ZenvaLiaTestHost", "Tests")>
+
+''' <summary>
+''' 005_ZenvaLia, issue 8: the program starts into its main window (with a project given on the
+''' command line), the Window and Help menus work, and closing with a changed project asks to
+''' save. Through the main window My.Application shows (its default instance) and the program's
+''' own dialogs, under Xvfb.
+''' </summary>
+Public Class ZenvaLiaTests
+    Implements IDisposable
+
+    Private main As frmMdiMain
+
+    Public Sub New()
+        ' The program starts from its first-run settings (security off, so no log-on)
+        Dim startData As String = MdlHNRCommon.GetBRIRITECSystemPath("\Temp") & "\ZenvaLia2_START_DATA.dat"
+        If IO.File.Exists(startData) Then IO.File.Delete(startData)
+        main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+        main.Show()
+        Pump(200)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        ' No project left open, so closing asks nothing
+        GL_System.Init()
+        If Not main.IsDisposed Then main.Close()
+        main.Dispose()
+        Pump(50)
+    End Sub
+
+    ''' <summary>Lets the window run its messages and timers for about ms milliseconds.</summary>
+    Private Shared Sub Pump(ByVal ms As Integer)
+        Dim until As DateTime = Now.AddMilliseconds(ms)
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop While Now < until
+    End Sub
+
+    ''' <summary>
+    ''' Runs act (which shows a modal window) and answers the first open window that fits with
+    ''' answer, as a user would; a window still open after 10 s is closed so nothing hangs.
+    ''' Returns whether such a window appeared.
+    ''' </summary>
+    Private Shared Function WithDialog(ByVal act As Action, ByVal fits As Func(Of Form, Boolean), ByVal answer As Action(Of Form)) As Boolean
+        Dim seen As Boolean = False
+        Dim started As DateTime = Now
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim open() As Form = Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToArray
+                                If (Now - started).TotalSeconds > 10 Then
+                                    ' Out of time: close what is open, the newest first
+                                    For k As Integer = open.Length - 1 To 0 Step -1
+                                        open(k).Close()
+                                    Next k
+                                    Exit Sub
+                                End If
+                                If seen Then Exit Sub
+                                For Each f As Form In open
+                                    If fits(f) Then
+                                        seen = True
+                                        answer(f)
+                                        Exit For
+                                    End If
+                                Next f
+                            End Sub
+        tm.Start()
+        Try
+            act()
+        Finally
+            tm.Stop()
+            tm.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Private Shared Function IsMessageBox(ByVal f As Form) As Boolean
+        Return f.GetType.Name = "MessageBoxForm"
+    End Function
+
+    ''' <summary>The text of a message box window (Mono keeps it in the form).</summary>
+    Private Shared Function MessageText(ByVal f As Form) As String
+        Dim fi As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return If(fi Is Nothing, f.Text, CStr(fi.GetValue(f)))
+    End Function
+
+    ''' <summary>
+    ''' File > New, as a user fills the dialog: a single-spindle project named name with the first
+    ''' tool and unit offered.
+    ''' </summary>
+    Private Sub NewProject(ByVal name As String)
+        Assert.True(WithDialog(Sub() main.FILEMENU_NEW.PerformClick(),
+                               Function(f) TypeOf f Is frmProjectNew,
+                               Sub(f)
+                                   Dim d As frmProjectNew = DirectCast(f, frmProjectNew)
+                                   d.TextBoxProName.Text = name
+                                   d.OK_Button.PerformClick()
+                               End Sub))
+        Pump(100)
+    End Sub
+
+    <Fact>
+    Public Sub Start_ShowsSplashAndMainWindowWithMenusToolbarAndEmptyProjectArea()
+        Using splash As New frmSplashScreen
+            splash.Show()
+            Pump(50)
+            Assert.Contains(splash.Controls.Cast(Of Control), Function(c) c.Text.StartsWith("Version "))
+        End Using
+
+        Assert.True(main.Visible)
+        Assert.True(main.IsMdiContainer)
+        Assert.Equal(5, main.MenuStrip.Items.Count)
+        Assert.True(main.ToolStrip.Items.Count > 0)
+        Assert.Equal(0, main.TabControlProject.TabCount)
+        Assert.False(main.PanelBase.Visible)
+        ' Without a project, what works on one is off
+        Assert.False(main.FILEMENU_SAVE.Enabled)
+        Assert.False(main.ONLINEMENU_WRITE.Enabled)
+        Assert.True(main.FILEMENU_NEW.Enabled)
+        ' The start set up what the screens read
+        Assert.Equal(0, GL_System.ProjectCnt)
+        Assert.True(gTreeViewMsg.Length > 41)
+        Pump(400)
+        Assert.NotEqual("", main.ToolStripStatusLabelDate.Text)
+    End Sub
+
+    <Fact>
+    Public Sub Start_WithProjectPathOnTheCommandLine_OpensThatProject()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ZenvaLiaTest_" & Guid.NewGuid.ToString("N") & ".hnr2b")
+        Try
+            NewProject("START8")
+            Assert.Equal(1, main.TabControlProject.TabCount)
+            GL_System.Project(0).iniFile.FILE_FILEDIRECTORY = path
+            ' Saving says so in a message box
+            WithDialog(Sub() MdlHNRCommon.projectWrite(GL_System.Project(0)), AddressOf IsMessageBox, Sub(f) f.Close())
+            Assert.True(IO.File.Exists(path))
+
+            ' A new start of the program with the path as its argument
+            GL_System.Init()
+            main.Close()
+            main.Dispose()
+            GL_StartArgv = path
+            main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+            main.Show()
+            Dim until As DateTime = Now.AddSeconds(10)
+            Do While main.TabControlProject.TabCount = 0 AndAlso Now < until
+                Pump(100)
+            Loop
+
+            Assert.Equal(1, main.TabControlProject.TabCount)
+            Assert.Equal("START8", main.TabControlProject.TabPages(0).Text)
+            Assert.Equal(path, GL_System.Project(0).iniFile.FILE_FILEDIRECTORY)
+            Assert.Equal("", GL_StartArgv)
+            Assert.True(GL_System.Project(0).TreeView1.Nodes.Count > 0)
+        Finally
+            GL_StartArgv = ""
+            If IO.File.Exists(path) Then IO.File.Delete(path)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WindowMenu_CascadesTilesAndClosesAllWindows()
+        Dim a As New Form With {.MdiParent = main, .Text = "A"}
+        Dim b As New Form With {.MdiParent = main, .Text = "B"}
+        a.Show()
+        b.Show()
+        Pump(100)
+
+        main.WINDOWSMENU_CASCADE.PerformClick()
+        Pump(100)
+        Assert.NotEqual(a.Location, b.Location)
+        Assert.Equal(b.Left - a.Left, b.Top - a.Top)
+
+        main.WINDOWSMENU_TILEV.PerformClick()
+        Pump(100)
+        Assert.Equal(a.Top, b.Top)
+        Assert.NotEqual(a.Left, b.Left)
+
+        main.WINDOWSMENU_TILEH.PerformClick()
+        Pump(100)
+        Assert.Equal(a.Left, b.Left)
+        Assert.NotEqual(a.Top, b.Top)
+
+        main.WINDOWSMENU_CLOSE.PerformClick()
+        Pump(100)
+        Assert.Empty(main.MdiChildren)
+        Assert.True(a.IsDisposed AndAlso b.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub HelpVersion_ShowsTheProgramAndFileVersion()
+        Dim version As String = Nothing
+        Assert.True(WithDialog(Sub() main.HELPMENU_VERSION.PerformClick(),
+                               Function(f) TypeOf f Is frmAbout,
+                               Sub(f)
+                                   Dim d As frmAbout = DirectCast(f, frmAbout)
+                                   version = d.LabelVersion.Text & " " & d.LabelFileVersion.Text
+                                   d.OKButton.PerformClick()
+                               End Sub))
+        Assert.Contains(GetType(frmMdiMain).Assembly.GetName.Version.ToString, version)
+        Assert.Contains(String.Format("{0:00}.{1:00}.{2:00}", CONST_MAJOR, CONST_MINOR, CONST_BUILD), version)
+    End Sub
+
+    <Fact>
+    Public Sub HelpHelp_WithTheHelpFileMissing_ShowsMessage37()
+        Dim text As String = Nothing
+        GL_HelpFile1 = IO.Path.Combine(IO.Path.GetTempPath(), "no such help file.pdf")
+        Assert.True(WithDialog(Sub() main.HELPMENU_HELP.PerformClick(), AddressOf IsMessageBox,
+                               Sub(f)
+                                   text = MessageText(f)
+                                   f.Close()
+                               End Sub))
+        Assert.Equal(gMsgBoxData(37).Split(","c)(4), text)
+    End Sub
+
+    <Fact>
+    Public Sub Close_WithAChangedProject_AsksToSaveAndCancelKeepsTheWindow()
+        NewProject("CLOSE8")
+        Assert.True(MdlHNRCommon.ChkUpdate(0) OrElse GL_System.Project(0).Update = 1)
+
+        ' Cancel (closing the question) keeps the program open
+        Dim asked As frmMsgBox = Nothing
+        Assert.True(WithDialog(Sub() main.Close(), Function(f) TypeOf f Is frmMsgBox,
+                               Sub(f)
+                                   asked = DirectCast(f, frmMsgBox)
+                                   f.Close()
+                               End Sub))
+        Pump(50)
+        Assert.Equal(0, asked.idx)
+        Assert.False(main.IsDisposed)
+        Assert.True(main.Visible)
+
+        ' No closes without saving
+        Assert.True(WithDialog(Sub() main.Close(), Function(f) TypeOf f Is frmMsgBox,
+                               Sub(f) DirectCast(f, frmMsgBox).Button2.PerformClick()))
+        Pump(50)
+        Assert.True(main.IsDisposed)
+    End Sub
+
+End Class
+
+
+''' <summary>
+''' Starts the test run: the program reads its database, ini\ and dat\ beside its executable
+''' (Application.StartupPath), which in a test run is the test host's folder, so the copies the
+''' build puts beside the tests are placed there too, anew at each run.
+''' </summary>
+Public Class ZenvaLiaTestHost
+    Inherits Xunit.Sdk.XunitTestFramework
+
+    Public Sub New(ByVal sink As Xunit.Abstractions.IMessageSink)
+        MyBase.New(sink)
+        Dim src As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim dst As String = Application.StartupPath
+        If IO.Path.GetFullPath(src).TrimEnd("/"c) = IO.Path.GetFullPath(dst).TrimEnd("/"c) Then Return
+        Try
+            Place(IO.Path.Combine(src, "HNRManagementData.db"), IO.Path.Combine(dst, "HNRManagementData.db"))
+            For Each dir As String In New String() {"ini", "dat"}
+                If Not IO.Directory.Exists(IO.Path.Combine(src, dir)) Then Continue For
+                IO.Directory.CreateDirectory(IO.Path.Combine(dst, dir))
+                For Each f As String In IO.Directory.GetFiles(IO.Path.Combine(src, dir))
+                    Place(f, IO.Path.Combine(dst, dir, IO.Path.GetFileName(f)))
+                Next f
+            Next dir
+        Catch ex As IO.IOException
+            ' The program's own tests then find no data and say so; the other parts' tests run on
+        Catch ex As UnauthorizedAccessException
+        End Try
+    End Sub
+
+    Private Shared Sub Place(ByVal src As String, ByVal dst As String)
+        If IO.File.Exists(src) Then
+            IO.File.Copy(src, dst, True)
+        End If
+    End Sub
+
+End Class
