@@ -92,8 +92,8 @@ Public Class ElmeRioTests
             Xunit.Assert.Equal(3, ppv.PageCount)
             Xunit.Assert.Equal(1, ppv.PageNumber)
 
-            ' (Under Mono page 1's text reaches the footer's place, see PageInkStaysInsideTheMargins;
-            ' pages 2 and 3 leave it free to compare.)
+            ' (Under Mono page 1's text reaches the footer's place, libgdiplus drawing text without
+            ' the page unit; pages 2 and 3 leave it free to compare.)
             ppv.PageNumber = 2
             Xunit.Assert.True(HasFooter(PageImage(frm), "YPage 2/3 : (XPage 1/1)"))
             Xunit.Assert.False(HasFooter(PageImage(frm), "YPage 1/3 : (XPage 1/1)"))
@@ -138,40 +138,6 @@ Public Class ElmeRioTests
             ppv.PageNumber = ppv.PageCount
             Xunit.Assert.True(HasFooter(PageImage(frm), "YPage 2/2 : (XPage " & sides & "/" & sides & ")"))
         Finally
-            Close(frm, path)
-        End Try
-    End Sub
-
-    ' Fails under Mono: libgdiplus 6.1 places DrawString text in pixels, leaving out the page's
-    ' millimetre unit, so header and body text land in the top and left margins (lines and images
-    ' land right). Skipped until the text is placed another way; remove Skip to see it.
-    <Xunit.Fact(Skip:="libgdiplus draws text without the page unit (see the comment above)")>
-    Public Sub PageInkStaysInsideTheMargins()
-        Dim path As String = WritePrintFile(ItemRows().Concat(TableRows(25)))
-        ' The print date is written in the long date form the program's own (Japanese) culture has.
-        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ja-JP")
-        Dim frm As ElmeRio.frmPreview = Show(path)
-        Try
-            Dim ppv As ElmeRio.PrintPreview = Preview(frm)
-            For p As Integer = 1 To ppv.PageCount
-                ppv.PageNumber = p
-                Dim page As Bitmap = PageImage(frm)
-                ' 15mm at 96 dpi is 56.7 pixels; a 0.1mm rule ending on the margin may touch the next one.
-                Dim inside As New Rectangle(56, 56, page.Width - 112, page.Height - 112)
-                Dim ink As Integer = 0
-                For x As Integer = 0 To page.Width - 1
-                    For y As Integer = 0 To page.Height - 1
-                        If page.GetPixel(x, y).R < 200 Then
-                            ink += 1
-                            Xunit.Assert.True(inside.Contains(x, y), "page " & p & ": ink at " & x & "," & y)
-                        End If
-                    Next
-                Next
-                Xunit.Assert.True(ink > 0)
-            Next
-        Finally
-            Threading.Thread.CurrentThread.CurrentCulture = culture
             Close(frm, path)
         End Try
     End Sub

@@ -27,18 +27,8 @@ Public Class OnlineTests
     End Property
 
     Public Sub New()
-        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        l.Start()
-        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
-        l.Stop()
-        ctl = Hnr2KController.Hnr2KController.Start(port)
+        ctl = Hnr2KController.Hnr2KController.Start(FreePort())
         AddHandler Application.ThreadException, onFault
-        ' The controller's tool is one of the program's tool models.
-        For Each adr As Integer In New Integer() {&H10, &HD0, &H500}
-            PutText(ctl.Register.HReg, adr, TOOL_TYPE)
-        Next adr
-        PutText(ctl.Register.HReg, 96, "1.0")
-        PutText(ctl.Register.HReg, 112, "1.0")
         ' Load of the main window starts the program: database, settings, GL_System.
         Main.Show()
         If faults.Count > 0 Then Throw New Exception("in the program: " & faults(0).ToString, faults(0))
@@ -170,17 +160,13 @@ Public Class OnlineTests
 
 #Region "Reading the controller directly"
 
-    Private Const TOOL_TYPE As String = "ETB-A050"
-
-    ' Shift_JIS text into registers, two bytes each, high byte first, ended by a zero byte.
-    Private Shared Sub PutText(ByVal regs() As Modbus.modMbRegister.AbstractRegisterEntity, ByVal adr As Integer, ByVal text As String)
-        Dim b() As Byte = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(text)
-        For i As Integer = 0 To b.Length \ 2
-            regs(adr + i).Value = 0
-            If i * 2 < b.Length Then regs(adr + i).HiByte = b(i * 2)
-            If i * 2 + 1 < b.Length Then regs(adr + i).LoByte = b(i * 2 + 1)
-        Next i
-    End Sub
+    Private Shared Function FreePort() As Integer
+        Dim l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
 
     ' Runs body with a connection of its own to the controller (the program's port is closed).
     Private Sub WithController(ByVal body As Action(Of Hnr2K.mbHnr2K))
@@ -262,6 +248,34 @@ Public Class OnlineTests
             Assert.Equal("127.0.0.1", .Spindle(0).Port.Lan.IPAddress)
             Assert.Equal(ctl.Port, .iniFile.COMM_PORTHNR)
         End With
+    End Sub
+
+    ''' <summary>
+    ''' The stand-in started as the other controller types the program tells apart (Lite, its
+    ''' default, in the tests above): Online > Read makes a project of that type with the
+    ''' stand-in's tool, and Online > Write sends it back.
+    ''' </summary>
+    <Theory>
+    <InlineData(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Standard, Enum_ControllerType.Handy2000, Hnr2KController.Hnr2KController.STR_TOOL_TYPE)>
+    <InlineData(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless, Enum_ControllerType.Handy2000CordLess, Hnr2KController.Hnr2KController.STR_TOOL_TYPE_CORDLESS)>
+    Public Sub ReadAndWriteEachControllerType(ByVal kind As Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE, ByVal type As Enum_ControllerType, ByVal tool As String)
+        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), kind)
+        Try
+            GL_InitIni.COMM_PORTHNR = other.Port
+            Dim p As Integer = ReadNewProject()
+            Assert.Equal(type, GL_System.Project(p).ControllerType)
+            Assert.Equal(tool, GL_System.Project(p).Spindle(0).SysInfo.strToolType)
+            ' The controller holds no project name (message 34: write anyway).
+            GL_System.Project(p).Spindle(0).SysPara.Update = 1
+            Drive(Sub() Main.ONLINEMENU_WRITE.PerformClick(),
+                  Reply(Of frmUpload)(Sub(f) f.OK_Button.PerformClick()),
+                  Expect(34, DialogResult.Yes),
+                  Until(Function() Not Application.OpenForms.OfType(Of frmUpload).Any))
+            Assert.Single(shown)
+            Assert.Equal(0, GL_System.Project(p).Spindle(0).SysPara.Update)
+        Finally
+            other.Stop()
+        End Try
     End Sub
 
     ''' <summary>

@@ -156,27 +156,14 @@ Public Class ParameterScreenTests
 
     ''' <summary>
     ''' Update reads the controller's system information (the stand-in on a free loopback port,
-    ''' which the project's own port settings point at) and the sheet shows it; it is kept with the
-    ''' project's file.
+    ''' which the project's own port settings point at; its tool is the project's, the first of the
+    ''' tool list) and the sheet shows it; it is kept with the project's file.
     ''' </summary>
     <Fact>
     Public Sub SystemInformationIsReadFromTheController()
         Dim ctl As Hnr2KController.Hnr2KController = StartController()
         Try
-            NewProject(Sub()
-                           PointAt(ctl)
-                           With GL_System.Project(0)
-                               ' the controller's tool is the project's
-                               For Each adr As Integer In New Integer() {&H10, &HD0, &H500}
-                                   PutText(ctl.Register.HReg, adr, .Spindle(0).SysInfo.strToolType)
-                               Next adr
-                               ' check value (48), initial zero (64), gear ratios (96, 112)
-                               PutText(ctl.Register.HReg, 48, "0")
-                               PutText(ctl.Register.HReg, 64, "0")
-                               PutText(ctl.Register.HReg, 96, .Spindle(0).SysInfo.dblToolIntGear.ToString)
-                               PutText(ctl.Register.HReg, 112, .Spindle(0).SysInfo.dblToolExtGear.ToString)
-                           End With
-                       End Sub, Enum_ControllerType.Handy2000Lite)
+            NewProject(Sub() PointAt(ctl), Enum_ControllerType.Handy2000Lite)
             Dim frm As frmSystemSetup = OpenFromTree(Of frmSystemSetup)(2)
             Dim sheet As FarPoint.Win.Spread.SheetView = Find(Of FarPoint.Win.Spread.FpSpread)(frm, "FpSpread1").ActiveSheet
             Assert.Equal(GL_System.Project(0).Spindle(0).SysInfo.strToolType, CStr(sheet.GetValue(0, 1)))
@@ -185,6 +172,7 @@ Public Class ParameterScreenTests
             Pump()
 
             Assert.Empty(m_Messages)
+            Assert.Equal(Hnr2KController.Hnr2KController.STR_TOOL_TYPE, CStr(sheet.GetValue(0, 1)))
             Assert.Equal(Hnr2KController.Hnr2KController.STR_SH_VERSION, GL_System.Project(0).Spindle(0).SysInfo.strSHVer)
             Assert.Equal(Hnr2KController.Hnr2KController.STR_H8S_VERSION & "-" & Hnr2KController.Hnr2KController.STR_SH_VERSION, CStr(sheet.GetValue(0, 9)))
             ' written with the project (projectRead of this Lite project can fail: reported)
@@ -194,16 +182,6 @@ Public Class ParameterScreenTests
         Finally
             ctl.Stop()
         End Try
-    End Sub
-
-    ' Shift_JIS text into registers, two bytes each, high byte first, ended by a zero byte.
-    Private Shared Sub PutText(ByVal regs() As Modbus.modMbRegister.AbstractRegisterEntity, ByVal adr As Integer, ByVal text As String)
-        Dim b() As Byte = System.Text.Encoding.GetEncoding("Shift_JIS").GetBytes(text)
-        For i As Integer = 0 To b.Length \ 2
-            regs(adr + i).Value = 0
-            If i * 2 < b.Length Then regs(adr + i).HiByte = b(i * 2)
-            If i * 2 + 1 < b.Length Then regs(adr + i).LoByte = b(i * 2 + 1)
-        Next i
     End Sub
 
     <Fact>

@@ -367,8 +367,8 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' Job 3: write the ladder to the controller stand-in, read it back, verify, start and stop
-    ''' the PLC, monitor an input and force an output on and off.
+    ''' Job 3: write the ladder to the controller stand-in, read it back, verify, stop and start
+    ''' the PLC (its lamp shows STOP, then RUN), monitor an input and force an output on and off.
     ''' </summary>
     <Fact>
     Public Sub ControllerWriteReadMonitorForce()
@@ -398,8 +398,10 @@ Public Class PlcLadderTests
 
                 frm.btnPlcStop.PerformClick()
                 Assert.Equal(1, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_SQ_STOP).Value)
+                Assert.Equal("STOP", frm.LabelPlcStat.Text)
                 frm.btnPlcStart.PerformClick()
                 Assert.Equal(0, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_SQ_STOP).Value)
+                Assert.Equal("RUN", frm.LabelPlcStat.Text)
 
                 ctl.Register.ISts(Hnr2K.mbHnr2K.STATUS_IN01).Value = 1
                 frm.btnMonStart.PerformClick()

@@ -167,6 +167,27 @@ Public Class ProgramParameterTests
         Xunit.Assert.Equal(1, ZenvaLia.MdlHNRHeader.GL_System.Project(0).Spindle(0).ProgPara.CH(0).CH01_02_FASTENING_METHOD)
     End Sub
 
+    ''' <summary>
+    ''' Easy Pulse: drive mode PULSE, PULSE OUT THROTTLE ticked and the OUTPUT slider moved; the
+    ''' pulse level follows the tool's rated torque, read from its type name, and the slider's place
+    ''' is kept in the channel (sheet row 137).
+    ''' </summary>
+    <Xunit.Fact>
+    Public Sub OutputSliderSetsThePulseLevel()
+        Dim frm As ZenvaLia.frmProgramParameterSetup = OpenScreen()
+        Find(Of TabControl)(frm, "TabControl_EasyEdit_EasyPulse").SelectedIndex = 1
+        Pump()
+        Find(Of ComboBox)(frm, "cmbMode_Pulse").SelectedIndex = 1
+        Find(Of CheckBox)(frm, "Chk_EasyPulse").Checked = True
+        Dim output As TrackBar = Find(Of TrackBar)(frm, "Trk_EasyPulse_Out")
+        Xunit.Assert.True(output.Enabled)
+        ' what a drag of the slider does: a new value, then Scroll
+        output.Value = 2
+        CallPrivate(output, "OnScroll", {EventArgs.Empty})
+        Pump()
+        Xunit.Assert.Equal(2, CInt(DetailSpread(frm).ActiveSheet.GetValue(137, COL_CH1)))
+    End Sub
+
     <Xunit.Fact>
     Public Sub OutOfRangeSpanIsRefusedWithTheRangeMessage()
         Dim frm As ZenvaLia.frmProgramParameterSetup = OpenScreen()

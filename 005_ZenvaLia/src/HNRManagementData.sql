@@ -9,6 +9,7 @@ CREATE TABLE ControlDataForms (Form TEXT NOT NULL, Control TEXT NOT NULL, NameJp
 CREATE TABLE ConstantData (Control TEXT NOT NULL, No INTEGER NOT NULL, DataJp TEXT, DataUs TEXT, DataCn TEXT, DataUsOEM TEXT,
   Data1 TEXT, Data2 TEXT, Data3 TEXT, Data4 TEXT, Data5 TEXT, Data6 TEXT, PRIMARY KEY (Control, No));
 -- Tool models (frmProjectNew lists them; the Used* flags pick the controller types). VerFrom 0: no version limit.
+-- Model/Type as the code reads them: 5th character P a pulse type, characters 7-9 the rated torque, last S/A/P straight/angle/pistol; cordless 12 characters.
 CREATE TABLE ToolModel (No INTEGER PRIMARY KEY, Model TEXT NOT NULL, Type TEXT NOT NULL, GearRatio DOUBLE NOT NULL, ExtRatio DOUBLE NOT NULL,
   RateTRQ INTEGER NOT NULL, MotorSpeed INTEGER NOT NULL, DecGearRatio DOUBLE NOT NULL, PulseProhibition DOUBLE NOT NULL, VerFrom DOUBLE NOT NULL, VerTo DOUBLE NOT NULL,
   PulseTool BOOLEAN, PulseOnly BOOLEAN, OEM BOOLEAN, isZigbee BOOLEAN, UsedByNormal BOOLEAN, ValidVerNormal TEXT NOT NULL,
@@ -1098,14 +1099,14 @@ INSERT INTO ConstantData VALUES ('frmFieldbusIOAssign_DataList_OutBit', 8, 'Torq
 INSERT INTO ConstantData VALUES ('frmFieldbusIOAssign_DataList_OutBit', 9, 'Angle low', 'Angle low', 'Angle low', 'Angle low', '0', '0', '0009', '0', NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmFieldbusIOAssign_DataList_OutBit', 10, 'Angle high', 'Angle high', 'Angle high', 'Angle high', '0', '0', '000A', '0', NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmFieldbusIOAssign_DataList_OutBit', 11, 'Tool locked', 'Tool locked', 'Tool locked', 'Tool locked', '0', '0', '000B', '0', NULL, NULL);
-INSERT INTO ToolModel VALUES (1, 'ETB-A050', 'ETB-A050', 26.0, 1.0, 500, 3000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 1, '0000', 0, '0000', 0);
-INSERT INTO ToolModel VALUES (2, 'ETB-A120', 'ETB-A120', 40.0, 1.0, 1200, 2000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 1, '0000', 0, '0000', 0);
-INSERT INTO ToolModel VALUES (3, 'ETB-A300', 'ETB-A300', 72.0, 1.0, 3000, 1200, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
-INSERT INTO ToolModel VALUES (4, 'ETH-A040', 'ETH-A040', 16.0, 1.0, 400, 6000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 1);
-INSERT INTO ToolModel VALUES (5, 'EPT-A080', 'EPT-A080', 20.0, 1.0, 800, 4000, 1.0, 30.0, 0, 0, 1, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
-INSERT INTO ToolModel VALUES (6, 'EPO-A060', 'EPO-A060', 20.0, 1.0, 600, 4000, 1.0, 30.0, 0, 0, 1, 1, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (1, 'ETB-A1050-S', 'ETB-A1050-S', 26.0, 1.0, 500, 3000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 1, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (2, 'ETB-A1120-S', 'ETB-A1120-S', 40.0, 1.0, 1200, 2000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 1, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (3, 'ETB-A1300-S', 'ETB-A1300-S', 72.0, 1.0, 3000, 1200, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (4, 'ETH-A1040-S', 'ETH-A1040-S', 16.0, 1.0, 400, 6000, 1.0, 0.0, 0, 0, 0, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 1);
+INSERT INTO ToolModel VALUES (5, 'EPT-P1080-P', 'EPT-P1080-P', 20.0, 1.0, 800, 4000, 1.0, 30.0, 0, 0, 1, 0, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (6, 'EPO-P1060-P', 'EPO-P1060-P', 20.0, 1.0, 600, 4000, 1.0, 30.0, 0, 0, 1, 1, 0, 0, 1, '0000', 0, '0000', 0, '0000', 0);
 INSERT INTO ToolModel VALUES (7, 'ECL-A0100000', 'ECL-A0100000', 26.0, 1.0, 1000, 2500, 1.0, 0.0, 0, 0, 0, 0, 0, 1, 0, '0000', 0, '0000', 1, '0000', 0);
-INSERT INTO ToolModel VALUES (8, 'OEM-A120', 'OEM-A120', 40.0, 1.0, 1200, 2000, 1.0, 0.0, 0, 0, 0, 0, 1, 0, 1, '0000', 0, '0000', 0, '0000', 0);
+INSERT INTO ToolModel VALUES (8, 'OEM-A1120-S', 'OEM-A1120-S', 40.0, 1.0, 1200, 2000, 1.0, 0.0, 0, 0, 0, 0, 1, 0, 1, '0000', 0, '0000', 0, '0000', 0);
 INSERT INTO NGTable VALUES ('NG_TABLE', 0, '0', 'OK');
 INSERT INTO NGTable VALUES ('NG_TABLE', 1, '1', 'Final torque low');
 INSERT INTO NGTable VALUES ('NG_TABLE', 2, '2', 'Final torque high');

@@ -1,13 +1,14 @@
 ' Stand-in for the screw-fastening controller, a device that is not in the repository: a Modbus
 ' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
-' written, fills the system-information and status registers the Hnr2K classes read, and clears
-' each handshake coil once it has served the request.
+' written, fills the system-information and status registers the Hnr2K classes read with one tool
+' of the program's tool list (HNRManagementData ToolModel), keeps the PLC sequence status, and
+' clears each handshake coil once it has served the request.
 Imports System.Threading
 Imports Modbus
 
 ''' <summary>
-''' One controller on a loopback port: Start(port) serves until [Stop]. Main does the same for the
-''' port given on the command line.
+''' One controller on a loopback port: Start(port, type) serves until [Stop]. Main does the same for
+''' the port and type given on the command line.
 ''' </summary>
 Public Class Hnr2KController
 
@@ -22,21 +23,51 @@ Public Class Hnr2KController
     Public Const EXTMF_ADR_MAX As Integer = &HFFFF
 
     ''' <summary>
-    ''' System information that the program checks when it connects: a Lite H8S version, an SH
-    ''' version of type 1 (first digit) and level &amp;H14, a controller model with a bus part after
-    ''' the hyphen, and one spindle.
+    ''' The controller types the program tells apart by the H8S version it reads.
+    ''' </summary>
+    Public Enum ENUM_CTRL_TYPE
+        Standard
+        Lite
+        Cordless
+    End Enum
+
+    ''' <summary>
+    ''' System information that the program checks when it connects: the H8S version of the type
+    ''' (Standard: second character 2-3, characters 2-5 at least 3111; Lite "HA"; Cordless "IA"),
+    ''' an SH version of type 1 (first digit) and level &amp;H14, a controller model with a bus
+    ''' part after the hyphen, and one spindle.
     ''' </summary>
     Public Const STR_H8S_VERSION As String = "HA"
+    Public Const STR_H8S_VERSION_STANDARD As String = "V3111"
+    Public Const STR_H8S_VERSION_CORDLESS As String = "IA"
     Public Const STR_SH_VERSION As String = "1400"
     Public Const STR_CONTROLLER_TYPE As String = "CTRL-FB"
-    Public Const STR_TOOL_TYPE As String = "ETB-A050"
     Public Const STR_SERIAL_NO As String = "0001"
     Public Const SPINDLE_COUNT As Integer = 1
+
+    ''' <summary>
+    ''' The tool: ToolModel rows 1 (Standard and Lite) and 7 (Cordless) of the program's database,
+    ''' with their gear ratios; a calibrated check value and initial zero of 0.
+    ''' </summary>
+    Public Const STR_TOOL_TYPE As String = "ETB-A1050-S"
+    Public Const STR_TOOL_TYPE_CORDLESS As String = "ECL-A0100000"
+    Public Const STR_TOOL_INT_GEAR As String = "26.0"
+    Public Const STR_TOOL_EXT_GEAR As String = "1.0"
+    Public Const STR_TOOL_CALIBRATION As String = "0"
+
+    ''' <summary>
+    ''' The program's own port (MdlHNRHeader COMM_PORTHNR).
+    ''' </summary>
+    Public Const DEFAULT_PORT As Integer = 6565
 
     ' Coils that hold a state rather than a request, inside the handshake range
     Private Const COIL_CAL_CONTROL_ON As Integer = &H103
     Private Const COIL_CAL_CONTROL_OFF As Integer = &H104
     Private Const COIL_SQ_STOP As Integer = &H14D
+    ' PLC sequence status (input register) and its values
+    Private Const INPUT_SEQUENCE_STATUS As Integer = &HB00
+    Private Const PLC_SEQUENCE_STATUS_RUN As Integer = 1
+    Private Const PLC_SEQUENCE_STATUS_STOP As Integer = 2
     Private Const COIL_CLR_SYS_ERR As Integer = &H120
     Private Const COIL_READ_CLOCK As Integer = &H122
     Private Const COIL_WRITE_CLOCK As Integer = &H123
@@ -71,7 +102,7 @@ Public Class Hnr2KController
         End Get
     End Property
 
-    Private Sub New(ByVal port As Integer)
+    Private Sub New(ByVal port As Integer, ByVal ctrlType As ENUM_CTRL_TYPE)
         pPort = port
         pData = New modMbRegister(COIL_ADR_MAX, INPUT_STATUS_ADR_MAX, INPUT_REGISTER_ADR_MAX, HOLD_REGISTER_ADR_MAX, EXTMF_FNO_MAX, EXTMF_ADR_MAX)
         ' Request coils of the system area (&HF0 to &H161), teaching and Zigbee
@@ -88,15 +119,15 @@ Public Class Hnr2KController
         For i As Integer = &H8020 To &H8026
             pHandshake.Add(i)
         Next
-        SetSystemInfo()
+        SetSystemInfo(ctrlType)
     End Sub
 
     ''' <summary>
-    ''' Starts a controller listening on port (TCP), serving on a thread of its own. Throws when
-    ''' the port cannot be opened.
+    ''' Starts a controller of the given type listening on port (TCP), serving on a thread of its
+    ''' own. Throws when the port cannot be opened.
     ''' </summary>
-    Public Shared Function Start(ByVal port As Integer) As Hnr2KController
-        Dim ctl As New Hnr2KController(port)
+    Public Shared Function Start(ByVal port As Integer, Optional ByVal ctrlType As ENUM_CTRL_TYPE = ENUM_CTRL_TYPE.Lite) As Hnr2KController
+        Dim ctl As New Hnr2KController(port, ctrlType)
         ctl.pThread = New Thread(AddressOf ctl.ServeProc)
         ctl.pThread.IsBackground = True
         ctl.pThread.SetApartmentState(ApartmentState.STA)
@@ -118,16 +149,22 @@ Public Class Hnr2KController
     End Sub
 
     ''' <summary>
-    ''' Usage: Hnr2KController PORT. Serves unit 1 until Ctrl+C.
+    ''' Usage: Hnr2KController [PORT] [standard|lite|cordless] (6565, lite when left out). Serves
+    ''' unit 1 until Ctrl+C.
     ''' </summary>
     Public Shared Sub Main(ByVal args() As String)
-        Dim port As Integer
-        If args.Length < 1 OrElse Not Integer.TryParse(args(0), port) Then
-            Console.Error.WriteLine("usage: Hnr2KController PORT")
-            Environment.Exit(2)
-        End If
-        Dim ctl As Hnr2KController = Start(port)
-        Console.WriteLine("Hnr2KController: unit 1 on 127.0.0.1:" & port.ToString & " (Ctrl+C ends)")
+        Dim port As Integer = DEFAULT_PORT
+        Dim ctrlType As ENUM_CTRL_TYPE = ENUM_CTRL_TYPE.Lite
+        For Each a As String In args
+            If IsNumeric(a) Then
+                port = CInt(a)
+            ElseIf Not [Enum].TryParse(a, True, ctrlType) Then
+                Console.Error.WriteLine("usage: Hnr2KController [PORT] [standard|lite|cordless]")
+                Environment.Exit(2)
+            End If
+        Next
+        Dim ctl As Hnr2KController = Start(port, ctrlType)
+        Console.WriteLine("Hnr2KController: " & ctrlType.ToString & " controller, unit 1 on 127.0.0.1:" & port.ToString & " (Ctrl+C ends)")
         Dim done As New ManualResetEvent(False)
         AddHandler Console.CancelKeyPress, Sub(sender, e)
                                                e.Cancel = True
@@ -173,8 +210,10 @@ Public Class Hnr2KController
         End Try
     End Sub
 
-    ' Serves each request coil that a client has set, then clears it.
+    ' Serves each request coil that a client has set, then clears it. The PLC sequence runs
+    ' while the stop coil is off.
     Private Sub ServeHandshake()
+        pData.IReg(INPUT_SEQUENCE_STATUS).Value = If(pData.Coil(COIL_SQ_STOP).Value = 0, PLC_SEQUENCE_STATUS_RUN, PLC_SEQUENCE_STATUS_STOP)
         For Each adr As Integer In pHandshake
             If pData.Coil(adr).Value = 0 Then Continue For
             Select Case adr
@@ -208,16 +247,30 @@ Public Class Hnr2KController
         pData.HReg(HOLD_NOW_YEAR_MONTH + 2).LoByte = CByte(value.Second)
     End Sub
 
-    ' Texts of the tool and controller block (holding registers), the versions (input registers)
+    ' Texts of the tool and controller block (holding registers: serial, tool types, check value,
+    ' initial zero, gear ratios), the versions (input registers), the controller serial (file 2)
     ' and the spindle count.
-    Private Sub SetSystemInfo()
+    Private Sub SetSystemInfo(ByVal ctrlType As ENUM_CTRL_TYPE)
+        Dim tool As String = If(ctrlType = ENUM_CTRL_TYPE.Cordless, STR_TOOL_TYPE_CORDLESS, STR_TOOL_TYPE)
         SetText(pData.HReg, &H0, STR_SERIAL_NO)
-        SetText(pData.HReg, &H10, STR_TOOL_TYPE)
-        SetText(pData.HReg, &HD0, STR_TOOL_TYPE)
-        SetText(pData.HReg, &H500, STR_TOOL_TYPE)
+        SetText(pData.HReg, &H10, tool)
+        SetText(pData.HReg, &H30, STR_TOOL_CALIBRATION)
+        SetText(pData.HReg, &H40, STR_TOOL_CALIBRATION)
+        SetText(pData.HReg, &H60, STR_TOOL_INT_GEAR)
+        SetText(pData.HReg, &H70, STR_TOOL_EXT_GEAR)
+        SetText(pData.HReg, &HD0, tool)
+        SetText(pData.HReg, &H500, tool)
         SetText(pData.HReg, &H510, STR_CONTROLLER_TYPE)
-        SetText(pData.IReg, &H0, STR_H8S_VERSION)
+        Select Case ctrlType
+            Case ENUM_CTRL_TYPE.Standard
+                SetText(pData.IReg, &H0, STR_H8S_VERSION_STANDARD)
+            Case ENUM_CTRL_TYPE.Cordless
+                SetText(pData.IReg, &H0, STR_H8S_VERSION_CORDLESS)
+            Case Else
+                SetText(pData.IReg, &H0, STR_H8S_VERSION)
+        End Select
         SetText(pData.IReg, &H4, STR_SH_VERSION)
+        SetText(Enumerable.Range(0, 8).Select(Function(i) pData.ExMF(2, i)).ToArray(), 0, STR_SERIAL_NO)
         SetText(pData.IReg, &H170, "0001")
         ' Spindles in use and spindles available
         pData.IReg(1546).Value = SPINDLE_COUNT
