@@ -381,6 +381,89 @@ Public Class ProjectFileTests
         Next pick
     End Sub
 
+    ''' <summary>
+    ''' Issue 22: a kgf.m and an in.lbs project of the list's second tool come back from Save and
+    ''' Open with the program values they were saved with (each default fits its 16-bit field).
+    ''' </summary>
+    <Fact>
+    Public Sub SaveThenOpen_KgfmAndInlbsProjects_KeepTheirProgramValues()
+        For Each unit As Integer In {enmUnit.Kgfm, enmUnit.inlbs}
+            Dim u As Integer = unit
+            Assert.True(WithDialog(Of frmProjectNew)(Sub() main.FILEMENU_NEW.PerformClick(),
+                                                     Sub(d)
+                                                         d.TextBoxProName.Text = "UNIT" & u.ToString
+                                                         d.ComboBoxUnit.SelectedIndex = u
+                                                         d.ComboBoxTool.SelectedIndex = 1
+                                                         d.OK_Button.PerformClick()
+                                                     End Sub))
+            Pump(100)
+            Dim idx As Integer = Current
+            Dim path As String = IO.Path.Combine(m_Dir, "unit" & u.ToString & ".hnr2b")
+            GL_System.Project(idx).iniFile.FILE_FILEDIRECTORY = path
+            GL_System.Project(idx).Update = 1
+            main.FILEMENU_SAVE.PerformClick()
+            Pump(200)
+            Dim saved As STR_CH = GL_System.Project(idx).Spindle(0).ProgPara.CH(0)
+            Assert.Equal(0, main.projectOpen(path))
+            Pump(100)
+            ' (read again into the same project)
+            Dim opened As STR_CH = GL_System.Project(idx).Spindle(0).ProgPara.CH(0)
+            Assert.Equal(u, GL_System.Project(idx).Spindle(0).SysPara.S_PRM_UNIT)
+            For Each fi As Reflection.FieldInfo In GetType(STR_CH).GetFields()
+                Assert.Equal(fi.Name & "=" & CStr(fi.GetValue(saved)), fi.Name & "=" & CStr(fi.GetValue(opened)))
+            Next fi
+        Next unit
+    End Sub
+
+    ''' <summary>
+    ''' Issue 22: File > Export to a drive folder writes a Handy2000Lite project to BANK00 under a
+    ''' folder standing as a mount point, File > Import lists that bank with the project's name and
+    ''' reads it back as a new project with the same values. The mount point "/" offers its banks
+    ''' (a plain folder at the root, not a network path).
+    ''' </summary>
+    <Fact>
+    Public Sub ExportToADriveFolder_AndImportBackFromIt()
+        NewProject("BANK9", Enum_ControllerType.Handy2000Lite, 1)
+        With GL_System.Project(Current).Spindle(0)
+            .ProgPara.CH(0).CH01_10_TARGET_TRQ = 321
+            .ProgPara.CH(0).CH01_54_DRIVE_SLOPE = 44
+            .JobPara.Job(0).JOB01_JOB_NAME = "JOB-ONE"
+            .SysPara.S_PRM_SAFETY_TIME = 7
+            .ChUse(0) = 1
+            .JobUse(0) = 1
+        End With
+        ' the drive (the folder as a mount point) and the bank picked as the user does
+        Dim rootBanks As Integer = -1
+        Dim listed As String = ""
+        Dim pick As Func(Of Boolean, Action(Of frmImport)) =
+            Function(export) Sub(f)
+                                 If export Then
+                                     f.ListViewDrive.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "/").Selected = True
+                                     rootBanks = f.ComboBoxBank.Items.Count
+                                     f.ListViewDrive.SelectedItems(0).Selected = False
+                                 End If
+                                 f.ListViewDrive.Items.Add(m_Dir).Selected = True
+                                 f.ComboBoxBank.SelectedIndex = 0
+                                 listed = f.ComboBoxBank.Text & " " & f.LabelProjectName.Text
+                                 f.Button_OK.PerformClick()
+                             End Sub
+        Assert.True(WithDialog(Of frmImport)(Sub() main.FILEMENU_EXPORT.PerformClick(), pick(True)))
+        Assert.Equal(ModelEH2LFileSystem.MAX_BANK, rootBanks)
+        Assert.True(IO.File.Exists(IO.Path.Combine(m_Dir, "EH2L", "BANK00", "CD01", "SYSTEMINFO.TXT")), String.Join(" / ", m_Messages))
+
+        Assert.True(WithDialog(Of frmImport)(Sub() main.FILEMENU_IMPORT.PerformClick(), pick(False)))
+        Pump(100)
+        Assert.Equal("00 BANK9", listed)
+        Assert.Equal(2, GL_System.ProjectCnt)
+        With GL_System.Project(Current)
+            Assert.Equal("BANK9", .Name)
+            Assert.Equal(Enum_ControllerType.Handy2000Lite, .ControllerType)
+            Assert.Equal({321, 44}, {CInt(.Spindle(0).ProgPara.CH(0).CH01_10_TARGET_TRQ), CInt(.Spindle(0).ProgPara.CH(0).CH01_54_DRIVE_SLOPE)})
+            Assert.Equal("JOB-ONE", .Spindle(0).JobPara.Job(0).JOB01_JOB_NAME.TrimEnd(ControlChars.NullChar))
+            Assert.Equal(7, CInt(.Spindle(0).SysPara.S_PRM_SAFETY_TIME))
+        End With
+    End Sub
+
     <Fact>
     Public Sub Rename_TabDoubleClick_ChangesTheProjectAndSpindleNames()
         NewProject("OLD9", Enum_ControllerType.Handy2000, 2)

@@ -120,9 +120,10 @@ Public Class ModelEH2LFileSystem
 
     Public Sub SetFolderPath(drv As String, Optional optFolder As String = "")
 
-	    ' Backslashes are removed so "F:\" and "F:" both give "F:". A non-empty optFolder replaces
+	    ' Backslashes and a closing slash are removed so "F:\" and "F:" both give "F:", and the
+	    ' mount point "/" gives "" (the folder \EH2L at the root). A non-empty optFolder replaces
 	    ' the drive and is used as given.
-	    strBankPath = drv.Replace("\", "")
+	    strBankPath = drv.Replace("\", "").TrimEnd("/"c)
 	    If Not String.IsNullOrEmpty(optFolder) Then
 	        strBankPath = optFolder
 	    End If
@@ -477,7 +478,7 @@ Public Class ModelEH2LFileSystem
         ' Only the file names are added. retArr must be created by the caller, and it is appended
         ' to, not cleared.
         For Each f As String In files
-            retArr.Add(f.Substring(f.LastIndexOf("\") + 1))
+            retArr.Add(IO.Path.GetFileName(f))
 
         Next
         ' Returns False when there are fewer .hpm files than loaded definitions, but retArr is

@@ -62,7 +62,8 @@ Partial Public Class frmMdiMain
             Export_MAJOR(v) = If(v < 2, CONST_MAJOR, v)
             Export_MINOR(v) = 0
             Export_BUILD(v) = 0
-            Export_FileSystemVersion(v) = String.Format("{0:00}.{1:00}", Export_MAJOR(v), Export_MINOR(v))
+            ' the controller SH software version (hex text) a BANK export gives a project without one
+            Export_FileSystemVersion(v) = "1400"
             Export_FileSystemVersion_Zigbee(v) = Export_FileSystemVersion(v)
         Next v
         GL_BpsTbl = New String() {"1200", "2400", "4800", "9600", "19200", "38400", "57600", "115200"}
