@@ -373,6 +373,103 @@ Public Class ParameterScreenTests
 
 #End Region
 
+#Region "Screens used as a user uses them (issue 21)"
+
+    ''' <summary>
+    ''' The ToolsNet fields entered in turn as the user clicks or tabs into them: each shows its
+    ''' range, and the typed values are kept with OK.
+    ''' </summary>
+    <Fact>
+    Public Sub ToolsNetFieldsShowTheirRangeAndKeepTypedValues()
+        NewProject()
+        Dim frm As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
+        frm.CheckboxUsed.Checked = True
+        frm.txtIpAddress.Select()
+        Pump()
+        Assert.Equal("Range: 0.0.0.0 - 255.255.255.255", frm.StatusLbl.Text)
+        frm.txtIpAddress.Text = "192.168.0.9"
+        frm.UNumPimPort.Select()
+        Pump()
+        Assert.Equal("Range: 0 - 65535", frm.StatusLbl.Text)
+        frm.UNumPimPort.Text = "6001"
+        frm.UNumEH2Port.Select()
+        Pump()
+        frm.btnOK.PerformClick()
+        Pump()
+        With GL_System.Project(0).Spindle(0).ToolsNetSetupData
+            Assert.Equal({1, 6001, 192, 9}, {.ToolsNetSel, .PIMPortNumber, .ToolsNetIpAdd1, .ToolsNetIpAdd4})
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' Jobs 1 to 3 added and kept with OK show again when the screen is opened anew, and OK there
+    ''' keeps all three.
+    ''' </summary>
+    <Fact>
+    Public Sub JobsShowAgainWhenTheScreenIsReopened()
+        NewProject()
+        Dim frm As frmJobParameterSetup = OpenFromTree(Of frmJobParameterSetup)(12)
+        m_Steps.Enqueue(Function()
+                            Dim dlg As frmVariousParameterNew = Dialog(Of frmVariousParameterNew)()
+                            If dlg Is Nothing Then Return False
+                            For n As Integer = 1 To 3
+                                TickNumber(dlg, n)
+                            Next
+                            Find(Of Button)(dlg, "OK_Button").PerformClick()
+                            Return True
+                        End Function)
+        frm.Btn_AddDel.PerformClick()
+        Pump()
+        frm.OK_Button.PerformClick()
+        Pump()
+        frm.Close()
+        Pump()
+
+        frm = OpenFromTree(Of frmJobParameterSetup)(12)
+        Dim sheet As FarPoint.Win.Spread.SheetView = frm.FpSpread.ActiveSheet
+        Assert.Equal({True, True, True}, {3, 5, 7}.Select(Function(c) sheet.Columns(c).Visible).ToArray())
+        frm.OK_Button.PerformClick()
+        Pump()
+        Assert.Equal({1, 1, 1}, GL_System.Project(0).Spindle(0).JobUse.Take(3).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' The fieldbus screen lists its four kinds of signals; an internal input bit assigned to the
+    ''' input map and a one-word output datum assigned to the output map come back as assigned
+    ''' when the screen is opened again after OK.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldbusAssignmentComesBackAsAssigned()
+        NewProject()
+        Dim frm As frmFieldBusIOAssign = OpenFromTree(Of frmFieldBusIOAssign)(27)
+        ' the list header names the list shown (the first one unless a focused option took over)
+        Assert.Equal(frm.Controls.OfType(Of RadioButton)().Single(Function(r) r.Checked).Text, frm.LabelPushName.Text)
+        Assert.Equal("64", frm.LabelCntINMax.Text)
+        Dim lists() As FarPoint.Win.Spread.SheetView = {frm.FpSpread_InsideINIO, frm.FpSpread_InsideINData, frm.FpSpread_InsideOUTIO, frm.FpSpread_InsideOUTData}
+        Assert.Equal({"Start", "ID number", "Ready", "Final torque"}, lists.Select(Function(l) CStr(l.GetValue(0, 0))).ToArray())
+
+        frm.RadioButtonInsideINIO.Checked = True
+        frm.FpSpread_InsideINIO.SetActiveCell(0, 0)
+        frm.FpSpread_FieldbusIN.SetActiveCell(0, 15)
+        frm.ButtonToIn1.PerformClick()
+        frm.TabControl1.SelectedIndex = 1
+        frm.RadioButtonInsideOUTDATA.Checked = True
+        frm.FpSpread_InsideOUTData.SetActiveCell(0, 0)
+        frm.FpSpread_FieldbusOUT.SetActiveCell(0, 0)
+        frm.ButtonToIn1.PerformClick()
+        frm.OK_Button.PerformClick()
+        Pump()
+        frm.Close()
+        Pump()
+
+        frm = OpenFromTree(Of frmFieldBusIOAssign)(27)
+        Assert.Equal("Start", CStr(frm.FpSpread_FieldbusIN.GetValue(0, 15)))
+        Assert.Equal("Final torque", CStr(frm.FpSpread_FieldbusOUT.GetValue(0, 0)))
+        Assert.Equal(1, frm.FpSpread_FieldbusOUT.Cells(0, 0).RowSpan)
+    End Sub
+
+#End Region
+
 #Region "Multi-channel parameters"
 
     ''' <summary>

@@ -471,4 +471,64 @@ Public Class PlcLadderTests
         End Using
     End Sub
 
+    ' Clicks once the monitor's tick holds the port, in the middle of its reading (the reads keep
+    ' handling clicks); a click that does not return in 5 s is noted and the port let go, so the
+    ' test ends. True when the click returned by itself.
+    Private Shared Function ClickWhileReading(ByVal click As Action) As Boolean
+        Dim state As Integer = 0
+        Dim hung As Boolean = False
+        Using tmr As New Timer With {.Interval = 5}, guard As New Timer With {.Interval = 5000}
+            AddHandler tmr.Tick, Sub()
+                                     If state <> 0 OrElse Not GL_System.Project(0).Spindle(0).BusyFlag Then Exit Sub
+                                     state = 1
+                                     guard.Start()
+                                     click()
+                                     state = 2
+                                 End Sub
+            AddHandler guard.Tick, Sub()
+                                       guard.Stop()
+                                       hung = True
+                                       GL_System.Project(0).Spindle(0).BusyFlag = False
+                                   End Sub
+            tmr.Start()
+            Dim until As DateTime = DateTime.Now.AddSeconds(30)
+            Do While state <> 2 AndAlso DateTime.Now < until
+                Pump(20)
+            Loop
+        End Using
+        Return state = 2 AndAlso Not hung
+    End Function
+
+    ''' <summary>
+    ''' Issue 21: Monitor stop clicked while the monitor reads the controller stops it, twice over;
+    ''' the window closed while it monitors then closes.
+    ''' </summary>
+    <Fact>
+    Public Sub MonitorStopAndCloseWhileReading()
+        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort())
+        Dim main As frmMdiMain = StartProgram(ctl.Port)
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                For i As Integer = 1 To 2
+                    frm.btnMonStart.PerformClick()
+                    Pump(300)
+                    Assert.True(frm.IsMonitorMode)
+                    Assert.True(ClickWhileReading(AddressOf frm.btnMonStop.PerformClick))
+                    Pump(300)
+                    Assert.False(frm.IsMonitorMode)
+                Next
+                frm.btnMonStart.PerformClick()
+                Pump(300)
+                Assert.True(ClickWhileReading(AddressOf frm.Close))
+                Pump(300)
+                Assert.True(frm.IsDisposed)
+                Assert.Empty(ans.Texts)
+            Finally
+                CloseAll(main)
+                ctl.Stop()
+            End Try
+        End Using
+    End Sub
+
 End Class

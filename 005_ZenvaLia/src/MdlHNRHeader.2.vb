@@ -21,12 +21,12 @@ Partial Module MdlHNRHeader
     Public Const CTR_INPUT0 As Integer = 0
     Public Const CTR_OUTPUT0 As Integer = 1
     Public Const DEF_USE_FALSE As Integer = 0
-    ''' <summary>Fieldbus assignment data types.</summary>
+    ''' <summary>Fieldbus assignment data types, as the bit-map words hold them (bits 31-28).</summary>
     Public Const TYP_BIT As Integer = 0
     Public Const TYP_BYTE As Integer = 1
-    Public Const TYP_CHAR As Integer = 2
-    Public Const TYP_WORD As Integer = 3
-    Public Const TYP_LWORD As Integer = 4
+    Public Const TYP_WORD As Integer = 2
+    Public Const TYP_LWORD As Integer = 3
+    Public Const TYP_CHAR As Integer = 4
     ''' <summary>Multi-spindle synchronisation switches of the system parameters.</summary>
     Public Enum Enum_S_PRM_MLT_SYNC_TIGHTENING
         OFF = 0

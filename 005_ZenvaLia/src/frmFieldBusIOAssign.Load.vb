@@ -19,6 +19,8 @@ Partial Public Class frmFieldBusIOAssign
         FieldbusIoAssignPut(GL_System.Project(PIdx).Spindle(SIdx).IOAssign, GL_System.Project(PIdx).Spindle(SIdx).FieldbusIOAssign, GL_System.Project(PIdx).Spindle(SIdx).SysPara)
         ' the counts of assigned signals that OK checks against the limit
         DispWaritukesuu()
+        LabelCntINMax.Text = ASSIGN_IN_OUT_MAX.ToString
+        LabelCntOUTMax.Text = ASSIGN_IN_OUT_MAX.ToString
 
         Dim sSpd As String
         If GL_System.Project(PIdx).Spindle(SIdx).Type = 1 Then

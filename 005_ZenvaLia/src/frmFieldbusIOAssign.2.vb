@@ -260,6 +260,12 @@ Partial Public Class frmFieldBusIOAssign
 
         FpSpread_InsideINData.RowCount = ReadFieldBusListDB("frmFieldbusIOAssign_DataList2", typInpData)
         DispDataList(typInpData, FpSpread_InsideINData, True)
+        FpSpread_InsideINIO.RowCount = ReadFieldBusListDB("frmFieldbusIOAssign_DataList_InpBit", typInpBit)
+        DispDataList(typInpBit, FpSpread_InsideINIO)
+        FpSpread_InsideOUTIO.RowCount = ReadFieldBusListDB("frmFieldbusIOAssign_DataList_OutBit", typOutBit)
+        DispDataList(typOutBit, FpSpread_InsideOUTIO)
+        FpSpread_InsideOUTData.RowCount = ReadFieldBusListDB("frmFieldbusIOAssign_DataList_OutData", typOutData)
+        DispDataList(typOutData, FpSpread_InsideOUTData, True)
 
         Dim Ix2 As Integer = 0
         Dim oIdx As Integer = 0

@@ -771,6 +771,27 @@ Public Class frmJobParameterSetup
             For idx = 3 To spdAxisModelCol.Count - 1
                 spdAxisModelCol.SetVisible(idx, False)
             Next
+
+            ' JobParaPrev is the baseline for bold highlighting. It is loaded from the project only on
+            ' first load, so CallUpdate keeps the current baseline.
+            JobParaPrev.Init()
+            For ch1 As Integer = 0 To 98
+                JobParaPrev.Job(ch1).Update = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).Update
+                JobParaPrev.Job(ch1).No = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).No
+                JobParaPrev.Job(ch1).JOB01_JOB_NAME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_JOB_NAME
+                JobParaPrev.Job(ch1).JOB01_START_WAIT_TIME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_START_WAIT_TIME
+                JobParaPrev.Job(ch1).JOB01_JOB_END_TIME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_JOB_END_TIME
+                JobParaPrev.Job(ch1).JOB01_COUNT_METHOD = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_COUNT_METHOD
+                JobParaPrev.Job(ch1).JOB01_LINE_CONTROL_SELECT = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_LINE_CONTROL_SELECT
+                JobParaPrev.Job(ch1).JOB01_REPEAT_JOB = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_REPEAT_JOB
+                JobParaPrev.Job(ch1).JOB01_TOOL_LOOSING = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_TOOL_LOOSING
+                JobParaPrev.Job(ch1).JOB01_STEP_CONTINUE = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_STEP_CONTINUE
+                JobParaPrev.Job(ch1).JOB01_TOOL_LOCKED = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_TOOL_LOCKED
+                For gyou As Integer = 0 To 29
+                    JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_CH = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_CH
+                    JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_BATCH_SIZE = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_BATCH_SIZE
+                Next gyou
+            Next ch1
         End If
 
         jobDisp(wkJobPara)
@@ -844,28 +865,7 @@ Public Class frmJobParameterSetup
             End If
         End If
 
-        ' JobParaPrev is the baseline for bold highlighting. It is loaded from the project only on
-        ' first load, so CallUpdate keeps the current baseline.
         If iDispType = DispType.LoadForm Then
-            JobParaPrev.Init()
-            For ch1 As Integer = 0 To 98
-                JobParaPrev.Job(ch1).Update = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).Update
-                JobParaPrev.Job(ch1).No = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).No
-                JobParaPrev.Job(ch1).JOB01_JOB_NAME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_JOB_NAME
-                JobParaPrev.Job(ch1).JOB01_START_WAIT_TIME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_START_WAIT_TIME
-                JobParaPrev.Job(ch1).JOB01_JOB_END_TIME = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_JOB_END_TIME
-                JobParaPrev.Job(ch1).JOB01_COUNT_METHOD = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_COUNT_METHOD
-                JobParaPrev.Job(ch1).JOB01_LINE_CONTROL_SELECT = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_LINE_CONTROL_SELECT
-                JobParaPrev.Job(ch1).JOB01_REPEAT_JOB = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_REPEAT_JOB
-                JobParaPrev.Job(ch1).JOB01_TOOL_LOOSING = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_TOOL_LOOSING
-                JobParaPrev.Job(ch1).JOB01_STEP_CONTINUE = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_STEP_CONTINUE
-                JobParaPrev.Job(ch1).JOB01_TOOL_LOCKED = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JOB01_TOOL_LOCKED
-                For gyou As Integer = 0 To 29
-                    JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_CH = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_CH
-                    JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_BATCH_SIZE = GL_System.Project(PIdx).Spindle(SIdx).JobParaPrev.Job(ch1).JobStep(gyou).JOB01_STEP01_BATCH_SIZE
-                Next gyou
-            Next ch1
-
             For ch1 As Integer = 0 To 98
                 If wkJobUse(ch1) = 1 Then
                     '  SPREAD表示色変更（変更あり）させる

@@ -527,6 +527,11 @@ Partial Public Class frmPlcLadder
 
     Private Sub btnMonStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMonStop.Click
         btnMonStop.Enabled = False
+        ' Clicked while the monitor reads the controller: the tick stops it once the port is free
+        If MoniReading Then
+            If ThreadReq = 0 Then ThreadReq = 1
+            Exit Sub
+        End If
         ' Monitoring stops before the port is released and closed below.
         TimerMoni.Stop()
 

@@ -32,6 +32,8 @@ Partial Public Class frmPlcLadder
 #Region "Variables"
     ' Cells painted as selected (image row, column)
     Private SheetLadderSelCells As New List(Of Point)
+    ' True while the monitor's tick holds the port
+    Private MoniReading As Boolean = False
 #End Region
 
     ''' <summary>
@@ -148,6 +150,12 @@ Partial Public Class frmPlcLadder
         End If
 
         If IsMonitorMode Then
+            If MoniReading Then
+                ' closed once the monitor's reading is done
+                ThreadReq = 2
+                e.Cancel = True
+                Exit Sub
+            End If
             btnMonStop_Click(btnMonStop, EventArgs.Empty)
         End If
         TimerMoni.Stop()
@@ -244,6 +252,9 @@ Partial Public Class frmPlcLadder
         Dim id As Integer = GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS
         Dim isRead As Boolean = False
 
+        ' A click while the controller is read (the reads keep handling clicks) is noted in
+        ' ThreadReq and served below, once the port is released
+        MoniReading = True
         CheckPortBusy(GL_System.Project(PIdx), 0, "frmPlcLadder_12" & SIdx.ToString("00"))
         If hnrIO.ReadCoil(id) = 1 AndAlso hnrIO.ReadInput(id) = 1 AndAlso
            hnrVIO.ReadCoil(id) = 1 AndAlso hnrVIO.ReadInput(id) = 1 Then
@@ -267,6 +278,16 @@ Partial Public Class frmPlcLadder
             End If
         End If
         ReleasePortBusy(GL_System.Project(PIdx), 0)
+        MoniReading = False
+
+        ' 1 = Monitor stop was clicked, 2 = the window was closed
+        If ThreadReq <> 0 Then
+            Dim req As Integer = ThreadReq
+            ThreadReq = 0
+            btnMonStop_Click(btnMonStop, EventArgs.Empty)
+            If req = 2 Then Me.Close()
+            Exit Sub
+        End If
 
         If isRead = False Then
             ' The controller does not answer: monitoring ends

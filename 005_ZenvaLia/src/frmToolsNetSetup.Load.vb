@@ -9,6 +9,8 @@ Partial Class frmToolsNetSetup
     Private Sub frmToolsNetSetup_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         _fm = New clsFormOption(Me)
         SetFormComponentName(Me)
+        ' the range message the fields show on Enter: {0} lower, {1} upper bound
+        hd = ConstandDataReadDB("frmToolsNetSetup")
         datToolsNetSetup = GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData
         readData()
         ReDrawAfterUpload()
