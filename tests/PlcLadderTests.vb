@@ -471,4 +471,50 @@ Public Class PlcLadderTests
         End Using
     End Sub
 
+    ' A left click at a point of a cell (across: 0 its left edge, 1 its right edge), placed from
+    ' the sheet's own header and cell sizes (nothing scrolled).
+    Private Shared Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer, ByVal across As Single)
+        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
+        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
+        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
+        For Each name As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(spread, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x + sh.Columns(col).Width * across), CInt(y + sh.Rows(row).Height / 2), 0)})
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Force I/O, with the monitor running and forcing allowed: one click on ON in an output's row
+    ''' switches the output on in the controller, one click on OFF switches it off.
+    ''' </summary>
+    <Fact>
+    Public Sub ForceIoSwitchesAnOutputOnTheFirstClick()
+        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort())
+        Dim main As frmMdiMain = StartProgram(ctl.Port)
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                DrawSimpleRung(frm)
+                frm.btnWrite.PerformClick()
+                Assert.True(ans.Shown(108), String.Join("|", ans.Texts))
+                frm.btnMonStart.PerformClick()
+                Pump(1500)
+                Assert.True(frm.IsMonitorMode, String.Join("|", ans.Texts))
+                Place(frm, 0, COIL, frm.btnOnOff)
+                Pump()
+                Dim force As frmPlcLadderForceIO = Application.OpenForms.OfType(Of frmPlcLadderForceIO).First()
+                force.RadioButtonOK.Checked = True
+                Pump(500)
+                ClickCell(force.FpSpread_OnOff, 0, 1, 0.25F)
+                Pump(500)
+                Assert.Equal(1, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_OUT01).Value)
+                ClickCell(force.FpSpread_OnOff, 0, 1, 0.75F)
+                Pump(500)
+                Assert.Equal(0, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_OUT01).Value)
+            Finally
+                CloseAll(main)
+                ctl.Stop()
+            End Try
+        End Using
+    End Sub
+
 End Class

@@ -180,4 +180,69 @@ Public Class ProgramParameterTests
         Xunit.Assert.Equal(before, spread.ActiveSheet.GetValue(ROW_CH_SPAN, COL_CH1))
     End Sub
 
+    ' A press and release of the left button at a point of a grid, as the user clicks it.
+    Private Shared Sub ClickAt(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal x As Integer, ByVal y As Integer)
+        For Each name As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(spread, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+        Next
+        Pump()
+    End Sub
+
+    ' A left click in a cell, placed from the sheet's own header and cell sizes (nothing scrolled).
+    Private Shared Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
+        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
+        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
+        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
+        ClickAt(spread, CInt(x + sh.Columns(col).Width / 2), CInt(y + sh.Rows(row).Height / 2))
+    End Sub
+
+    ' CHANNEL ADD/DELETE with channels 2 and 3 ticked in its list; CH No. 2 then links the Easy
+    ' Edit boxes to its column, and channel 3 keeps a number typed on the Detail sheet.
+    <Xunit.Fact>
+    Public Sub AddedChannelsAreChosenAndEdited()
+        Dim frm As ZenvaLia.frmProgramParameterSetup = OpenScreen()
+        Dim tick As New Timer() With {.Interval = 100}
+        AddHandler tick.Tick, Sub()
+                                  Dim dlg As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Name = "frmVariousParameterNew" AndAlso f.Visible)
+                                  If dlg Is Nothing Then Return
+                                  tick.Stop()
+                                  ClickCell(Find(Of FarPoint.Win.Spread.FpSpread)(dlg, "FpSpread"), 2, 1)
+                                  ClickCell(Find(Of FarPoint.Win.Spread.FpSpread)(dlg, "FpSpread"), 3, 1)
+                                  Find(Of Button)(dlg, "OK_Button").PerformClick()
+                              End Sub
+        tick.Start()
+        Find(Of Button)(frm, "Button2").PerformClick()
+        tick.Dispose()
+        Dim chNo As ComboBox = Find(Of ComboBox)(frm, "cmbChNum")
+        Xunit.Assert.Equal({"1", "2", "3"}, chNo.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
+
+        chNo.SelectedIndex = 1
+        Pump()
+        Xunit.Assert.Equal(COL_CH1 + 1, Find(Of ZenvaLia.uctParaSetting)(frm, "uctParaEasy_P03_10").LinkedColumn)
+        Dim spread As FarPoint.Win.Spread.FpSpread = DetailSpread(frm)
+        TypeIntoCell(spread, ROW_CH_SPAN, COL_CH1 + 2, "110")
+        Xunit.Assert.Equal(0, m_Messages.Count)
+        Xunit.Assert.Equal(CObj(110.0), spread.ActiveSheet.GetValue(ROW_CH_SPAN, COL_CH1 + 2))
+    End Sub
+
+    ' Easy Edit: a click on the target torque box opens its editor with the focus; a value typed
+    ' there (nine tenths of the tool's default, so in its range) and ended with Enter stands in the
+    ' channel's Detail cell.
+    <Xunit.Fact>
+    Public Sub EasyEditBoxTakesATypedValue()
+        Dim frm As ZenvaLia.frmProgramParameterSetup = OpenScreen()
+        Dim sheet As FarPoint.Win.Spread.SheetView = DirectCast(Find(Of TabControl)(frm, "TabControl_EasyEdit_EasyPulse").TabPages(2).Controls("FpSpread1"), FarPoint.Win.Spread.FpSpread).ActiveSheet
+        Dim typed As Double = Math.Round(CDbl(sheet.GetValue(18, COL_CH1)) * 0.9, 2)
+        Dim box As ZenvaLia.uctParaSetting = Find(Of ZenvaLia.uctParaSetting)(frm, "uctParaEasy_P03_10")
+        ClickAt(box.FpSpread1, 10, 8)
+        Dim editor As TextBox = box.FpSpread1.Controls.OfType(Of TextBox)().FirstOrDefault()
+        Xunit.Assert.NotNull(editor)
+        Xunit.Assert.True(editor.Focused)
+        editor.Text = typed.ToString()
+        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(editor, {New KeyEventArgs(Keys.Enter)})
+        Pump()
+        Xunit.Assert.Empty(m_Messages)
+        Xunit.Assert.Equal(typed, CDbl(sheet.GetValue(18, COL_CH1)))
+    End Sub
+
 End Class

@@ -146,7 +146,7 @@ Namespace FarPoint.Win.Spread
         Private m_EditRow As Integer
         Private m_EditCol As Integer
         Private m_ClickEdit As Boolean
-        Private m_PendingValue As Object
+        Private m_ValueBeforeClick As Object
 
         ' mouse state
         Private m_Dragging As Boolean
@@ -863,7 +863,6 @@ Namespace FarPoint.Win.Spread
             Dim style = area.Style.GetCompositeInfo(r, c)
             Dim value As Object = area.Data.GetValue(r, c)
             Dim isData As Boolean = area.IsDataArea
-            If isData AndAlso m_IsEditing AndAlso m_ClickEdit AndAlso m_EditSheet Is sh AndAlso m_EditRow = r AndAlso m_EditCol = c Then value = m_PendingValue
             Dim ct = TryCast(style.CellType, BaseCellType)
             If isData AndAlso sh.Models.ConditionalFormatting.Items.Count > 0 Then
                 sh.Models.ConditionalFormatting.Apply(r, c, value, If(style.CellType IsNot Nothing, style.CellType.Format(value), ""), style)
@@ -1025,7 +1024,7 @@ Namespace FarPoint.Win.Spread
             Return True
         End Function
 
-        ''' <summary>Starts a click edit (check box, options): the new value waits until editing ends.</summary>
+        ''' <summary>Starts a click edit (check box, options): the new value stands in the cell at once, Change follows when editing ends.</summary>
         Private Sub StartClickEdit(ByVal sh As SheetView, ByVal r As Integer, ByVal c As Integer, ByVal ct As BaseCellType, ByVal cellRect As Rectangle, ByVal pt As Point)
             m_EditType = ct
             m_EditSheet = sh
@@ -1033,7 +1032,9 @@ Namespace FarPoint.Win.Spread
             m_EditCol = c
             m_Editor = Nothing
             m_ClickEdit = True
-            m_PendingValue = ct.ClickValue(sh.DataArea.Data.GetValue(r, c), cellRect, pt)
+            ' keeps the value before the click (back in the cell if the edit is cancelled)
+            m_ValueBeforeClick = sh.DataArea.Data.GetValue(r, c)
+            sh.DataArea.Data.SetValue(r, c, ct.ClickValue(m_ValueBeforeClick, cellRect, pt))
             m_IsEditing = True
             RaiseEvent EditModeOn(Me, EventArgs.Empty)
             Invalidate()
@@ -1078,9 +1079,11 @@ Namespace FarPoint.Win.Spread
                 Dim ct = m_EditType
                 Dim newValue As Object = Nothing
                 Dim keep As Boolean = commit
+                Dim wasClick As Boolean = m_ClickEdit
+                Dim clickOld As Object = m_ValueBeforeClick
                 If commit Then
                     If m_ClickEdit Then
-                        newValue = m_PendingValue
+                        newValue = sh.DataArea.Data.GetValue(r, c)
                     ElseIf ed IsNot Nothing Then
                         If TypeOf ed Is TextBox AndAlso Not ct.IsValidText(ed.Text) Then
                             keep = False
@@ -1091,7 +1094,7 @@ Namespace FarPoint.Win.Spread
                 End If
                 m_IsEditing = False
                 m_ClickEdit = False
-                m_PendingValue = Nothing
+                m_ValueBeforeClick = Nothing
                 m_Editor = Nothing
                 If ct IsNot Nothing Then ct.ActiveEditor = Nothing
                 If ed IsNot Nothing Then
@@ -1113,10 +1116,11 @@ Namespace FarPoint.Win.Spread
                     End If
                     If hadFocus AndAlso CanFocus Then Focus()
                 End If
+                If wasClick AndAlso Not commit AndAlso sh IsNot Nothing Then sh.DataArea.Data.SetValue(r, c, clickOld)
                 If keep AndAlso sh IsNot Nothing Then
-                    Dim old As Object = sh.DataArea.Data.GetValue(r, c)
+                    Dim old As Object = If(wasClick, clickOld, sh.DataArea.Data.GetValue(r, c))
                     If Not SameValue(old, newValue) Then
-                        sh.DataArea.Data.SetValue(r, c, newValue)
+                        If Not wasClick Then sh.DataArea.Data.SetValue(r, c, newValue)
                         RaiseEvent Change(Me, New ChangeEventArgs(m_View, r, c))
                     End If
                 End If
@@ -1525,6 +1529,13 @@ Namespace FarPoint.Win.Spread
             If ct Is Nothing OrElse Not ct.IsTextEditor Then Return
             ' typing into a cell starts editing with the typed character
             If StartEditing(e.KeyChar.ToString(), False) Then e.Handled = True
+        End Sub
+
+        Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+            ' Mono raises Enter again when the focus moves from the grid into its own editor: the focus stays
+            ' inside, so no Enter (a handler activating the form there takes the focus back from the editor)
+            If ContainsFocus Then Return
+            MyBase.OnEnter(e)
         End Sub
 
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)

@@ -675,7 +675,7 @@ Namespace FarPoint.Win.Spread.Model
             Next
             For r As Integer = 0 To rowCount - 1
                 For c As Integer = 0 To columnCount - 1
-                    If toRow + r < 0 OrElse toColumn + c < 0 OrElse toRow + r >= RowCount OrElse toColumn + c >= ColumnCount Then Continue For
+                    If toRow + r < 0 OrElse toColumn + c < 0 OrElse toRow + r >= Me.RowCount OrElse toColumn + c >= Me.ColumnCount Then Continue For
                     m_Cells.SetItem(toRow + r, toColumn + c, snap(r, c))
                 Next
             Next
