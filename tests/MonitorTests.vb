@@ -37,6 +37,7 @@ Public Class MonitorTests
         AddHandler m_Answer.Tick, AddressOf AnswerMessageBox
         m_Answer.Start()
         m_Main = New frmMdiMain()
+        DisposeMenusWith(m_Main)
         m_Main.Show()
         Pump()
         ' The connection settings a new project takes: LAN to the stand-in

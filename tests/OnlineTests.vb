@@ -30,6 +30,7 @@ Public Class OnlineTests
         ctl = Hnr2KController.Hnr2KController.Start(FreePort())
         AddHandler Application.ThreadException, onFault
         ' Load of the main window starts the program: database, settings, GL_System.
+        DisposeMenusWith(Main)
         Main.Show()
         If faults.Count > 0 Then Throw New Exception("in the program: " & faults(0).ToString, faults(0))
         GL_UserLevel = 3

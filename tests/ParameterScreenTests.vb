@@ -22,6 +22,7 @@ Public Class ParameterScreenTests
         AddHandler m_Answer.Tick, AddressOf AnswerMessageBox
         m_Answer.Start()
         m_Main = New frmMdiMain()
+        DisposeMenusWith(m_Main)
         m_Main.Show()
         Pump()
     End Sub

@@ -72,6 +72,7 @@ Public Class PlcLadderTests
     ''' </summary>
     Private Shared Function StartProgram(ByVal port As Integer) As frmMdiMain
         Dim main As New frmMdiMain
+        DisposeMenusWith(main)
         main.Show()
         Pump()
         GL_UserLevel = 3

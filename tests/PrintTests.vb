@@ -36,6 +36,7 @@ Public Class PrintTests
         AddHandler m_Timer.Tick, AddressOf AnswerWindows
         m_Timer.Start()
         m_Main = New frmMdiMain()
+        DisposeMenusWith(m_Main)
         m_Main.Show()
         Pump()
     End Sub

@@ -19,6 +19,7 @@ Public Class ProgramParameterTests
         AddHandler m_Answer.Tick, AddressOf AnswerMessageBox
         m_Answer.Start()
         m_Main = New ZenvaLia.frmMdiMain()
+        DisposeMenusWith(m_Main)
         m_Main.Show()
         Pump()
     End Sub

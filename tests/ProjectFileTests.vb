@@ -22,6 +22,7 @@ Public Class ProjectFileTests
         AddHandler m_Answer.Tick, AddressOf Answer
         m_Answer.Start()
         main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+        DisposeMenusWith(main)
         main.Show()
         Pump(200)
     End Sub

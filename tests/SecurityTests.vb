@@ -92,6 +92,7 @@ Public Class SecurityTests
         If Not IO.File.Exists(startPath) Then
             ' A first start writes the start settings
             main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+            DisposeMenusWith(main)
             main.Show()
             Pump(300)
             GL_System.Init()
@@ -108,6 +109,7 @@ Public Class SecurityTests
     Private Function Start(ByVal logon As Action(Of frmUserLogon)) As Boolean
         main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
         Return WithDialog(Sub()
+                              DisposeMenusWith(main)
                               main.Show()
                               Pump(600)
                           End Sub, Function(f) TypeOf f Is frmUserLogon, Sub(f) logon(DirectCast(f, frmUserLogon)))

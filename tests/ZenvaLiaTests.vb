@@ -21,6 +21,7 @@ Public Class ZenvaLiaTests
         Dim startData As String = MdlHNRCommon.GetBRIRITECSystemPath("\Temp") & "\ZenvaLia2_START_DATA.dat"
         If IO.File.Exists(startData) Then IO.File.Delete(startData)
         main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+        DisposeMenusWith(main)
         main.Show()
         Pump(200)
     End Sub
@@ -146,6 +147,7 @@ Public Class ZenvaLiaTests
             main.Dispose()
             GL_StartArgv = path
             main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+            DisposeMenusWith(main)
             main.Show()
             Dim until As DateTime = Now.AddSeconds(10)
             Do While main.TabControlProject.TabCount = 0 AndAlso Now < until
@@ -243,6 +245,31 @@ Public Class ZenvaLiaTests
     End Sub
 
 End Class
+
+
+''' <summary>
+''' Under Mono a menu's drop-down whose window has been made stays in Mono's window table after
+''' its form is disposed, and through its item's handlers holds the whole main window (with the
+''' screens and register caches it reaches) for the rest of the run; the tests' main windows take
+''' their menus' drop-downs with them when they are disposed.
+''' </summary>
+Friend Module ZenvaLiaTestWindow
+
+    ''' <summary>Disposes the drop-downs of main's menus (as they are now) once main is disposed.</summary>
+    Friend Sub DisposeMenusWith(ByVal main As Form)
+        Dim menus As New List(Of ToolStripDropDown)
+        Dim walk As Action(Of ToolStripItemCollection) = Nothing
+        walk = Sub(items)
+                   For Each item As ToolStripDropDownItem In items.OfType(Of ToolStripDropDownItem)()
+                       walk(item.DropDownItems)
+                       menus.Add(item.DropDown)
+                   Next item
+               End Sub
+        walk(main.MainMenuStrip.Items)
+        AddHandler main.Disposed, Sub() menus.ForEach(Sub(m) m.Dispose())
+    End Sub
+
+End Module
 
 
 ''' <summary>

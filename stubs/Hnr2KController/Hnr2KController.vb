@@ -128,7 +128,13 @@ Public Class Hnr2KController
     ''' </summary>
     Public Shared Function Start(ByVal port As Integer, Optional ByVal ctrlType As ENUM_CTRL_TYPE = ENUM_CTRL_TYPE.Lite) As Hnr2KController
         Dim ctl As New Hnr2KController(port, ctrlType)
-        ctl.pThread = New Thread(AddressOf ctl.ServeProc)
+        ' Mono keeps a thread that ran Windows Forms code (its message queue) to the end of the
+        ' process: the thread lets go of the controller and its registers once serving ends.
+        Dim served As Hnr2KController = ctl
+        ctl.pThread = New Thread(Sub()
+                                     served.ServeProc()
+                                     served = Nothing
+                                 End Sub)
         ctl.pThread.IsBackground = True
         ctl.pThread.SetApartmentState(ApartmentState.STA)
         ctl.pThread.Start()
