@@ -923,6 +923,7 @@ Public Class modMbSlave : Implements IDisposable
         ' Only the first call disposes pMbComm. Later calls do nothing.
         If Not Me.disposedValue Then
             pMbComm.Dispose()
+            ' the slave's thread may outlive it (Mono keeps it): it lets go of the register map
             pMbData = Nothing
             '-- Garbage Collection and dispose unmannaged resorces
             System.GC.Collect()
