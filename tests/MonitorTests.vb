@@ -625,14 +625,9 @@ Public Class MonitorTests
     <Fact>
     Public Sub IoMonitor_ShowsInputs_ForcesOutput()
         ctl.Register.ISts(mbHnr2K.STATUS_IN01 + 2).Value = 1
-        ' The virtual signal lists the screen names its signals by (the database ships none), and
-        ' their searches start from the top again.
-        geoSTR_VIO_IN = {New STR_VIO With {.iNo = 1, .sName = "START"}}
-        geoSTR_VIO_OUT = {New STR_VIO With {.iNo = 1, .sName = "READY"}}
-        ghd_VIO_IN = {"-"}
-        ghd_VIO_OUT = {"-"}
-        SetVirtualSearchIndex(0, 0)
-        SetVirtualSearchIndex(1, 0)
+        ' The searches of the virtual signal lists the screen names its signals by start from the top.
+        SetVirtualSearchIndex(0, geoSTR_VIO_IN.Length - 1)
+        SetVirtualSearchIndex(1, geoSTR_VIO_OUT.Length - 1)
         GL_UserLevel = 3
         NewProject()
         ClickNode(20)

@@ -354,6 +354,24 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
+    ''' Online > Verify names the differing parameter: the reverse torque limit changed on the
+    ''' controller is listed by its group and name, under the PC and Controller captions.
+    ''' </summary>
+    <Fact>
+    Public Sub VerifyNamesTheDifferingParameter()
+        Dim p As Integer = ReadNewProject()
+        ctl.Register.ExMF(0, 8).Value = CUShort(ctl.Register.ExMF(0, 8).Value + 1)
+        ' the list shows the difference by its group (Setting 1) and name (Setting 2)
+        Dim listed As Func(Of FarPoint.Win.Spread.SheetView, Boolean) = Function(s) Enumerable.Range(0, s.RowCount).Any(Function(r) s.Cells(r, 5).Text = "CHECK SYSTEM" AndAlso s.Cells(r, 6).Text = "RVS TRQ LIMIT")
+        Drive(Sub() Main.ONLINEMENU_VERIFY.PerformClick(), Reply(Of frmVerify)(Sub(f) f.ButtonCtlRead.PerformClick()),
+              Until(Function() listed(GL_System.Project(p).Spindle(0).frmVerify_W.FpSpread_Verify)))
+        Dim frm As frmVerify = GL_System.Project(p).Spindle(0).frmVerify_W
+        Dim sheet As FarPoint.Win.Spread.SheetView = frm.FpSpread_Verify
+        Assert.Equal({"PC", "Controller"}, {CStr(sheet.ColumnHeader.Cells(1, 7).Value), CStr(sheet.ColumnHeader.Cells(1, 8).Value)})
+        frm.Close()
+    End Sub
+
+    ''' <summary>
     ''' Job 5: Online > Clear with the system parameters ticked clears them on the controller
     ''' (message 181) and marks the project's system parameters to be sent again; the trace-arm
     ''' clear does the same for the trace jobs.

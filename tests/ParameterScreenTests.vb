@@ -308,6 +308,58 @@ Public Class ParameterScreenTests
         Assert.Equal(geoSTR_FIELDBUS_TYPE(3).iTypeValue, SaveAndReadBack().Spindle(0).SysPara.S_PRM_FIELD_TYPE)
     End Sub
 
+    ''' <summary>
+    ''' The listed screens show the captions the database gives their Load: titles, ToolsNet's check
+    ''' box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
+    ''' button heading a channel of the program parameters.
+    ''' </summary>
+    <Fact>
+    Public Sub ScreensShowTheirCaptions()
+        NewProject(Sub()
+                       GL_System.Project(0).IsSocketTrayAvailable = True
+                       GL_System.Project(0).Spindle(0).ChUse(0) = 1
+                       ' a trace arm: its table selected
+                       GL_System.Project(0).Spindle(0).TraceArmSysPara.S_PRM_TABLE_SELECT = 1
+                       GL_System.Project(0).Spindle(0).TraceArmSysParaPrev.S_PRM_TABLE_SELECT = 1
+                   End Sub)
+        Dim tools As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
+        Assert.StartsWith("ToolsNet[", tools.Text)
+        Assert.Equal("Use ToolsNet", Find(Of CheckBox)(tools, "CheckboxUsed").Text)
+        Dim tray As frmSocketTraySetup = OpenFromTree(Of frmSocketTraySetup)(41)
+        Assert.StartsWith("Socket tray[", tray.Text)
+        Assert.Equal({"Mode", "Number of sockets"}, {Find(Of Label)(tray, "lblModeSel").Text, Find(Of Label)(tray, "lblSocketNum").Text})
+        Dim info As frmTraceArmSystemSetup = OpenFromTree(Of frmTraceArmSystemSetup)(37)
+        Assert.StartsWith("Trace arm system information[", info.Text)
+        Assert.Equal("OK", Find(Of Button)(info, "OK_Button").Text)
+        Dim arm As frmTraceArmSystemParameterSetup = OpenFromTree(Of frmTraceArmSystemParameterSetup)(33)
+        Assert.Equal("Trace arm system parameters", Find(Of FarPoint.Win.Spread.FpSpread)(arm, "FpSpread1").ActiveSheet.SheetName)
+        Dim prog As frmProgramParameterSetup = OpenFromTree(Of frmProgramParameterSetup)(10)
+        Dim tabs As TabControl = Find(Of TabControl)(prog, "TabControl_EasyEdit_EasyPulse")
+        tabs.SelectedIndex = 2
+        Pump()
+        Dim sheet As FarPoint.Win.Spread.SheetView = DirectCast(tabs.TabPages(2).Controls("FpSpread1"), FarPoint.Win.Spread.FpSpread).ActiveSheet
+        Assert.Equal("Copy", DirectCast(sheet.Cells(0, 3).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text)
+    End Sub
+
+    ''' <summary>
+    ''' Controller > I/O assignment: the controller's internal inputs are listed, the assign button
+    ''' puts the chosen one on input 16, and OK keeps it in the project.
+    ''' </summary>
+    <Fact>
+    Public Sub IoAssignmentAssignsASignal()
+        NewProject()
+        Dim frm As frmPlcLadder = OpenFromTree(Of frmPlcLadder)(25)
+        Dim list As FarPoint.Win.Spread.SheetView = frm.FpSpread_SheetINIO
+        Dim vin As Integer = Enumerable.Range(0, list.RowCount).First(Function(r) list.Cells(r, 0).Text = "VIN strobe")
+        list.ActiveRowIndex = vin
+        frm.FpSpread_SheetIN.ActiveRowIndex = 15
+        frm.ButtonToIn1.PerformClick()
+        Assert.Equal("VIN strobe", frm.FpSpread_SheetIN.Cells(15, 0).Text)
+        frm.btnOK.PerformClick()
+        Pump()
+        Assert.Equal(geoSTR_VIO_IN(vin).iNo, GL_System.Project(0).Spindle(0).IOAssign.IO_ALLOCATION_CNTIN01(15))
+    End Sub
+
 #End Region
 
 #Region "Job parameters: add/delete and copy"

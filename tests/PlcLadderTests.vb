@@ -66,30 +66,17 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' The program's start (main window Load) and project 0 with one spindle on the controller
-    ''' stand-in at 127.0.0.1:port. The virtual I/O lists, which no part of the program loads yet,
-    ''' are given here: inputs U001.. from 0300, outputs T00.. from 1100 (timers first).
+    ''' The program's start (main window Load, which loads the virtual I/O lists) and project 0
+    ''' with one spindle on the controller stand-in at 127.0.0.1:port.
     ''' </summary>
     Private Shared Function StartProgram(ByVal port As Integer) As frmMdiMain
         Dim main As New frmMdiMain
         main.Show()
         Pump()
         GL_UserLevel = 3
-        ghd_VIO_IN = New String() {"Not used"}
-        ghd_VIO_OUT = New String() {"Not used"}
-        ReDim geoSTR_VIO_IN(189)
-        For i As Integer = 0 To geoSTR_VIO_IN.Length - 1
-            geoSTR_VIO_IN(i).iNo = i + 1
-            geoSTR_VIO_IN(i).sName = "U" & (i + 1).ToString("000")
-            geoSTR_VIO_IN(i).lAdr = &H300 + i
-        Next
-        ReDim geoSTR_VIO_OUT(259)
-        For i As Integer = 0 To geoSTR_VIO_OUT.Length - 1
-            geoSTR_VIO_OUT(i).iNo = i + 1
-            geoSTR_VIO_OUT(i).sName = IIf(i < 16, "T" & i.ToString("00"), "V" & i.ToString("000"))
-            geoSTR_VIO_OUT(i).lAdr = &H100 + i
-            geoSTR_VIO_OUT(i).iReg = 1
-        Next
+        ' the signal searches start at the top of the lists
+        SetVirtualSearchIndex(0, geoSTR_VIO_IN.Length - 1)
+        SetVirtualSearchIndex(1, geoSTR_VIO_OUT.Length - 1)
         With GL_System.Project(0)
             .Use = 1
             .Name = "PLCTEST"
@@ -328,8 +315,8 @@ Public Class PlcLadderTests
                 frm.FpSpread_SheetINIO.ActiveRowIndex = 2
                 frm.FpSpread_SheetIN.ActiveRowIndex = 5
                 frm.ButtonToIn1.PerformClick()
-                Dim row As Integer = If(frm.FpSpread_SheetIN.Cells(5, 0).Text = "U003", 5, 6)
-                Assert.Equal("U003", frm.FpSpread_SheetIN.Cells(row, 0).Text)
+                Dim row As Integer = If(frm.FpSpread_SheetIN.Cells(5, 0).Text = "Run", 5, 6)
+                Assert.Equal("Run", frm.FpSpread_SheetIN.Cells(row, 0).Text)
                 ans.Answers.Enqueue(DialogResult.No)
                 frm.TabControlTop1.SelectedTab = frm.LadderTab
                 Pump()
@@ -465,6 +452,29 @@ Public Class PlcLadderTests
                 Assert.True(frm.IsDisposed)
                 Assert.Equal(">| |FFFF", CStr(GL_System.Project(0).Spindle(0).PlcData.PlcLadderImage(0)))
                 Assert.Equal(1, GL_System.Project(0).Update)
+            Finally
+                CloseAll(main)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The ladder names a timer: a timer placed on a rung takes T00 (1100) from the internal
+    ''' output list the program loads.
+    ''' </summary>
+    <Fact>
+    Public Sub LadderNamesATimer()
+        Dim main As frmMdiMain = StartProgram(FreePort())
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                Place(frm, 0, COIL, frm.btnTimer)
+                frm.TabControlTop2.SelectedIndex = 5
+                Dim io As FarPoint.Win.Spread.SheetView = frm.FpSpread_IntIoOut
+                io.ActiveRowIndex = Enumerable.Range(0, io.RowCount).First(Function(r) io.Cells(r, 0).Text = "T00")
+                Place(frm, 0, COIL, frm.btnAssign)
+                Assert.Equal("*T00", frm.FpSpread_SheetLadder.Cells(0, COIL).Text)
+                Assert.Contains("1100", frm.FpSpread_SheetLadder.Cells(1, COIL).Note)
             Finally
                 CloseAll(main)
             End Try

@@ -271,13 +271,12 @@ Partial Module MdlHNRCommon
                 End Select
             End If
 
-            ' Group-specific kind name. If no row exists, Kind keeps the value set above.
+            ' The group's row (row, group name, ...) names the group in Set1; Kind stays as set above.
             recset = db.selectVerifyData(CStr("I/O Assign"), Grp.ToString, gLang)
             wkKind2 = ",,,"
             If recset.Tables(0).Rows.Count > 0 Then
-                gVerify(Pidx).gVerifyDt(gVerifycnt(Pidx)).Kind = DirectCast(recset.Tables(0).Rows(0).Item(0), String)
+                wkKind2 = DirectCast(recset.Tables(0).Rows(0).Item(0), String)
             End If
-            ' Splitting the constant ",,," gives four empty fields, so Set1 is always blank.
             wkKind = wkKind2.Split(",")
             .Row = ""
             .Set1 = Trim(wkKind(1))

@@ -70,10 +70,11 @@ Partial Module MdlHNRHeader
     Public Enum Enum_Init
         ZeroClear = 0
     End Enum
+    ''' <summary>iNotUsed of a virtual signal, as vIoDisp and the ladder read it (1: a user coil or PLC timer, listed but not assigned).</summary>
     Public Enum VIO_NOTUSE_SIGNAL
         _VIO_USE = 0
-        _VIO_NOTUSE = 1
-        _VIO_NOTUSE_INCLUDE_Ver13_16 = 2
+        _VIO_NOTUSE = 2
+        _VIO_NOTUSE_INCLUDE_Ver13_16 = 3
     End Enum
     ''' <summary>gFrmPosSize OCsw values: 0 restores, 1 saves.</summary>
     Public Enum PosSize

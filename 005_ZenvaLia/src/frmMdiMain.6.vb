@@ -93,7 +93,7 @@ Partial Public Class frmMdiMain
             End If
         ElseIf e.Node.Text = gTreeViewMsg(12) Then
             ' Only a node drawn in Color.Black opens the job window; any other colour shows
-            ' message 148 instead. Color equality also compares the known-colour state and name,
+            ' message 149 instead. Color equality also compares the known-colour state and name,
             ' so a black built with Color.FromArgb does not count as Color.Black.
             If e.Node.ForeColor = Drawing.Color.Black Then
                 pridx = TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag
@@ -112,7 +112,7 @@ Partial Public Class frmMdiMain
                     End If
                 End If
             Else
-                gMsgOut(148, "")
+                gMsgOut(149, "")
             End If
         ElseIf e.Node.Text = gTreeViewMsg(11) Then
             pridx = TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag

@@ -10,6 +10,8 @@ Partial Class frmTraceArmSystemParameterSetup
         bInitial = True
         _fm = New clsFormOption(Me)
         SetFormComponentName(Me)
+        ' the sheet's tab shows the screen's caption
+        FpSpread1_Sheet1.SheetName = Me.Text
         ' the range message (30) is the program parameters' one
         lgKensaErrMsg = ConstandDataReadDB("frmProgramParameterSetup_Check_Err_Msg")
         Dim idArea As New frmIDAreaAssign_Control(GL_System.Project(PIdx), SIdx)

@@ -71,7 +71,7 @@ Public Class frmTraceArmSystemSetup
     Private Sub ButtonOffsetReset_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonOffsetReset.Click
         Dim iRtn As Integer
         ' Any answer other than 6 returns before the port is opened.
-        If gMsgOut(44, "") <> 6 Then Exit Sub '実行ではないので復帰
+        If gMsgOut(7, "") <> 6 Then Exit Sub '実行ではないので復帰
 
         '----------------
         '-押下不可にする-

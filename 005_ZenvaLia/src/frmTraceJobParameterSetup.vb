@@ -471,7 +471,7 @@ Public Class frmTraceJobParameterSetup
         End If
 
         If threadTeachSts = THREAD_TEACH_FASTEN Then
-            gMsgOut(6, "")
+            gMsgOut(145, "")
             TeachingStop()
             Return
         End If

@@ -16,7 +16,12 @@ Partial Class frmVerify
         LabelPort.Text &= Models.ModelCommunication.PortText(GL_System.Project(PIdx).Spindle(0).Port)
         hd = ConstandDataReadDB("frmVerify")
         For i As Integer = 0 To hd.Length - 1
-            FpSpread_Verify.ColumnHeader.Cells(0, i).Value = hd(i)
+            ' 7 (PC) and 8 (Controller) head the second header row, 10 the span over both
+            If i = 7 Or i = 8 Then
+                FpSpread_Verify.ColumnHeader.Cells(1, i).Value = hd(i)
+            Else
+                FpSpread_Verify.ColumnHeader.Cells(0, If(i = 10, 7, i)).Value = hd(i)
+            End If
         Next i
         upWait = 0
         OnVerify = 0
