@@ -36,7 +36,7 @@ Partial Class frmConnectionPortSetup1
         Me.TableLayoutPanel1.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.TableLayoutPanel1.Controls.Add(Me.OK_Button, 0, 0)
         Me.TableLayoutPanel1.Controls.Add(Me.Cancel_Button, 1, 0)
-        Me.TableLayoutPanel1.Location = New System.Drawing.Point(146, 56)
+        Me.TableLayoutPanel1.Location = New System.Drawing.Point(146, 60)
         Me.TableLayoutPanel1.Name = "TableLayoutPanel1"
         Me.TableLayoutPanel1.RowCount = 1
         Me.TableLayoutPanel1.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
@@ -70,7 +70,7 @@ Partial Class frmConnectionPortSetup1
         Me.Label1.Location = New System.Drawing.Point(12, 9)
         Me.Label1.Name = "Label1"
         Me.Label1.Padding = New System.Windows.Forms.Padding(1)
-        Me.Label1.Size = New System.Drawing.Size(155, 19)
+        Me.Label1.Size = New System.Drawing.Size(155, 23)
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "装置名"
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -87,7 +87,7 @@ Partial Class frmConnectionPortSetup1
         'TextBoxIP
         '
         Me.TextBoxIP.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.TextBoxIP.Location = New System.Drawing.Point(166, 31)
+        Me.TextBoxIP.Location = New System.Drawing.Point(166, 35)
         Me.TextBoxIP.MaxLength = 15
         Me.TextBoxIP.Name = "TextBoxIP"
         Me.TextBoxIP.Size = New System.Drawing.Size(160, 19)
@@ -98,10 +98,10 @@ Partial Class frmConnectionPortSetup1
         Me.Label2.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.Label2.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Label2.Font = New System.Drawing.Font("MS UI Gothic", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.Label2.Location = New System.Drawing.Point(12, 31)
+        Me.Label2.Location = New System.Drawing.Point(12, 35)
         Me.Label2.Name = "Label2"
         Me.Label2.Padding = New System.Windows.Forms.Padding(1)
-        Me.Label2.Size = New System.Drawing.Size(155, 19)
+        Me.Label2.Size = New System.Drawing.Size(155, 23)
         Me.Label2.TabIndex = 2
         Me.Label2.Text = "IPアドレス"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -112,7 +112,7 @@ Partial Class frmConnectionPortSetup1
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.Cancel_Button
-        Me.ClientSize = New System.Drawing.Size(339, 102)
+        Me.ClientSize = New System.Drawing.Size(339, 106)
         Me.Controls.Add(Me.TextBoxIP)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.TextBoxNm)
