@@ -664,7 +664,7 @@ Public Class MonitorTests
             Assert.Equal(16, one.FpSpread_Bit.ColumnCount)
             Assert.Equal(Color.LightGreen, one.FpSpread_Bit.Cells(1, 15).BackColor)
             ' bit 0 (row 1, last column) off
-            CallPrivate(one, "FpSpreadBit_CellClick", {one.FpSpreadBit, New FarPoint.Win.Spread.CellClickEventArgs(Nothing, 1, 15, 0, 0, MouseButtons.Left, False, False)})
+            ClickCell(one.FpSpreadBit, 1, 15)
             Assert.Equal("258", one.GetDecimal())
             Pump(300)
             one.Close()
@@ -678,7 +678,7 @@ Public Class MonitorTests
             Pump()
             Assert.Equal({"1", "2", "300"}, {three.GetDecimal(0), three.GetDecimal(1), three.GetDecimal(2)})
             ' bit 15 of the second word on
-            CallPrivate(three, "FpSpreadBit_CellClick", {three.FpSpreadBit, New FarPoint.Win.Spread.CellClickEventArgs(Nothing, 2, 0, 0, 0, MouseButtons.Left, False, False)})
+            ClickCell(three.FpSpreadBit, 2, 0)
             Assert.Equal(CStr(&H8002), three.GetDecimal(1))
             three.Close()
         End Using

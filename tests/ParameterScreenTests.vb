@@ -387,7 +387,7 @@ Public Class ParameterScreenTests
                             Find(Of Button)(dlg, "ButtonExec").PerformClick()
                             Return True
                         End Function)
-        CallPrivate(frm, "FpSpread_ButtonClicked", spread, New FarPoint.Win.Spread.EditorNotifyEventArgs(Nothing, Nothing, 0, 3))
+        ClickCell(spread, 0, 3)
         Pump()
         Assert.Empty(m_Steps)
         Assert.Equal("FRONT", CStr(spread.ActiveSheet.GetValue(2, 5)))
@@ -726,7 +726,7 @@ Public Class ParameterScreenTests
             Pump()
 
             ' the Teach button of step 1 (row 1, column 2)
-            CallPrivate(frm, "FpSpread_ButtonClicked", spread, New FarPoint.Win.Spread.EditorNotifyEventArgs(Nothing, Nothing, 1, 2))
+            ClickCell(spread, 1, 2)
             Dim until As DateTime = DateTime.Now.AddSeconds(20)
             Do While Find(Of Button)(frm, "OK_Button").Enabled = False AndAlso DateTime.Now < until
                 Pump()

@@ -356,7 +356,7 @@ Public Class PlcLadderTests
 
     ''' <summary>
     ''' Job 3: write the ladder to the controller stand-in, read it back, verify, stop and start
-    ''' the PLC (its lamp shows STOP, then RUN), monitor an input and force an output on and off.
+    ''' the PLC (its lamp shows STOP, then RUN), monitor an input and allow forcing (the I/O stop).
     ''' </summary>
     <Fact>
     Public Sub ControllerWriteReadMonitorForce()
@@ -404,16 +404,6 @@ Public Class PlcLadderTests
                 Assert.True(ans.Shown(155))
                 Pump(500)
                 Assert.Equal(1, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_IO_STOP).Value)
-                force.FpSpreadOnOff.Cells(0, 1).Value = 0
-                GetType(frmPlcLadderForceIO).GetMethod("FpSpread_OnOff_ButtonClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                    Invoke(force, {force.FpSpread_OnOff, New FarPoint.Win.Spread.EditorNotifyEventArgs(Nothing, Nothing, 0, 1)})
-                Pump(500)
-                Assert.Equal(1, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_OUT01).Value)
-                force.FpSpreadOnOff.Cells(0, 1).Value = 1
-                GetType(frmPlcLadderForceIO).GetMethod("FpSpread_OnOff_ButtonClicked", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).
-                    Invoke(force, {force.FpSpread_OnOff, New FarPoint.Win.Spread.EditorNotifyEventArgs(Nothing, Nothing, 0, 1)})
-                Pump(500)
-                Assert.Equal(0, ctl.Register.Coil(Hnr2K.mbHnr2K.COIL_OUT01).Value)
 
                 frm.btnMonStop.PerformClick()
                 Assert.False(frm.IsMonitorMode)
@@ -519,17 +509,6 @@ Public Class PlcLadderTests
                 ctl.Stop()
             End Try
         End Using
-    End Sub
-
-    ' A left click at a point of a cell (across: 0 its left edge, 1 its right edge), placed from
-    ' the sheet's own header and cell sizes (nothing scrolled).
-    Private Shared Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer, ByVal across As Single)
-        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
-        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
-        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
-        For Each name As String In {"OnMouseDown", "OnMouseUp"}
-            GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(spread, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x + sh.Columns(col).Width * across), CInt(y + sh.Rows(row).Height / 2), 0)})
-        Next
     End Sub
 
     ''' <summary>

@@ -359,16 +359,6 @@ Public Class PrintTests
         Assert.Equal("ABCD", MdlHNRPrn.Hidarizume("ABCDEF", 4, 0))
     End Sub
 
-    ''' <summary>A left click in the middle of a cell, placed from the sheet's own header and cell sizes (nothing scrolled).</summary>
-    Private Shared Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
-        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
-        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
-        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
-        For Each name As String In {"OnMouseDown", "OnMouseUp"}
-            GetType(Control).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(spread, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x + sh.Columns(col).Width / 2), CInt(y + sh.Rows(row).Height / 2), 0)})
-        Next name
-    End Sub
-
     ''' <summary>
     ''' File > Print with program 2 ticked by a click on its box in the program list: program 2
     ''' (not the first item) is the one printed.

@@ -210,14 +210,6 @@ Public Class ProgramParameterTests
         Pump()
     End Sub
 
-    ' A left click in a cell, placed from the sheet's own header and cell sizes (nothing scrolled).
-    Private Shared Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer)
-        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
-        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
-        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
-        ClickAt(spread, CInt(x + sh.Columns(col).Width / 2), CInt(y + sh.Rows(row).Height / 2))
-    End Sub
-
     ' CHANNEL ADD/DELETE with channels 2 and 3 ticked in its list; CH No. 2 then links the Easy
     ' Edit boxes to its column, and channel 3 keeps a number typed on the Detail sheet.
     <Xunit.Fact>

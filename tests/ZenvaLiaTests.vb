@@ -269,6 +269,19 @@ Friend Module ZenvaLiaTestWindow
         AddHandler main.Disposed, Sub() menus.ForEach(Sub(m) m.Dispose())
     End Sub
 
+    ''' <summary>
+    ''' A left click (button down and up) on a grid's cell as the user clicks it, placed from the
+    ''' sheet's own header and cell sizes (nothing scrolled); across: 0 the cell's left edge, 1 its right edge.
+    ''' </summary>
+    Friend Sub ClickCell(ByVal spread As FarPoint.Win.Spread.FpSpread, ByVal row As Integer, ByVal col As Integer, Optional ByVal across As Single = 0.5F)
+        Dim sh As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
+        Dim x As Single = If(sh.RowHeader.Visible, Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width), 0) + Enumerable.Range(0, col).Sum(Function(i) If(sh.Columns(i).Visible, sh.Columns(i).Width, 0))
+        Dim y As Single = If(sh.ColumnHeader.Visible, Enumerable.Range(0, sh.ColumnHeader.RowCount).Sum(Function(i) sh.ColumnHeader.Rows(i).Height), 0) + Enumerable.Range(0, row).Sum(Function(i) If(sh.Rows(i).Visible, sh.Rows(i).Height, 0))
+        For Each name As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(spread, {New MouseEventArgs(MouseButtons.Left, 1, CInt(x + sh.Columns(col).Width * across), CInt(y + sh.Rows(row).Height / 2), 0)})
+        Next name
+    End Sub
+
 End Module
 
 
