@@ -416,6 +416,30 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
+    ''' Issue 25: Verify right after Write finds the controller and the screen agree (message 123),
+    ''' the fourth external input held at the program's default, Lock (4), which Read keeps.
+    ''' </summary>
+    <Fact>
+    Public Sub VerifyAgreesRightAfterWrite()
+        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort())
+        Dim main As frmMdiMain = StartProgram(ctl.Port)
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                DrawSimpleRung(frm)
+                frm.btnWrite.PerformClick()
+                frm.btnVerify.PerformClick()
+                Assert.True(ans.Shown(123), String.Join("|", ans.Texts))
+                frm.btnRead.PerformClick()
+                Assert.Equal(4, GL_System.Project(0).Spindle(0).IOAssign.IO_ALLOCATION_EXIN01(3))
+            Finally
+                CloseAll(main)
+                ctl.Stop()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Job 4: Cancel with a change asks (message 44): No keeps the screen, Yes closes it and the
     ''' project keeps nothing; OK asks (message 43) and keeps the ladder in the project.
     ''' </summary>

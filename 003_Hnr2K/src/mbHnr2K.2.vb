@@ -179,8 +179,9 @@ Public Class mbIoAssign
   ''' </summary>
   Public Class IoAssignEntity
     ''' <summary>
-    ''' Arrays are one element longer than transferred. Index 16 here, and the last index of every
-    ''' other array, never reaches the controller.
+    ''' Arrays are one element longer than transferred, but for mExIn, whose index 3 is read from
+    ''' 1859 (the word of ExIn4) and not written. Index 16 here, and the last index of every other
+    ''' array, never reaches the controller.
     ''' </summary>
     Private mCntIn(16) As Integer
     Private mCntOut(16) As Integer
@@ -210,7 +211,7 @@ Public Class mbIoAssign
         For i As Integer = 0 To 15
           mCntOut(i) = reg.ExMF(id, 1824 + i).Value
         Next
-        For i As Integer = 0 To 2
+        For i As Integer = 0 To 3
           mExIn(i) = reg.ExMF(id, 1856 + i).Value
         Next
         mExIn4 = reg.ExMF(id, 1859).Value

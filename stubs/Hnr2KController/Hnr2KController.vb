@@ -1,8 +1,9 @@
 ' Stand-in for the screw-fastening controller, a device that is not in the repository: a Modbus
 ' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
 ' written, fills the system-information and status registers the Hnr2K classes read with one tool
-' of the program's tool list (HNRManagementData ToolModel), keeps the PLC sequence status, and
-' clears each handshake coil once it has served the request.
+' of the program's tool list (HNRManagementData ToolModel), holds a controller's default in the
+' fourth external input (Lock), keeps the PLC sequence status, and clears each handshake coil once
+' it has served the request.
 Imports System.Threading
 Imports Modbus
 
@@ -75,6 +76,11 @@ Public Class Hnr2KController
     Private Const HOLD_NOW_YEAR_MONTH As Integer = &H100
     Private Const INPUT_SYS_ERR_POINT As Integer = &H201
     Private Const INPUT_SYS_ERR_FLAG As Integer = &H202
+    ' The fourth external input of the I/O assignment (file 1), which the program reads and never
+    ' writes, and its default: Lock, the program's own (MdlHNRHeader IO_ALLOCATION_EXIN01(3) = 4),
+    ' at address &H53 of its input list (ConstantData geoSTR_VIO_IN)
+    Private Const EXTMF_IO_ALLOCATION_EXIN4 As Integer = 1859
+    Private Const IO_ALLOCATION_EXIN4_LOCK As Integer = &H53
 
     Private pData As modMbRegister
     Private pPort As Integer
@@ -120,6 +126,7 @@ Public Class Hnr2KController
             pHandshake.Add(i)
         Next
         SetSystemInfo(ctrlType)
+        pData.ExMF(1, EXTMF_IO_ALLOCATION_EXIN4).Value = IO_ALLOCATION_EXIN4_LOCK
     End Sub
 
     ''' <summary>
