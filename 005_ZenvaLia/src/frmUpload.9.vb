@@ -22,7 +22,7 @@ Partial Class frmUpload
         Dim obj As New mbMultiCh(pMbHnr, 1)
         Dim arr(MuCh.Length - 1) As Integer
         For i As Integer = 0 To MuCh.Length - 1
-            arr(i) = If(ChUse(i) = 1, MuCh(i).iChannel, 0)
+            arr(i) = If(ChUse(i) = 1, If(MuCh(i).iChannel = 1, 0, &HFFFF), 0)
         Next i
         Dim ret As Integer = obj.WriteMultiChannelAll(id, arr)
         gOutPutLog(obj.LogMsg)
