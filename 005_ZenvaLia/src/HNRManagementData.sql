@@ -2895,8 +2895,8 @@ INSERT INTO ConstantData VALUES ('frmVerify', 3, 'PLC', 'PLC', 'PLC', 'PLC', NUL
 INSERT INTO ConstantData VALUES ('frmVerify', 4, 'Item', 'Item', 'Item', 'Item', NULL, NULL, NULL, NULL, NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmVerify', 5, 'Setting 1', 'Setting 1', 'Setting 1', 'Setting 1', NULL, NULL, NULL, NULL, NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmVerify', 6, 'Setting 2', 'Setting 2', 'Setting 2', 'Setting 2', NULL, NULL, NULL, NULL, NULL, NULL);
-INSERT INTO ConstantData VALUES ('frmVerify', 7, 'PC', 'PC', 'PC', 'PC', NULL, NULL, NULL, NULL, NULL, NULL);
-INSERT INTO ConstantData VALUES ('frmVerify', 8, 'Controller', 'Controller', 'Controller', 'Controller', NULL, NULL, NULL, NULL, NULL, NULL);
+INSERT INTO ConstantData VALUES ('frmVerify', 7, 'Controller', 'Controller', 'Controller', 'Controller', NULL, NULL, NULL, NULL, NULL, NULL);
+INSERT INTO ConstantData VALUES ('frmVerify', 8, 'PC', 'PC', 'PC', 'PC', NULL, NULL, NULL, NULL, NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmVerify', 9, 'Unit', 'Unit', 'Unit', 'Unit', NULL, NULL, NULL, NULL, NULL, NULL);
 INSERT INTO ConstantData VALUES ('frmVerify', 10, 'Value', 'Value', 'Value', 'Value', NULL, NULL, NULL, NULL, NULL, NULL);
 INSERT INTO ControlDataForms VALUES ('frmConnectionPortSetup', 'OK_Button', 'OK', 'OK', 'OK', 'OK');

@@ -16,7 +16,7 @@ Partial Class frmVerify
         LabelPort.Text &= Models.ModelCommunication.PortText(GL_System.Project(PIdx).Spindle(0).Port)
         hd = ConstandDataReadDB("frmVerify")
         For i As Integer = 0 To hd.Length - 1
-            ' 7 (PC) and 8 (Controller) head the second header row, 10 the span over both
+            ' 7 (Controller) and 8 (PC) head the second header row, 10 the span over both
             If i = 7 Or i = 8 Then
                 FpSpread_Verify.ColumnHeader.Cells(1, i).Value = hd(i)
             Else
