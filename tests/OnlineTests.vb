@@ -142,13 +142,13 @@ Public Class OnlineTests
                End Function
     End Function
 
-    ' Step: a message box with the program's message n, answered r
-    Private Function Expect(ByVal n As Integer, Optional ByVal r As DialogResult = DialogResult.OK) As UserStep
+    ' Step: a message box with the program's message n (its {0} filled with arg), answered r
+    Private Function Expect(ByVal n As Integer, Optional ByVal r As DialogResult = DialogResult.OK, Optional ByVal arg As String = "") As UserStep
         Return Function()
                    Dim mb As Form = MessageBoxOpen()
                    If mb Is Nothing Then Return False
                    Answer(mb, r)
-                   Return shown(shown.Count - 1).Trim = Msg(n)
+                   Return shown(shown.Count - 1).Trim = String.Format(Msg(n), arg)
                End Function
     End Function
 
@@ -192,15 +192,16 @@ Public Class OnlineTests
 
 #End Region
 
-    ' Online > Read with the stand-in chosen: a new project from the controller. Returns its index.
-    Private Function ReadNewProject() As Integer
+    ' Online > Read with the stand-in chosen: a new project from the controller, then the steps
+    ' given. Returns its index.
+    Private Function ReadNewProject(ByVal ParamArray more() As UserStep) As Integer
         Dim cnt As Integer = GL_System.ProjectCnt
         Drive(Sub() Main.ONLINEMENU_READ.PerformClick(),
-              Reply(Of frmDownload)(Sub(f)
+              {Reply(Of frmDownload)(Sub(f)
                                         f.RadioButtonLAN.Checked = True
                                         f.ComboBoxLan.SelectedIndex = 0
                                         f.OK_Button.PerformClick()
-                                    End Sub))
+                                    End Sub)}.Concat(more).ToArray())
         Assert.True(cnt + 1 = GL_System.ProjectCnt, "no new project; messages: " & String.Join(" | ", shown))
         Return CInt(Main.TabControlProject.TabPages(Main.TabControlProject.SelectedIndex).Tag)
     End Function
@@ -350,6 +351,30 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
+    ''' Online > Write of a project with CH1 and CH2 as plain channels (issue 25, item 3): read back,
+    ''' both are in use and still plain channels, not multi-channels.
+    ''' </summary>
+    <Fact>
+    Public Sub WriteKeepsPlainChannelsPlain()
+        Dim p As Integer = ReadNewProject()
+        ' As the program parameter screen stores two ticked channels
+        With GL_System.Project(p).Spindle(0)
+            For ch As Integer = 0 To 1
+                .ChUse(ch) = 1
+                .ProgPara.CH(ch).Update = 1
+            Next ch
+            .ChUseUpdate = 1
+        End With
+        Drive(Sub() Main.ONLINEMENU_WRITE.PerformClick(),
+              Reply(Of frmUpload)(Sub(f) f.OK_Button.PerformClick()),
+              Until(Function() Not Application.OpenForms.OfType(Of frmUpload).Any))
+        ' Read back into a new project (message 81: No); iChannel 0 is a plain channel, 1 a multi-channel
+        With GL_System.Project(ReadNewProject(Expect(81, DialogResult.No, GL_LanCfg(0).Name))).Spindle(0)
+            Assert.Equal({1, 1, 0, 0}, {.ChUse(0), .ChUse(1), .MuChPara(0).iChannel, .MuChPara(1).iChannel})
+        End With
+    End Sub
+
+    ''' <summary>
     ''' Job 4: Online > Verify: the controller as read says "no differences" (message 82); after
     ''' one value changed on the controller the difference is listed.
     ''' </summary>
@@ -370,7 +395,8 @@ Public Class OnlineTests
 
     ''' <summary>
     ''' Online > Verify names the differing parameter: the reverse torque limit changed on the
-    ''' controller is listed by its group and name, under the PC and Controller captions.
+    ''' controller is listed by its group and name, the project's value under the PC caption and the
+    ''' controller's under the Controller caption.
     ''' </summary>
     <Fact>
     Public Sub VerifyNamesTheDifferingParameter()
@@ -382,7 +408,10 @@ Public Class OnlineTests
               Until(Function() listed(GL_System.Project(p).Spindle(0).frmVerify_W.FpSpread_Verify)))
         Dim frm As frmVerify = GL_System.Project(p).Spindle(0).frmVerify_W
         Dim sheet As FarPoint.Win.Spread.SheetView = frm.FpSpread_Verify
-        Assert.Equal({"PC", "Controller"}, {CStr(sheet.ColumnHeader.Cells(1, 7).Value), CStr(sheet.ColumnHeader.Cells(1, 8).Value)})
+        Dim row As Integer = Enumerable.Range(0, sheet.RowCount).First(Function(r) sheet.Cells(r, 6).Text = "RVS TRQ LIMIT")
+        Dim pc As Integer = GL_System.Project(p).Spindle(0).SysPara.S_PRM_RVS_TRQ_LIMIT
+        Assert.Equal({"Controller", (pc + 1).ToString, "PC", pc.ToString},
+                     {CStr(sheet.ColumnHeader.Cells(1, 7).Value), sheet.Cells(row, 7).Text, CStr(sheet.ColumnHeader.Cells(1, 8).Value), sheet.Cells(row, 8).Text})
         frm.Close()
     End Sub
 
