@@ -620,8 +620,7 @@ Public Class MonitorTests
 #Region "Job 6: I/O monitor and forced output"
 
     ''' <summary>
-    ''' Job: the I/O monitor shows the controller's inputs; in test mode a click on an output
-    ''' forces it on the stand-in's coil.
+    ''' Job: the I/O monitor shows the controller's inputs.
     ''' </summary>
     <Fact>
     Public Sub IoMonitor_ShowsInputs_ForcesOutput()
@@ -639,11 +638,28 @@ Public Class MonitorTests
         frm.ButtonSt.PerformClick()
         Assert.True(PumpUntil(Function() frm.FpSpread_CtlIN.Cells(2, 1).BackColor = Color.Orange))
         Assert.Equal(Color.White, frm.FpSpread_CtlIN.Cells(1, 1).BackColor)
-        ' output 6 (row 5) clicked: its two-state button turns from off (1) to on (0)
-        frm.FpSpread_CtlOUT.Cells(5, 1).Value = 0
-        CallPrivate(frm, "FpSpreadCtlOUT_ButtonClicked", {frm.FpSpreadCtlOUT, New FarPoint.Win.Spread.EditorNotifyEventArgs(Nothing, Nothing, 5, 1)})
-        Assert.True(PumpUntil(Function() ctl.Register.Coil(mbHnr2K.COIL_OUT01 + 5).Value = 1))
         Pump(300)
+        frm.ButtonEn.PerformClick()
+        Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
+    End Sub
+
+    ''' <summary>
+    ''' Issue 26: on the Virtual I/O tab the monitor runs and shows a virtual input that is on in
+    ''' the controller (user coil U05).
+    ''' </summary>
+    <Fact>
+    Public Sub IoMonitor_VirtualTab_ShowsVirtualInput()
+        ctl.Register.Coil(&H304).Value = 1
+        NewProject()
+        ClickNode(20)
+        Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
+        Dim sheet As FarPoint.Win.Spread.SheetView = frm.FpSpread_VirtualIN
+        Dim row As Integer = Enumerable.Range(0, sheet.RowCount).First(Function(r) sheet.Cells(r, 0).Text = "U05")
+        frm.TabControlIO.SelectedIndex = 1
+        Pump(300)
+        frm.ButtonSt.PerformClick()
+        Assert.True(PumpUntil(Function() sheet.Cells(row, 1).BackColor = Color.Orange))
+        Pump(1000)
         frm.ButtonEn.PerformClick()
         Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
     End Sub

@@ -37,6 +37,8 @@ Partial Class frmIOManualOutput
         Next i
         OnColor = Color.Orange
         OffColor = Color.White
+        ' the copy of the controller's coils and input status the virtual I/O sheets show (CopyMyBufferToCoil/Input)
+        pDataBuffer = New Modbus.modMbRegister(COIL_ADR_MAX, INPUT_STATUS_ADR_MAX, 0, 0, 0, 0)
 
         ' 信号一覧: the remote outputs follow outputs and relays on the control sheet (table index
         ' 20, sheet row 18)
