@@ -130,6 +130,17 @@ Public Class ZenvaLiaTests
         Assert.NotEqual("", main.ToolStripStatusLabelDate.Text)
     End Sub
 
+    ''' <summary>
+    ''' Issue 26: the main window's menu items and tool buttons show the captions the database
+    ''' gives them (File > New, its tool button, the Type4 item under File > Export).
+    ''' </summary>
+    <Fact>
+    Public Sub Start_MenuItemsAndToolButtonsShowTheirCaptions()
+        Assert.Equal("New(&N)", main.FILEMENU_NEW.Text)
+        Assert.Equal("New", main.stripButtonNew.Text)
+        Assert.Equal("Type4 (Ver4)", main.Type4Ver4ToolStripMenuItem.Text)
+    End Sub
+
     <Fact>
     Public Sub Start_WithProjectPathOnTheCommandLine_OpensThatProject()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ZenvaLiaTest_" & Guid.NewGuid.ToString("N") & ".hnr2b")

@@ -188,7 +188,7 @@ INSERT INTO ControlDataForms VALUES ('frmJobParameterSetup', 'frmJobParameterSet
 INSERT INTO ControlDataForms VALUES ('frmLQICheck', 'Label8', 'LQI(dBm)：', 'LQI (dBm):', 'LQI (dBm):', 'LQI (dBm):');
 INSERT INTO ControlDataForms VALUES ('frmLQICheck', 'lblLQI', 'LQI：', 'LQI:', 'LQI:', 'LQI:');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU', 'ファイル(&F)', 'File(&F)', 'File(&F)', 'File(&F)');
-INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_NEW', 'n新規作成(&N)', 'New(&N)', 'New(&N)', 'New(&N)');
+INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_NEW', '新規作成(&N)', 'New(&N)', 'New(&N)', 'New(&N)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_OPEN', '開く(&O)', 'Open(&O)', 'Open(&O)', 'Open(&O)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_SAVE', '上書き保存(&S)', 'Save(&S)', 'Save(&S)', 'Save(&S)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_SAVEAS', '名前を付けて保存(&A)', 'Save as(&A)', 'Save as(&A)', 'Save as(&A)');
@@ -215,7 +215,7 @@ INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'WINDOWSMENU_CLOSE', '全て�
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'HELPMENU', 'ヘルプ(&H)', 'Help(&H)', 'Help(&H)', 'Help(&H)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'HELPMENU_HELP', 'このソフトの説明(&H)', 'About this software(&H)', 'About this software(&H)', 'About this software(&H)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'HELPMENU_VERSION', 'バージョン情報(&V)', 'Version(&V)', 'Version(&V)', 'Version(&V)');
-INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'stripButtonNew', 'n新規作成', 'New', 'New', 'New');
+INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'stripButtonNew', '新規作成', 'New', 'New', 'New');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'stripButtonOpen', '開く', 'Open', 'Open', 'Open');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'stripButtonSave', '上書き保存', 'Save', 'Save', 'Save');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'stripButtonPrint', '印刷', 'Print', 'Print', 'Print');
@@ -283,7 +283,8 @@ INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'ButtonToIn2', '<< 割当',
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'Label3', '割当先　内部I/O', 'Assign to internal I/O', 'Assign to internal I/O', 'Assign to internal I/O');
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'lblProgressMsg2', 'データ処理中...', 'Processing data...', 'Processing data...', 'Processing data...');
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'lblProgressMsg1', '通信中...', 'Communicating...', 'Communicating...', 'Communicating...');
-INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'btnCancel', 'n閉じる', 'Close', 'Close', 'Close');
+INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'btnCancel', '閉じる', 'Close', 'Close', 'Close');
+INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'btnOK', 'OK', 'OK', 'OK', 'OK');
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'TabPage2', '割付済入力', 'Assigned inputs', 'Assigned inputs', 'Assigned inputs');
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'TabPage3', '外部I/O入力', 'External I/O input', 'External I/O input', 'External I/O input');
 INSERT INTO ControlDataForms VALUES ('frmPlcLadder', 'frmPlcLadder', 'PLCラダー＆I/O割付', 'PLC ladder & I/O assignment', 'PLC ladder & I/O assignment', 'PLC ladder & I/O assignment');
@@ -363,6 +364,7 @@ INSERT INTO ControlDataForms VALUES ('frmSystemParameterSetup', 'Button1', '簡�
 INSERT INTO ControlDataForms VALUES ('frmSystemParameterSetup', 'frmSystemParameterSetup', 'システム・パラメータ', 'System parameters', 'System parameters', 'System parameters');
 INSERT INTO ControlDataForms VALUES ('frmSystemSetup', 'Update_Button', '更新', 'Update', 'Update', 'Update');
 INSERT INTO ControlDataForms VALUES ('frmSystemSetup', 'frmSystemSetup', 'システム情報', 'System information', 'System information', 'System information');
+INSERT INTO ControlDataForms VALUES ('frmSystemSetup', 'OK_Button', '閉じる', 'Close', 'Close', 'Close');
 INSERT INTO ControlDataForms VALUES ('frmTimeSetup', 'Label1', 'パソコンの時刻', 'PC time', 'PC time', 'PC time');
 INSERT INTO ControlDataForms VALUES ('frmTimeSetup', 'ButtonExec', '同期', 'Synchronous', 'Synchronous', 'Synchronous');
 INSERT INTO ControlDataForms VALUES ('frmTimeSetup', 'Label6', 'コントローラの時刻', 'Controller time', 'Controller time', 'Controller time');

@@ -4,7 +4,7 @@
 Partial Module MdlHNRCommon
 
     ''' <summary>
-    ''' Sets the captions of a form and its controls from ControlDataForms for the current
+    ''' Sets the captions of a form, its controls, menu items and tool buttons from ControlDataForms for the current
     ''' language; a row naming the form sets the title bar, no rows keep the designer text.
     ''' </summary>
     Public Sub SetFormComponentName(ByVal frm As Form)
@@ -16,6 +16,10 @@ Partial Module MdlHNRCommon
                 list(0).Text = CStr(ds.Tables(0).Rows(i)(1))
             ElseIf ds.Tables(0).Rows(i)(0).ToString = frm.Name Then
                 frm.Text = CStr(ds.Tables(0).Rows(i)(1))
+            Else
+                ' menu items and tool buttons are no controls: the form's designer member of the name holds them
+                Dim item As Object = frm.GetType().GetProperty(ds.Tables(0).Rows(i)(0).ToString, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(frm)
+                If TypeOf item Is ToolStripItem Then DirectCast(item, ToolStripItem).Text = CStr(ds.Tables(0).Rows(i)(1))
             End If
         Next i
     End Sub

@@ -30,6 +30,7 @@ Partial Public Class frmMdiMain
         Start()
         SetupDbTables()
         _fm = New clsFormOption(Me)
+        SetFormComponentName(Me)
         strMainTitle = My.Application.Info.Title
         Me.Text = strMainTitle
         Splitter1.Visible = False
