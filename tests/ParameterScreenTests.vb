@@ -290,7 +290,7 @@ Public Class ParameterScreenTests
     ''' <summary>
     ''' The listed screens show the captions the database gives their Load: titles, ToolsNet's check
     ''' box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
-    ''' button heading a channel of the program parameters.
+    ''' button heading a channel of the program parameters, and the ladder window's OK and Close buttons.
     ''' </summary>
     <Fact>
     Public Sub ScreensShowTheirCaptions()
@@ -318,6 +318,8 @@ Public Class ParameterScreenTests
         Pump()
         Dim sheet As FarPoint.Win.Spread.SheetView = DirectCast(tabs.TabPages(2).Controls("FpSpread1"), FarPoint.Win.Spread.FpSpread).ActiveSheet
         Assert.Equal("Copy", DirectCast(sheet.Cells(0, 3).CellType, FarPoint.Win.Spread.CellType.ButtonCellType).Text)
+        Dim ladder As frmPlcLadder = OpenFromTree(Of frmPlcLadder)(25)
+        Assert.Equal({"OK", "Close"}, {Find(Of Button)(ladder, "btnOK").Text, Find(Of Button)(ladder, "btnCancel").Text})
     End Sub
 
     ''' <summary>

@@ -73,6 +73,7 @@ Partial Public Class frmPlcLadder
 #Region "Form events"
     Private Sub frmPlcLadder_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         _fm = New clsFormOption(Me)
+        SetFormComponentName(Me)
         gFrmPosSize(Me, 0, 0)
         GL_System.Project(PIdx).Spindle(SIdx).frmPlcLadder_Flag = True
         Me.Text = Me.Text & " - " & GL_System.Project(PIdx).Name & " [" & (SIdx + 1).ToString & "]"
