@@ -377,4 +377,36 @@ Public Class PrintTests
         Assert.Equal("3,SPD NO.#1 CHANNEL 2", Assert.Single(m_Shown).Rows(2))
     End Sub
 
+    ''' <summary>
+    ''' The PLC ladder's Print button (印刷) with a rung drawn and named by clicks: the preview
+    ''' reads the ladder's file and lays out its rungs under the numbered columns.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintsTheLadderWithItsRungs()
+        ' the level the program's start gives without security: the ladder may be edited
+        GL_UserLevel = 3
+        NewProject("P1")
+        ClickNode(30)
+        Dim frm As frmPlcLadder = GL_System.Project(0).Spindle(0).frmPlcLadder_W
+        ClickCell(frm.FpSpreadLadder, 1, 3)
+        frm.btnAcontact.PerformClick()
+        ClickCell(frm.FpSpreadLadder, 1, 3)
+        frm.TabControlTop2.SelectedIndex = 1
+        ClickCell(frm.FpSpreadExtIoInp, 0, 0)
+        frm.btnAssign.PerformClick()
+        ClickCell(frm.FpSpreadLadder, 1, 12)
+        frm.btnCoil.PerformClick()
+        Dim onFault As Threading.ThreadExceptionEventHandler = Sub(s, e) m_Faults.Add(e.Exception)
+        AddHandler Application.ThreadException, onFault
+        frm.btnPrint.PerformClick()
+        RemoveHandler Application.ThreadException, onFault
+        Assert.Empty(m_Faults)
+
+        Dim shown As Shown = Assert.Single(m_Shown)
+        Assert.Equal(PrintFile("Print_PLCRadder.dat"), shown.Rows)
+        Assert.StartsWith("15,STEP 1        2", shown.Rows(3))
+        Assert.StartsWith("16,   1 IN01", shown.Rows(4))
+        Assert.Contains("( )-----", shown.Rows(5))
+    End Sub
+
 End Class

@@ -774,12 +774,18 @@ Partial Public Class frmPlcLadder
             Next
         End With
         If lines.Count = 0 Then Return False
+        ' The title (kind 15) numbers the columns; the preview cuts the rows where it cuts the title.
+        Dim title As String = Hidarizume("STEP", 5, 0)
+        For c As Integer = 3 To IMG_IDX_COIL_OFF
+            title = title & Hidarizume((c - 2).ToString, 8, 0) & " "
+        Next
 
         Dim fileName As String = GetBRIRITECSystemPath("\Temp") & "\Print_PLCRadder.dat"
         Using sw As New IO.StreamWriter(fileName, False, System.Text.Encoding.Default)
             sw.Write("1," & "PLC LADDER" & vbCrLf)
             sw.Write("2," & "PROJECT NAME : " & GL_System.Project(PIdx).Name & vbCrLf)
             sw.Write("4," & "SPD No. : " & (SIdx + 1).ToString & vbCrLf)
+            sw.Write("15," & title & vbCrLf)
             For Each s As String In lines
                 sw.Write("16," & s & vbCrLf)
             Next
