@@ -465,6 +465,37 @@ Public Class ProjectFileTests
         End With
     End Sub
 
+    ''' <summary>
+    ''' Issue 25: a Lite project (the first tool, N.m) saved with no channel and opened again takes
+    ''' a channel (CHANNEL ADD/DELETE on its Program parameters screen) with the torques File > New
+    ''' gave it.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveThenOpen_ALiteProjectWithNoChannel_TakesAChannelWithItsDefaultTorques()
+        NewProject("TRQ25", Enum_ControllerType.Handy2000Lite, 1)
+        Dim made As STR_CH = GL_System.Project(Current).Spindle(0).ProgPara.CH(0)
+        Dim path As String = IO.Path.Combine(m_Dir, "trq25.hnr2c")
+        GL_System.Project(Current).iniFile.FILE_FILEDIRECTORY = path
+        main.FILEMENU_SAVE.PerformClick()
+        Assert.Equal(0, main.projectOpen(path))
+        Pump(100)
+
+        Dim tree As TreeView = GL_System.Project(Current).TreeView1
+        Dim node As TreeNode = tree.Nodes(0).Nodes(3).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = gTreeViewMsg(10))
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        Pump(100)
+        Assert.True(WithDialog(Of frmVariousParameterNew)(Sub() GL_System.Project(Current).Spindle(0).frmProgramParameterSetup_W.Button2.PerformClick(),
+                                                          Sub(d)
+                                                              ClickCell(d.FpSpread, 1, 1)
+                                                              d.OK_Button.PerformClick()
+                                                          End Sub))
+        Dim added As STR_CH = GL_System.Project(Current).Spindle(0).ProgPara.CH(0)
+        GL_System.Project(Current).Spindle(0).frmProgramParameterSetup_W.Close()
+        Pump(100)
+        Assert.NotEqual(0, CInt(made.CH01_10_TARGET_TRQ))
+        Assert.Equal({made.CH01_03_START_TRQ, made.CH01_10_TARGET_TRQ, made.CH01_13_PEAK_TRQ_MAX}, {added.CH01_03_START_TRQ, added.CH01_10_TARGET_TRQ, added.CH01_13_PEAK_TRQ_MAX})
+    End Sub
+
     <Fact>
     Public Sub Rename_TabDoubleClick_ChangesTheProjectAndSpindleNames()
         NewProject("OLD9", Enum_ControllerType.Handy2000, 2)

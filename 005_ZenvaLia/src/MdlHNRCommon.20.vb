@@ -1007,6 +1007,8 @@ Partial Module MdlHNRCommon
         Pro.IsFieldBusAvailable = ModelProcessCheckVersion.CheckVerAvailableFieldBus(Pro.ControllerType, Pro.Spindle(0).SysInfo.strControllerType)
         ' What was read is the unchanged state of every screen
         For iLoop = 0 To Pro.SpindleCnt - 1
+            ' The torque table follows the tool and unit read, as New and Read fill it
+            getProgramParameterPercentValue(Pro.Spindle(iLoop))
             With Pro.Spindle(iLoop)
                 .SysParaPrev = .SysPara
                 .ProgParaPrev = .ProgPara
