@@ -496,6 +496,39 @@ Public Class ProjectFileTests
         Assert.Equal({made.CH01_03_START_TRQ, made.CH01_10_TARGET_TRQ, made.CH01_13_PEAK_TRQ_MAX}, {added.CH01_03_START_TRQ, added.CH01_10_TARGET_TRQ, added.CH01_13_PEAK_TRQ_MAX})
     End Sub
 
+    ''' <summary>
+    ''' Issue 25: what the ToolsNet screen took with OK stands on it again after Save and Open.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveThenOpen_KeepsTheToolsNetSettings()
+        NewProject("TN25", Enum_ControllerType.Handy2000Lite, 1)
+        Dim path As String = IO.Path.Combine(m_Dir, "tn25.hnr2c")
+        GL_System.Project(Current).iniFile.FILE_FILEDIRECTORY = path
+        Dim open As Func(Of frmToolsNetSetup) =
+            Function()
+                Dim tree As TreeView = GL_System.Project(Current).TreeView1
+                Dim node As TreeNode = tree.Nodes(0).Nodes(3).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = gTreeViewMsg(40))
+                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+                Pump(100)
+                Return GL_System.Project(Current).Spindle(0).frmToolsNetSetup_W
+            End Function
+        Dim frm As frmToolsNetSetup = open()
+        frm.CheckboxUsed.Checked = True
+        frm.txtIpAddress.Text = "10.1.2.3"
+        frm.UNumStationNumber.Value = 77
+        frm.btnOK.PerformClick()
+        Pump(100)
+        main.FILEMENU_SAVE.PerformClick()
+        Assert.Equal(0, main.projectOpen(path))
+        Pump(100)
+
+        frm = open()
+        Dim shown() As String = {frm.CheckboxUsed.Checked.ToString, frm.txtIpAddress.Text, CStr(frm.UNumStationNumber.Value)}
+        frm.Close()
+        Pump(100)
+        Assert.Equal({"True", "10.1.2.3", "77"}, shown)
+    End Sub
+
     <Fact>
     Public Sub Rename_TabDoubleClick_ChangesTheProjectAndSpindleNames()
         NewProject("OLD9", Enum_ControllerType.Handy2000, 2)

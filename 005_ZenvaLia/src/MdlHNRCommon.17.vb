@@ -1660,7 +1660,24 @@ Partial Module MdlHNRCommon
                 End If
 
                 If Pro.ControllerType >= 1 Then
-
+                    HeaderStr = "TOOLS_NET_SETTINGS"
+                    DecStr = Pro.iniFile.FILE_FILEDIRECTORY
+                    With Pro.Spindle(0).ToolsNetSetupData
+                        WriteIniString(HeaderStr, "TOOLS_NET_SELECT", .ToolsNetSel.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_IP_ADDRESS1", .ToolsNetIpAdd1.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_IP_ADDRESS2", .ToolsNetIpAdd2.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_IP_ADDRESS3", .ToolsNetIpAdd3.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_IP_ADDRESS4", .ToolsNetIpAdd4.ToString, DecStr)
+                        WriteIniString(HeaderStr, "PIM_PORT_NUMBER", .PIMPortNumber.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_EH2_PORT_NUMBER", .EH2PortNumber.ToString, DecStr)
+                        WriteIniString(HeaderStr, "SYSTEM_TYPE", .SystemType.ToString, DecStr)
+                        WriteIniString(HeaderStr, "SYSTEM_NUMBER", .SystemNumber.ToString, DecStr)
+                        WriteIniString(HeaderStr, "STATION_NUMBER", .StationNumber.ToString, DecStr)
+                        WriteIniString(HeaderStr, "PIM_TIMEOUT", .PIMTimout.ToString, DecStr)
+                        WriteIniString(HeaderStr, "PIM_ACK_WAIT_TIMEOUT", .PIMAckWaitTimout.ToString, DecStr)
+                        WriteIniString(HeaderStr, "PIM_RETRY_TIMEOUT", .PIMRetryTimeout.ToString, DecStr)
+                        WriteIniString(HeaderStr, "TOOLS_NET_KEEP_ALIVE", .PIMKeepAlive.ToString, DecStr)
+                    End With
                 End If
 
                 If ExportVer = 0 Or ExportVer >= 4 Then

@@ -952,6 +952,23 @@ Partial Module MdlHNRCommon
                 .DEVICE_SELECT = ReadIniValue(HeaderStr, "DEVICE_SELECT", .DEVICE_SELECT, DecStr, "s")
                 .PFCS_MACHINE_ID = ReadIniValue(HeaderStr, "PFCS_MACHIN_ID", .PFCS_MACHINE_ID, DecStr, "q")
             End With
+            HeaderStr = "TOOLS_NET_SETTINGS"
+            With Pro.Spindle(0).ToolsNetSetupData
+                .ToolsNetSel = ReadIniValue(HeaderStr, "TOOLS_NET_SELECT", .ToolsNetSel, DecStr, "s")
+                .ToolsNetIpAdd1 = ReadIniValue(HeaderStr, "TOOLS_NET_IP_ADDRESS1", .ToolsNetIpAdd1, DecStr, "s")
+                .ToolsNetIpAdd2 = ReadIniValue(HeaderStr, "TOOLS_NET_IP_ADDRESS2", .ToolsNetIpAdd2, DecStr, "s")
+                .ToolsNetIpAdd3 = ReadIniValue(HeaderStr, "TOOLS_NET_IP_ADDRESS3", .ToolsNetIpAdd3, DecStr, "s")
+                .ToolsNetIpAdd4 = ReadIniValue(HeaderStr, "TOOLS_NET_IP_ADDRESS4", .ToolsNetIpAdd4, DecStr, "s")
+                .PIMPortNumber = ReadIniValue(HeaderStr, "PIM_PORT_NUMBER", .PIMPortNumber, DecStr, "s")
+                .EH2PortNumber = ReadIniValue(HeaderStr, "TOOLS_NET_EH2_PORT_NUMBER", .EH2PortNumber, DecStr, "s")
+                .SystemType = ReadIniValue(HeaderStr, "SYSTEM_TYPE", .SystemType, DecStr, "s")
+                .SystemNumber = ReadIniValue(HeaderStr, "SYSTEM_NUMBER", .SystemNumber, DecStr, "s")
+                .StationNumber = ReadIniValue(HeaderStr, "STATION_NUMBER", .StationNumber, DecStr, "s")
+                .PIMTimout = ReadIniValue(HeaderStr, "PIM_TIMEOUT", .PIMTimout, DecStr, "s")
+                .PIMAckWaitTimout = ReadIniValue(HeaderStr, "PIM_ACK_WAIT_TIMEOUT", .PIMAckWaitTimout, DecStr, "s")
+                .PIMRetryTimeout = ReadIniValue(HeaderStr, "PIM_RETRY_TIMEOUT", .PIMRetryTimeout, DecStr, "s")
+                .PIMKeepAlive = ReadIniValue(HeaderStr, "TOOLS_NET_KEEP_ALIVE", .PIMKeepAlive, DecStr, "s")
+            End With
         End If
         If ExportVer = 0 Or ExportVer >= 4 Then
             HeaderStr = "SOCKETTRAY_INFO"
