@@ -146,6 +146,27 @@ Public Class PlcLadderTests
         Return If(t Is Nothing, -1, CInt(t))
     End Function
 
+    ' Keys pressed where the keyboard is: the control that has the focus takes each as the message
+    ' loop hands it on (key down, a digit's character, key up). Not SendKeys: with no window manager
+    ' Xvfb has no active window for it, and Mono sends its Delete as the keypad's period.
+    Private Shared Sub PressKeys(ByVal ParamArray pressed() As Keys)
+        Dim wndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        For Each key As Keys In pressed
+            Dim all As New Queue(Of Control)(Application.OpenForms.Cast(Of Control))
+            Dim c As Control = all.Dequeue()
+            Do Until c.Focused
+                For Each child As Control In c.Controls
+                    all.Enqueue(child)
+                Next
+                c = all.Dequeue()
+            Loop
+            wndProc.Invoke(c, {Message.Create(c.Handle, &H100, New IntPtr(key), IntPtr.Zero)})
+            If key >= Keys.D0 And key <= Keys.D9 Then wndProc.Invoke(c, {Message.Create(c.Handle, &H102, New IntPtr(key), IntPtr.Zero)})
+            wndProc.Invoke(c, {Message.Create(c.Handle, &H101, New IntPtr(key), IntPtr.Zero)})
+            Pump()
+        Next
+    End Sub
+
     Private Shared Function CallPrivate(ByVal frm As frmPlcLadder, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Dim mi = GetType(frmPlcLadder).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Return mi.Invoke(frm, args)
@@ -563,6 +584,67 @@ Public Class PlcLadderTests
                 Place(frm, 0, COIL, frm.btnAssign)
                 Assert.Equal("*T00", frm.FpSpread_SheetLadder.Cells(0, COIL).Text)
                 Assert.Contains("1100", frm.FpSpread_SheetLadder.Cells(1, COIL).Note)
+            Finally
+                CloseAll(main)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Issue 26: a timer's preset is typed under it (a click, then keys); the rung with T00 converts
+    ''' (no message 125) and is written; a preset typed over it gives way to the one read back.
+    ''' </summary>
+    <Fact>
+    Public Sub TypedTimerPresetIsWrittenAndReadBack()
+        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort())
+        Dim main As frmMdiMain = StartProgram(ctl.Port)
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                Place(frm, 0, 3, frm.btnAcontact)
+                Assign(frm, 0, 3, 1, 0)
+                For c As Integer = 4 To 11
+                    Place(frm, 0, c, frm.btnLine1)
+                Next
+                Place(frm, 0, COIL, frm.btnTimer)
+                frm.TabControlTop2.SelectedIndex = 5
+                Dim io As FarPoint.Win.Spread.SheetView = frm.FpSpread_IntIoOut
+                io.ActiveRowIndex = Enumerable.Range(0, io.RowCount).First(Function(r) io.Cells(r, 0).Text = "T00")
+                Place(frm, 0, COIL, frm.btnAssign)
+                ClickCell(frm.FpSpreadLadder, 2, COIL)
+                PressKeys(Keys.D5, Keys.D0, Keys.Enter)
+                Assert.Equal(Color.Yellow, frm.FpSpread_SheetLadder.Cells(2, COIL).BackColor)
+                frm.btnConvert.PerformClick()
+                Assert.False(ans.Shown(125))
+                Assert.Equal("1000,=,1100,0032", CStr(GL_System.Project(0).Spindle(0).PlcData.PlcLadderCommand(0)))
+                frm.btnWrite.PerformClick()
+                Assert.True(ans.Shown(108))
+
+                ClickCell(frm.FpSpreadLadder, 2, COIL)
+                PressKeys(Keys.D7, Keys.Enter)
+                Assert.Equal(7, CInt(frm.FpSpread_SheetLadder.Cells(2, COIL).Value))
+                frm.btnRead.PerformClick()
+                Assert.Equal(50, CInt(frm.FpSpread_SheetLadder.Cells(2, COIL).Value))
+            Finally
+                CloseAll(main)
+                ctl.Stop()
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Issue 26: the Delete key removes the ladder element clicked.
+    ''' </summary>
+    <Fact>
+    Public Sub DeleteKeyRemovesTheClickedElement()
+        Dim main As frmMdiMain = StartProgram(FreePort())
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                Place(frm, 0, 3, frm.btnAcontact)
+                ClickCell(frm.FpSpreadLadder, 1, 3)
+                PressKeys(Keys.Delete)
+                Assert.Equal(-1, TagAt(frm, 1, 3))
             Finally
                 CloseAll(main)
             End Try

@@ -147,6 +147,7 @@ Namespace FarPoint.Win.Spread
         Private m_EditCol As Integer
         Private m_ClickEdit As Boolean
         Private m_ValueBeforeClick As Object
+        Private m_Refocusing As Boolean
 
         ' mouse state
         Private m_Dragging As Boolean
@@ -1534,8 +1535,16 @@ Namespace FarPoint.Win.Spread
         Protected Overrides Sub OnEnter(ByVal e As EventArgs)
             ' Mono raises Enter again when the focus moves from the grid into its own editor: the focus stays
             ' inside, so no Enter (a handler activating the form there takes the focus back from the editor)
-            If ContainsFocus Then Return
+            If ContainsFocus OrElse m_Refocusing Then Return
             MyBase.OnEnter(e)
+            ' A handler activating the form gives Mono's focus to the form's active container, which a
+            ' SplitContainer keeps; on Windows it stays in the grid, so the grid takes it back (Select:
+            ' Focus does nothing while Mono is still focusing the grid)
+            If Not ContainsFocus AndAlso CanFocus Then
+                m_Refocusing = True
+                Me.Select()
+                m_Refocusing = False
+            End If
         End Sub
 
         Protected Overrides Sub OnLeave(ByVal e As EventArgs)

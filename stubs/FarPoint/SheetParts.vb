@@ -262,24 +262,26 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
 
-        ''' <summary>Named style the cell takes its settings from.</summary>
+        ''' <summary>Named style the cell takes its settings from, in place of those given on the cell before.</summary>
         Public Property StyleName As String
             Get
                 Dim si = Area.Style.DirectStyle(m_Row, m_Col, False)
                 Return If(si Is Nothing, Nothing, si.Parent)
             End Get
             Set(ByVal v As String)
-                SetStyle("Parent", v)
+                For Each p In Each_()
+                    Area.Style.SetDirectName(p.Y, p.X, v)
+                Next
             End Set
         End Property
 
-        ''' <summary>Named style the cell takes its settings from.</summary>
+        ''' <summary>Named style the cell takes the settings from that it does not give itself.</summary>
         Public Property ParentStyleName As String
             Get
                 Return StyleName
             End Get
             Set(ByVal v As String)
-                StyleName = v
+                SetStyle("Parent", v)
             End Set
         End Property
 
