@@ -1099,6 +1099,7 @@ Partial Public Class frmPlcLadder
             For c As Integer = 3 To IMG_IDX_COIL_OFF
                 .Cells(dst, c).ForeColor = .Cells(src, c).ForeColor
                 .Cells(dst + 2, c).StyleName = .Cells(src + 2, c).StyleName
+                .Cells(dst + 2, c).Locked = .Cells(src + 2, c).Locked
                 .Cells(src + 2, c).StyleName = "StringStyle"
             Next
         End With
