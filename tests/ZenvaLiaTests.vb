@@ -306,6 +306,9 @@ Public Class ZenvaLiaTestHost
 
     Public Sub New(ByVal sink As Xunit.Abstractions.IMessageSink)
         MyBase.New(sink)
+        ' Mono's X input method crashes the host (SIGSEGV) after a clicked grid's window is destroyed;
+        ' the tests type no Japanese, so it stays off (read when the first window is made)
+        Environment.SetEnvironmentVariable("MONO_WINFORMS_XIM_STYLE", "disabled")
         Dim src As String = AppDomain.CurrentDomain.BaseDirectory
         Dim dst As String = Application.StartupPath
         If IO.Path.GetFullPath(src).TrimEnd("/"c) = IO.Path.GetFullPath(dst).TrimEnd("/"c) Then Return
