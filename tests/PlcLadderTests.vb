@@ -132,13 +132,27 @@ Public Class PlcLadderTests
 
     ' IN01 -- OUT01 on line 0, drawn as a user draws it
     Private Shared Sub DrawSimpleRung(ByVal frm As frmPlcLadder)
+        DrawContactAndLine(frm)
+        Place(frm, 0, COIL, frm.btnCoil)
+        Assign(frm, 0, COIL, 4, 0)
+    End Sub
+
+    ' IN01 on rung 1 and its line up to the coil column.
+    Private Shared Sub DrawContactAndLine(ByVal frm As frmPlcLadder)
         Place(frm, 0, 3, frm.btnAcontact)
         Assign(frm, 0, 3, 1, 0)
         For c As Integer = 4 To 11
             Place(frm, 0, c, frm.btnLine1)
         Next
-        Place(frm, 0, COIL, frm.btnCoil)
-        Assign(frm, 0, COIL, 4, 0)
+    End Sub
+
+    ' A timer in the coil column of rung 1, named T00 from the internal output list.
+    Private Shared Sub PlaceTimerT00(ByVal frm As frmPlcLadder)
+        Place(frm, 0, COIL, frm.btnTimer)
+        frm.TabControlTop2.SelectedIndex = 5
+        Dim io As FarPoint.Win.Spread.SheetView = frm.FpSpread_IntIoOut
+        io.ActiveRowIndex = Enumerable.Range(0, io.RowCount).First(Function(r) io.Cells(r, 0).Text = "T00")
+        Place(frm, 0, COIL, frm.btnAssign)
     End Sub
 
     Private Shared Function TagAt(ByVal frm As frmPlcLadder, ByVal row As Integer, ByVal col As Integer) As Integer
@@ -601,11 +615,7 @@ Public Class PlcLadderTests
         Using ans As New MsgAnswer
             Try
                 Dim frm As frmPlcLadder = OpenLadder(main)
-                Place(frm, 0, COIL, frm.btnTimer)
-                frm.TabControlTop2.SelectedIndex = 5
-                Dim io As FarPoint.Win.Spread.SheetView = frm.FpSpread_IntIoOut
-                io.ActiveRowIndex = Enumerable.Range(0, io.RowCount).First(Function(r) io.Cells(r, 0).Text = "T00")
-                Place(frm, 0, COIL, frm.btnAssign)
+                PlaceTimerT00(frm)
                 Assert.Equal("*T00", frm.FpSpread_SheetLadder.Cells(0, COIL).Text)
                 Assert.Contains("1100", frm.FpSpread_SheetLadder.Cells(1, COIL).Note)
             Finally
@@ -625,16 +635,8 @@ Public Class PlcLadderTests
         Using ans As New MsgAnswer
             Try
                 Dim frm As frmPlcLadder = OpenLadder(main)
-                Place(frm, 0, 3, frm.btnAcontact)
-                Assign(frm, 0, 3, 1, 0)
-                For c As Integer = 4 To 11
-                    Place(frm, 0, c, frm.btnLine1)
-                Next
-                Place(frm, 0, COIL, frm.btnTimer)
-                frm.TabControlTop2.SelectedIndex = 5
-                Dim io As FarPoint.Win.Spread.SheetView = frm.FpSpread_IntIoOut
-                io.ActiveRowIndex = Enumerable.Range(0, io.RowCount).First(Function(r) io.Cells(r, 0).Text = "T00")
-                Place(frm, 0, COIL, frm.btnAssign)
+                DrawContactAndLine(frm)
+                PlaceTimerT00(frm)
                 ClickCell(frm.FpSpreadLadder, 2, COIL)
                 PressKeys(Keys.D5, Keys.D0, Keys.Enter)
                 Assert.Equal(Color.Yellow, frm.FpSpread_SheetLadder.Cells(2, COIL).BackColor)

@@ -465,6 +465,14 @@ Public Class ProjectFileTests
         End With
     End Sub
 
+    ' A click on the current project's spindle node of the given caption (gTreeViewMsg) opens its screen.
+    Private Sub ClickSpindleNode(ByVal caption As Integer)
+        Dim tree As TreeView = GL_System.Project(Current).TreeView1
+        Dim node As TreeNode = tree.Nodes(0).Nodes(3).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = gTreeViewMsg(caption))
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        Pump(100)
+    End Sub
+
     ''' <summary>
     ''' Issue 25: a Lite project (the first tool, N.m) saved with no channel and opened again takes
     ''' a channel (CHANNEL ADD/DELETE on its Program parameters screen) with the torques File > New
@@ -480,10 +488,7 @@ Public Class ProjectFileTests
         Assert.Equal(0, main.projectOpen(path))
         Pump(100)
 
-        Dim tree As TreeView = GL_System.Project(Current).TreeView1
-        Dim node As TreeNode = tree.Nodes(0).Nodes(3).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = gTreeViewMsg(10))
-        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
-        Pump(100)
+        ClickSpindleNode(10)
         Assert.True(WithDialog(Of frmVariousParameterNew)(Sub() GL_System.Project(Current).Spindle(0).frmProgramParameterSetup_W.Button2.PerformClick(),
                                                           Sub(d)
                                                               ClickCell(d.FpSpread, 1, 1)
@@ -506,10 +511,7 @@ Public Class ProjectFileTests
         GL_System.Project(Current).iniFile.FILE_FILEDIRECTORY = path
         Dim open As Func(Of frmToolsNetSetup) =
             Function()
-                Dim tree As TreeView = GL_System.Project(Current).TreeView1
-                Dim node As TreeNode = tree.Nodes(0).Nodes(3).Nodes.Cast(Of TreeNode).First(Function(n) n.Text = gTreeViewMsg(40))
-                GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
-                Pump(100)
+                ClickSpindleNode(40)
                 Return GL_System.Project(Current).Spindle(0).frmToolsNetSetup_W
             End Function
         Dim frm As frmToolsNetSetup = open()
