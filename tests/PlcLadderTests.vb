@@ -659,6 +659,40 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
+    ''' Issue 29 (1): a timer preset typed after Convert marks the ladder changed: Cancel asks
+    ''' (message 44) and OK asks (43) and keeps it.
+    ''' </summary>
+    <Fact>
+    Public Sub PresetChangedAfterConvertIsAskedForAndKept()
+        Dim main As frmMdiMain = StartProgram(FreePort())
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                DrawContactAndLine(frm)
+                PlaceTimerT00(frm)
+                ClickCell(frm.FpSpreadLadder, 2, COIL)
+                PressKeys(Keys.D2, Keys.D5, Keys.Enter)
+                frm.btnConvert.PerformClick()
+
+                ClickCell(frm.FpSpreadLadder, 2, COIL)
+                PressKeys(Keys.D4, Keys.D0, Keys.Enter)
+                ans.Answers.Enqueue(DialogResult.No)
+                frm.btnCancel.PerformClick()
+                Pump()
+                Assert.True(ans.Shown(44))
+                Assert.False(frm.IsDisposed)
+                frm.btnOK.PerformClick()
+                Pump()
+                Assert.True(ans.Shown(43))
+                frm = OpenLadder(main)
+                Assert.Equal(40, CInt(frm.FpSpread_SheetLadder.Cells(2, COIL).Value))
+            Finally
+                CloseAll(main)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' Issue 26: the Delete key removes the ladder element clicked.
     ''' </summary>
     <Fact>

@@ -163,6 +163,10 @@ Partial Public Class frmPlcLadder
         FpSpread_SheetLadder.ActiveColumnIndex = e.Column
         SheetLadder_AdjustScroll()
     End Sub
+    ' A cell whose text an edit changed (a timer's preset) marks the ladder changed
+    Private Sub FpSpreadLadder_Change(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.ChangeEventArgs)
+        LadderChanged(True)
+    End Sub
     Private Sub FpSpreadLadder_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim sheet As FarPoint.Win.Spread.SheetView = FpSpread_SheetLadder
         If sheet.FpSpread Is Nothing Then

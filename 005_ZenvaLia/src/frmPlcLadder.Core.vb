@@ -87,6 +87,7 @@ Partial Public Class frmPlcLadder
 
         AddHandler FpSpreadLadder.MouseUp, AddressOf FpSpreadLadder_MouseUp
         AddHandler FpSpreadLadder.CellClick, AddressOf FpSpreadLadder_CellClick
+        AddHandler FpSpreadLadder.Change, AddressOf FpSpreadLadder_Change
         AddHandler FpSpreadLadder.SizeChanged, AddressOf FpSpreadLadder_SizeChanged
         AddHandler btnVerify.Click, AddressOf btnVerify_Click
         AddHandler btnConvert.Click, AddressOf btnConvert_Click
