@@ -665,6 +665,32 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>
+    ''' Issue 29: while the I/O monitor runs, the locked value cell of an input that is on is drawn
+    ''' orange and that of an input that is off white (not the sheet's colour for locked cells).
+    ''' </summary>
+    <Fact>
+    Public Sub IoMonitor_DrawsOnAndOffColours()
+        ctl.Register.ISts(mbHnr2K.STATUS_IN01 + 2).Value = 1
+        NewProject()
+        ClickNode(20)
+        Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
+        Dim sh As FarPoint.Win.Spread.SheetView = frm.FpSpread_CtlIN
+        Pump(300)
+        frm.ButtonSt.PerformClick()
+        Assert.True(PumpUntil(Function() sh.Cells(2, 1).BackColor = Color.Orange))
+        ' a point just inside the top left corner of the value cell (column 1) of rows 1 and 2 (no column header)
+        Dim x As Integer = CInt(Enumerable.Range(0, sh.RowHeader.ColumnCount).Sum(Function(i) sh.RowHeader.Columns(i).Width) + sh.Columns(0).Width) + 3
+        Dim y As Func(Of Integer, Integer) = Function(r) CInt(Enumerable.Range(0, r).Sum(Function(i) sh.Rows(i).Height)) + 3
+        Using bmp As New Bitmap(frm.FpSpreadCtlIN.Width, frm.FpSpreadCtlIN.Height)
+            frm.FpSpreadCtlIN.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+            Assert.Equal(Color.Orange.ToArgb(), bmp.GetPixel(x, y(2)).ToArgb())
+            Assert.Equal(Color.White.ToArgb(), bmp.GetPixel(x, y(1)).ToArgb())
+        End Using
+        frm.ButtonEn.PerformClick()
+        Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
+    End Sub
+
+    ''' <summary>
     ''' Job: the bit editors of a fieldbus output value show its bits (one word; three words) and
     ''' a click on a bit flips it in the value handed back.
     ''' </summary>

@@ -872,7 +872,7 @@ Namespace FarPoint.Win.Spread
             Dim back As Color = style.BackColor
             If back.IsEmpty Then back = If(isData, SystemColors.Window, SystemColors.Control)
             If isData AndAlso locked Then
-                If Not sh.LockBackColor.IsEmpty Then back = sh.LockBackColor
+                If Not sh.LockBackColor.IsEmpty AndAlso Not area.Style.GetDirectInfo(r, c, Nothing).IsSet("BackColor") Then back = sh.LockBackColor
                 If Not sh.LockForeColor.IsEmpty Then style.ForeColor = sh.LockForeColor
             End If
             Dim selected As Boolean = False

@@ -262,7 +262,7 @@ Namespace FarPoint.Win.Spread
         Public Property GrayAreaBackColor As Color
         Public Property HorizontalGridLine As GridLine
         Public Property VerticalGridLine As GridLine
-        ''' <summary>Background of locked cells (when not empty).</summary>
+        ''' <summary>Background of locked cells that have no back colour of their own (when not empty).</summary>
         Public Property LockBackColor As Color
         ''' <summary>Text colour of locked cells (when not empty).</summary>
         Public Property LockForeColor As Color
