@@ -255,6 +255,33 @@ Public Class ZenvaLiaTests
         Assert.True(main.IsDisposed)
     End Sub
 
+    ''' <summary>
+    ''' Issue 29: the ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
+    ''' words), opened as the ladder and the I/O monitor open them, show their English captions.
+    ''' </summary>
+    <Fact>
+    Public Sub ForceAndBitEditorDialogs_ShowTheirCaptions()
+        NewProject("CAPT29")
+        Using force As New frmPlcLadderForceIO
+            force.Show()
+            Pump(50)
+            Assert.Equal({"Force ON/OFF", "Forced output", "Not allowed", "Allowed", "Close"},
+                         {force.Text, force.GroupBox1.Text, force.RadioButtonNG.Text, force.RadioButtonOK.Text, force.Cancel_Button.Text})
+            force.Close()
+        End Using
+        For Each editor As Form In {New frmIOManualOutput2, New frmIOManualOutput3}
+            Dim captions() As String = Nothing
+            Using editor
+                Assert.True(WithDialog(Sub() editor.ShowDialog(main), Function(f) f Is editor,
+                                       Sub(f)
+                                           captions = {f.Text, f.Controls("btnOK").Text, f.Controls("btnCancel").Text}
+                                           DirectCast(f.Controls("btnCancel"), Button).PerformClick()
+                                       End Sub))
+            End Using
+            Assert.Equal({"Bit edit", "OK", "Cancel"}, captions)
+        Next editor
+    End Sub
+
 End Class
 
 

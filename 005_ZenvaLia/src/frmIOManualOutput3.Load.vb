@@ -7,6 +7,7 @@ Partial Class frmIOManualOutput3
     Private Sub frmIOManualOutput3_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         _fm = New clsFormOption(Me)
         _fm.AddMouseClickEventHandler(Me)
+        SetFormComponentName(Me)
 
         ' バイト見出し (low, high)
         hd4 = ConstandDataReadDB("frmIOManualOutput_ByteHeader")

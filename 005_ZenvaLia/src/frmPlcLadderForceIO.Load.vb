@@ -7,6 +7,7 @@ Partial Class frmPlcLadderForceIO
     Private Sub frmPlcLadderForceIO_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         _fm = New clsFormOption(Me)
         gFrmPosSize(Me, EpFormPosSize.epFsLoad, 0)
+        SetFormComponentName(Me)
         OnColor = Color.Lime
         OffColor = Color.White
         Me.TimerMoni.Start()
