@@ -743,4 +743,27 @@ Public Class MonitorTests
 
 #End Region
 
+#Region "Issue 29: fieldbus input tab of a new controller"
+
+    ''' <summary>
+    ''' Issue 29: the Fieldbus input tab of the I/O monitor starts on a new controller (no
+    ''' fieldbus assignment) with no message (66, mapping out of range) and keeps running.
+    ''' </summary>
+    <Fact>
+    Public Sub IoMonitor_FieldbusInputTab_StartsWithNoMessage()
+        NewProject()
+        ClickNode(20)
+        Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
+        frm.TabControlIO.SelectedIndex = 3
+        Pump(300)
+        frm.ButtonSt.PerformClick()
+        Pump(2000)
+        Assert.Empty(m_Messages)
+        Assert.True(frm.ButtonEn.Enabled)
+        frm.ButtonEn.PerformClick()
+        Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
+    End Sub
+
+#End Region
+
 End Class

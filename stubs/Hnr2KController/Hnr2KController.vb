@@ -2,8 +2,8 @@
 ' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
 ' written, fills the system-information and status registers the Hnr2K classes read with one tool
 ' of the program's tool list (HNRManagementData ToolModel), holds a controller's default in the
-' fourth external input (Lock), keeps the PLC sequence status, and clears each handshake coil once
-' it has served the request.
+' fourth external input (Lock) and both fieldbus bit-map lists empty, keeps the PLC sequence
+' status, and clears each handshake coil once it has served the request.
 Imports System.Threading
 Imports Modbus
 
@@ -81,6 +81,13 @@ Public Class Hnr2KController
     ' at address &H53 of its input list (ConstantData geoSTR_VIO_IN)
     Private Const EXTMF_IO_ALLOCATION_EXIN4 As Integer = 1859
     Private Const IO_ALLOCATION_EXIN4_LOCK As Integer = &H53
+    ' The fieldbus input and output bit-map lists (file 1, 100 entries of two registers, mbHnr2K
+    ' EMF2_FIELDBUS_*_BIT_MAP_LIST) of a controller with no fieldbus assignment, as
+    ' mbFieldBus.WriteBitMap leaves them: every register &HFFFF, so each list ends at its first entry
+    Private Const EXTMF_FIELDBUS_INPUT_BIT_MAP_LIST As Integer = &H1000
+    Private Const EXTMF_FIELDBUS_OUTPUT_BIT_MAP_LIST As Integer = &H1100
+    Private Const FIELDBUS_BIT_MAP_LIST_LEN As Integer = 200
+    Private Const FIELDBUS_BIT_MAP_LIST_END As Integer = &HFFFF
 
     Private pData As modMbRegister
     Private pPort As Integer
@@ -127,6 +134,10 @@ Public Class Hnr2KController
         Next
         SetSystemInfo(ctrlType)
         pData.ExMF(1, EXTMF_IO_ALLOCATION_EXIN4).Value = IO_ALLOCATION_EXIN4_LOCK
+        For i As Integer = 0 To FIELDBUS_BIT_MAP_LIST_LEN - 1
+            pData.ExMF(1, EXTMF_FIELDBUS_INPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
+            pData.ExMF(1, EXTMF_FIELDBUS_OUTPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
+        Next
     End Sub
 
     ''' <summary>
