@@ -218,8 +218,12 @@ Public Class Hnr2KController
 
         Try
             Do Until pStopReq
-                ' The listener takes one client; once that client leaves, listen again.
-                If slave.GetPortStatus() = 0 Then slave.OpenPort()
+                ' The listener takes one client; once that client leaves, listen again. OpenPort also
+                ' starts the slave's thread again if it ended: in-process (tests), the
+                ' Application.DoEvents of the slave's thread handles X events of the program's
+                ' windows too, and Mono's X11 code can throw there (InvalidOperationException,
+                ' "Collection was modified", in Hwnd.AddInvalidArea), which ends that thread.
+                slave.OpenPort()
                 ServeHandshake()
                 Application.DoEvents()
                 Thread.Sleep(5)
