@@ -257,7 +257,8 @@ Public Class ZenvaLiaTests
 
     ''' <summary>
     ''' Issue 29: the ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
-    ''' words), opened as the ladder and the I/O monitor open them, show their English captions.
+    ''' words), opened as the ladder and the I/O monitor open them, show their English captions;
+    ''' issue 32: so does the System error history.
     ''' </summary>
     <Fact>
     Public Sub ForceAndBitEditorDialogs_ShowTheirCaptions()
@@ -280,6 +281,15 @@ Public Class ZenvaLiaTests
             End Using
             Assert.Equal({"Bit edit", "OK", "Cancel"}, captions)
         Next editor
+        ' Issue 32: the System error history, opened from the project tree
+        Dim tree As TreeView = GL_System.Project(0).TreeView1
+        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(17))
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+        Pump(100)
+        Dim sysErr As frmSystemErrorResultView = GL_System.Project(0).Spindle(0).frmSystemErrorResultView_W
+        Assert.Equal({"System error history[CAPT29]", "Spindle (SPD) select", "Read history", "Read file", "Save file", "Print", "Close"},
+                     {sysErr.Text, sysErr.Label4.Text, sysErr.ButtonCtlRead.Text, sysErr.ButtonFR.Text, sysErr.ButtonFW.Text, sysErr.ButtonPri.Text, sysErr.Cancel_Button.Text})
+        sysErr.Close()
     End Sub
 
 End Class

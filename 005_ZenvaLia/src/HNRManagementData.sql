@@ -366,6 +366,13 @@ INSERT INTO ControlDataForms VALUES ('frmStatisticsResultView', 'lblCH', 'ﾁｬ
 INSERT INTO ControlDataForms VALUES ('frmStatisticsResultView', 'lblID', '軸番号', 'Spindle No.', 'Spindle No.', 'Spindle No.');
 INSERT INTO ControlDataForms VALUES ('frmStatisticsResultView', 'Label1', 'ｽｸﾛｰﾙ', 'Scroll', 'Scroll', 'Scroll');
 INSERT INTO ControlDataForms VALUES ('frmStatisticsResultView', 'frmStatisticsResultView', '統計履歴', 'Statistics history', 'Statistics history', 'Statistics history');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'Label4', '軸(SPD)選択', 'Spindle (SPD) select', 'Spindle (SPD) select', 'Spindle (SPD) select');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'ButtonCtlRead', '履歴読込', 'Read history', 'Read history', 'Read history');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'ButtonFR', 'ファイル読込', 'Read file', 'Read file', 'Read file');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'ButtonFW', 'ファイル保存', 'Save file', 'Save file', 'Save file');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'ButtonPri', '印刷', 'Print', 'Print', 'Print');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'Cancel_Button', '閉じる', 'Close', 'Close', 'Close');
+INSERT INTO ControlDataForms VALUES ('frmSystemErrorResultView', 'frmSystemErrorResultView', 'システムエラー履歴', 'System error history', 'System error history', 'System error history');
 INSERT INTO ControlDataForms VALUES ('frmSystemParameterSetup', 'Button1', '簡易設定表示', 'Simple settings', 'Simple settings', 'Simple settings');
 INSERT INTO ControlDataForms VALUES ('frmSystemParameterSetup', 'frmSystemParameterSetup', 'システム・パラメータ', 'System parameters', 'System parameters', 'System parameters');
 INSERT INTO ControlDataForms VALUES ('frmSystemSetup', 'Update_Button', '更新', 'Update', 'Update', 'Update');
