@@ -792,4 +792,35 @@ Public Class MonitorTests
 
 #End Region
 
+#Region "Issue 32: forced output by a click on an output's state cell"
+
+    ''' <summary>
+    ''' Issue 32 (3): with Forced output Allowed and the monitor running, a click on an off
+    ''' output's state cell (System error, Control I/O outputs) turns its coil on in the
+    ''' controller and the cell orange; a second click turns it off again.
+    ''' </summary>
+    <Fact>
+    Public Sub IoMonitor_ClickOnOutput_ForcesCoilOnAndOff()
+        SetVirtualSearchIndex(0, geoSTR_VIO_IN.Length - 1)
+        SetVirtualSearchIndex(1, geoSTR_VIO_OUT.Length - 1)
+        GL_UserLevel = 3
+        NewProject()
+        ClickNode(20)
+        Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
+        Dim coil As Modbus.modMbRegister.CoilEntity = ctl.Register.Coil(mbHnr2K.COIL_OUT01 + 2)
+        Pump(300)
+        frm.RadioButtonOK.Checked = True
+        frm.ButtonSt.PerformClick()
+        Assert.True(PumpUntil(Function() Not frm.ButtonSt.Enabled))
+        Pump(1000)
+        ClickCell(frm.FpSpreadCtlOUT, 2, 1)
+        Assert.True(PumpUntil(Function() coil.Value = 1 AndAlso frm.FpSpread_CtlOUT.Cells(2, 1).BackColor = Color.Orange, 5000))
+        ClickCell(frm.FpSpreadCtlOUT, 2, 1)
+        Assert.True(PumpUntil(Function() coil.Value = 0 AndAlso frm.FpSpread_CtlOUT.Cells(2, 1).BackColor <> Color.Orange, 5000))
+        frm.ButtonEn.PerformClick()
+        Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
+    End Sub
+
+#End Region
+
 End Class

@@ -13,7 +13,7 @@ Partial Class frmIOManualOutput
         Dim GroupBox2 As System.Windows.Forms.GroupBox
         Dim GroupBox4 As System.Windows.Forms.GroupBox
         Dim TextCellType24 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
-        Dim TextCellType46 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim CheckBoxCellType1 As FarPoint.Win.Spread.CellType.CheckBoxCellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType
         Dim LineBorder1 As FarPoint.Win.LineBorder = New FarPoint.Win.LineBorder(System.Drawing.SystemColors.WindowFrame)
         Dim TextCellType17 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
         Dim TextCellType18 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
@@ -42,7 +42,7 @@ Partial Class frmIOManualOutput
         Dim DefaultScrollBarRenderer15 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
         Dim LineBorder5 As FarPoint.Win.LineBorder = New FarPoint.Win.LineBorder(System.Drawing.SystemColors.WindowFrame)
         Dim TextCellType32 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
-        Dim TextCellType33 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim CheckBoxCellType2 As FarPoint.Win.Spread.CellType.CheckBoxCellType = New FarPoint.Win.Spread.CellType.CheckBoxCellType
         Dim LineBorder6 As FarPoint.Win.LineBorder = New FarPoint.Win.LineBorder(System.Drawing.SystemColors.WindowFrame)
         Dim DefaultScrollBarRenderer3 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
         Dim DefaultScrollBarRenderer4 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
@@ -485,7 +485,7 @@ Partial Class frmIOManualOutput
         Me.FpSpread_CtlOUT.Columns.Get(0).Locked = False
         Me.FpSpread_CtlOUT.Columns.Get(0).Width = 170.0!
         Me.FpSpread_CtlOUT.Columns.Get(1).CanFocus = False
-        Me.FpSpread_CtlOUT.Columns.Get(1).CellType = TextCellType46
+        Me.FpSpread_CtlOUT.Columns.Get(1).CellType = CheckBoxCellType1
         Me.FpSpread_CtlOUT.Columns.Get(1).Label = "コメント"
         Me.FpSpread_CtlOUT.Columns.Get(1).Width = 170.0!
         Me.FpSpread_CtlOUT.DefaultStyle.Border = LineBorder1
@@ -1006,7 +1006,7 @@ Partial Class frmIOManualOutput
         Me.FpSpread_VirtualIN.Columns.Get(0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
         Me.FpSpread_VirtualIN.Columns.Get(0).Width = 234.0!
         Me.FpSpread_VirtualIN.Columns.Get(1).CanFocus = False
-        Me.FpSpread_VirtualIN.Columns.Get(1).CellType = TextCellType33
+        Me.FpSpread_VirtualIN.Columns.Get(1).CellType = CheckBoxCellType2
         Me.FpSpread_VirtualIN.Columns.Get(1).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
         Me.FpSpread_VirtualIN.Columns.Get(1).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
         Me.FpSpread_VirtualIN.Columns.Get(1).Label = "コメント"
