@@ -792,4 +792,44 @@ Public Class MonitorTests
 
 #End Region
 
+#Region "Issue 32: a project read from the controller"
+
+    ''' <summary>
+    ''' Issue 32: a project read from the controller (Online > Read) takes the controller's code
+    ''' address, 1, and its fastening result monitor starts and stops with the program running
+    ''' (with code address 0 the monitor's thread threw: the program ended, here the monitor
+    ''' never stopped).
+    ''' </summary>
+    <Fact>
+    Public Sub ResultMonitor_OnProjectReadFromController_StartsAndStops()
+        ReDim GL_LanCfg(0)
+        GL_LanCfg(0).Name = "STAND-IN"
+        GL_LanCfg(0).IPAddress = "127.0.0.1"
+        GL_LanCfgCnt = 1
+        ' The user picks the stand-in in the Read dialog.
+        Dim pick As New Timer With {.Interval = 100}
+        AddHandler pick.Tick, Sub()
+                                  For Each f As frmDownload In Application.OpenForms.OfType(Of frmDownload)().Where(Function(d) d.Visible).ToList()
+                                      pick.Stop()
+                                      f.RadioButtonLAN.Checked = True
+                                      f.ComboBoxLan.SelectedIndex = 0
+                                      f.OK_Button.PerformClick()
+                                  Next
+                              End Sub
+        pick.Start()
+        m_Main.ONLINEMENU_READ.PerformClick()
+        pick.Dispose()
+        Assert.True(1 = GL_System.ProjectCnt, String.Join("/", m_Messages))
+
+        ClickNode(13)
+        Dim frm As frmFasteningResultMonitor = GL_System.Project(0).Spindle(0).frmFasteningResultMonitor_W
+        frm.ButtonCtlRead.PerformClick()
+        Pump(2000)
+        frm.ButtonStop.PerformClick()
+        Assert.True(PumpUntil(Function() frm.ButtonCtlRead.Enabled))
+        Assert.Empty(faults)
+    End Sub
+
+#End Region
+
 End Class

@@ -81,6 +81,11 @@ Public Class Hnr2KController
     ' at address &H53 of its input list (ConstantData geoSTR_VIO_IN)
     Private Const EXTMF_IO_ALLOCATION_EXIN4 As Integer = 1859
     Private Const IO_ALLOCATION_EXIN4_LOCK As Integer = &H53
+    ' The spindle's code address (file 0, register 0), which mbSysParam reads as CodeAddr and
+    ' Online > Read takes for the spindle: 1, as a New project has it (MdlHNRHeader SysPara.Init),
+    ' the stand-in answering as unit 1 with one spindle
+    Private Const EXTMF_SYS_PARAM_CODE_ADDRESS As Integer = 0
+    Private Const SYS_PARAM_CODE_ADDRESS As Integer = 1
     ' The fieldbus input and output bit-map lists (file 1, 100 entries of two registers, mbHnr2K
     ' EMF2_FIELDBUS_*_BIT_MAP_LIST) of a controller with no fieldbus assignment, as
     ' mbFieldBus.WriteBitMap leaves them: every register &HFFFF, so each list ends at its first entry
@@ -134,6 +139,7 @@ Public Class Hnr2KController
         Next
         SetSystemInfo(ctrlType)
         pData.ExMF(1, EXTMF_IO_ALLOCATION_EXIN4).Value = IO_ALLOCATION_EXIN4_LOCK
+        pData.ExMF(0, EXTMF_SYS_PARAM_CODE_ADDRESS).Value = SYS_PARAM_CODE_ADDRESS
         For i As Integer = 0 To FIELDBUS_BIT_MAP_LIST_LEN - 1
             pData.ExMF(1, EXTMF_FIELDBUS_INPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
             pData.ExMF(1, EXTMF_FIELDBUS_OUTPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
