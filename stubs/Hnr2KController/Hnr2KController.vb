@@ -88,6 +88,17 @@ Public Class Hnr2KController
     Private Const EXTMF_FIELDBUS_OUTPUT_BIT_MAP_LIST As Integer = &H1100
     Private Const FIELDBUS_BIT_MAP_LIST_LEN As Integer = 200
     Private Const FIELDBUS_BIT_MAP_LIST_END As Integer = &HFFFF
+    ' The PFCS time-outs and retries (file 0, &HB8 to &HBC, mbHnr2K EMF1_S_PRM_TIMEOUT_* and
+    ' EMF1_S_PRM_RETRY_*), whose ranges on the PFCS screen start at 1, and their defaults: the
+    ' program's own for a new project (MdlHNRHeader PFCS Init: 5 s, 5 s, 20 s, 3 and 3 retries)
+    Private Const EXTMF_PFCS_TIMEOUT_WAITING_FOR_ACK As Integer = &HB8
+    Private Const EXTMF_PFCS_TIMEOUT_RECEIVED_ACK As Integer = &HB9
+    Private Const EXTMF_PFCS_TIMEOUT_TIME_TO_CONNECT As Integer = &HBA
+    Private Const EXTMF_PFCS_RETRY_RECEIVED_NAK As Integer = &HBB
+    Private Const EXTMF_PFCS_RETRY_TIME_OUT As Integer = &HBC
+    Private Const PFCS_TIMEOUT_ACK_DEFAULT As Integer = 5
+    Private Const PFCS_TIMEOUT_TIME_TO_CONNECT_DEFAULT As Integer = 20
+    Private Const PFCS_RETRY_DEFAULT As Integer = 3
 
     Private pData As modMbRegister
     Private pPort As Integer
@@ -138,6 +149,11 @@ Public Class Hnr2KController
             pData.ExMF(1, EXTMF_FIELDBUS_INPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
             pData.ExMF(1, EXTMF_FIELDBUS_OUTPUT_BIT_MAP_LIST + i).Value = FIELDBUS_BIT_MAP_LIST_END
         Next
+        pData.ExMF(0, EXTMF_PFCS_TIMEOUT_WAITING_FOR_ACK).Value = PFCS_TIMEOUT_ACK_DEFAULT
+        pData.ExMF(0, EXTMF_PFCS_TIMEOUT_RECEIVED_ACK).Value = PFCS_TIMEOUT_ACK_DEFAULT
+        pData.ExMF(0, EXTMF_PFCS_TIMEOUT_TIME_TO_CONNECT).Value = PFCS_TIMEOUT_TIME_TO_CONNECT_DEFAULT
+        pData.ExMF(0, EXTMF_PFCS_RETRY_RECEIVED_NAK).Value = PFCS_RETRY_DEFAULT
+        pData.ExMF(0, EXTMF_PFCS_RETRY_TIME_OUT).Value = PFCS_RETRY_DEFAULT
     End Sub
 
     ''' <summary>
