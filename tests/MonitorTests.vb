@@ -620,11 +620,10 @@ Public Class MonitorTests
 #Region "Job 6: I/O monitor and forced output"
 
     ''' <summary>
-    ''' Job: the I/O monitor shows the controller's inputs.
+    ''' Opens the I/O monitor of a new project as a user of level 3 and starts it in test mode
+    ''' (forced output Allowed; the confirmation is answered Yes).
     ''' </summary>
-    <Fact>
-    Public Sub IoMonitor_ShowsInputs_ForcesOutput()
-        ctl.Register.ISts(mbHnr2K.STATUS_IN01 + 2).Value = 1
+    Private Function StartIoMonitorForcing() As frmIOManualOutput
         ' The searches of the virtual signal lists the screen names its signals by start from the top.
         SetVirtualSearchIndex(0, geoSTR_VIO_IN.Length - 1)
         SetVirtualSearchIndex(1, geoSTR_VIO_OUT.Length - 1)
@@ -633,9 +632,18 @@ Public Class MonitorTests
         ClickNode(20)
         Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
         Pump(300)
-        ' test mode (forced output), then start: the confirmation is answered Yes
         frm.RadioButtonOK.Checked = True
         frm.ButtonSt.PerformClick()
+        Return frm
+    End Function
+
+    ''' <summary>
+    ''' Job: the I/O monitor shows the controller's inputs.
+    ''' </summary>
+    <Fact>
+    Public Sub IoMonitor_ShowsInputs_ForcesOutput()
+        ctl.Register.ISts(mbHnr2K.STATUS_IN01 + 2).Value = 1
+        Dim frm As frmIOManualOutput = StartIoMonitorForcing()
         Assert.True(PumpUntil(Function() frm.FpSpread_CtlIN.Cells(2, 1).BackColor = Color.Orange))
         Assert.Equal(Color.White, frm.FpSpread_CtlIN.Cells(1, 1).BackColor)
         Pump(300)
@@ -801,16 +809,8 @@ Public Class MonitorTests
     ''' </summary>
     <Fact>
     Public Sub IoMonitor_ClickOnOutput_ForcesCoilOnAndOff()
-        SetVirtualSearchIndex(0, geoSTR_VIO_IN.Length - 1)
-        SetVirtualSearchIndex(1, geoSTR_VIO_OUT.Length - 1)
-        GL_UserLevel = 3
-        NewProject()
-        ClickNode(20)
-        Dim frm As frmIOManualOutput = GL_System.Project(0).Spindle(0).frmIOManualOutput_W
         Dim coil As Modbus.modMbRegister.CoilEntity = ctl.Register.Coil(mbHnr2K.COIL_OUT01 + 2)
-        Pump(300)
-        frm.RadioButtonOK.Checked = True
-        frm.ButtonSt.PerformClick()
+        Dim frm As frmIOManualOutput = StartIoMonitorForcing()
         Assert.True(PumpUntil(Function() Not frm.ButtonSt.Enabled))
         Pump(1000)
         ClickCell(frm.FpSpreadCtlOUT, 2, 1)
@@ -819,46 +819,6 @@ Public Class MonitorTests
         Assert.True(PumpUntil(Function() coil.Value = 0 AndAlso frm.FpSpread_CtlOUT.Cells(2, 1).BackColor <> Color.Orange, 5000))
         frm.ButtonEn.PerformClick()
         Assert.True(PumpUntil(Function() frm.ButtonSt.Enabled))
-    End Sub
-
-#End Region
-
-#Region "Issue 32: a project read from the controller"
-
-    ''' <summary>
-    ''' Issue 32: a project read from the controller (Online > Read) takes the controller's code
-    ''' address, 1, and its fastening result monitor starts and stops with the program running
-    ''' (with code address 0 the monitor's thread threw: the program ended, here the monitor
-    ''' never stopped).
-    ''' </summary>
-    <Fact>
-    Public Sub ResultMonitor_OnProjectReadFromController_StartsAndStops()
-        ReDim GL_LanCfg(0)
-        GL_LanCfg(0).Name = "STAND-IN"
-        GL_LanCfg(0).IPAddress = "127.0.0.1"
-        GL_LanCfgCnt = 1
-        ' The user picks the stand-in in the Read dialog.
-        Dim pick As New Timer With {.Interval = 100}
-        AddHandler pick.Tick, Sub()
-                                  For Each f As frmDownload In Application.OpenForms.OfType(Of frmDownload)().Where(Function(d) d.Visible).ToList()
-                                      pick.Stop()
-                                      f.RadioButtonLAN.Checked = True
-                                      f.ComboBoxLan.SelectedIndex = 0
-                                      f.OK_Button.PerformClick()
-                                  Next
-                              End Sub
-        pick.Start()
-        m_Main.ONLINEMENU_READ.PerformClick()
-        pick.Dispose()
-        Assert.True(1 = GL_System.ProjectCnt, String.Join("/", m_Messages))
-
-        ClickNode(13)
-        Dim frm As frmFasteningResultMonitor = GL_System.Project(0).Spindle(0).frmFasteningResultMonitor_W
-        frm.ButtonCtlRead.PerformClick()
-        Pump(2000)
-        frm.ButtonStop.PerformClick()
-        Assert.True(PumpUntil(Function() frm.ButtonCtlRead.Enabled))
-        Assert.Empty(faults)
     End Sub
 
 #End Region

@@ -206,6 +206,13 @@ Public Class OnlineTests
         Return CInt(Main.TabControlProject.TabPages(Main.TabControlProject.SelectedIndex).Tag)
     End Function
 
+    ' A click on the node gTreeViewMsg(caption) of project p's tree opens its screen.
+    Private Sub ClickNode(ByVal p As Integer, ByVal caption As Integer)
+        Dim tree As TreeView = GL_System.Project(p).TreeView1
+        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(caption))
+        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+    End Sub
+
     ''' <summary>
     ''' Job 1: the port settings take a new LAN device only with a valid IP address (message 3
     ''' otherwise), and a project's port becomes the device ticked there.
@@ -463,6 +470,40 @@ Public Class OnlineTests
         frm.Close()
         Assert.False(GL_System.Project(p).Spindle(0).frmTimeSetup_Flag)
         WithController(Sub(hnr) Assert.InRange((New Hnr2K.mbDateTime(hnr, ID).ReadDateTime(ID) - DateTime.Now).TotalSeconds, -10, 10))
+    End Sub
+
+    ''' <summary>
+    ''' Issue 32: a project read from the controller takes its code address, 1, and its fastening
+    ''' result monitor starts and stops with the program running (with code address 0 the
+    ''' monitor's thread threw: the program ended, here the monitor never stopped).
+    ''' </summary>
+    <Fact>
+    Public Sub ResultMonitorOfAProjectReadFromTheControllerStartsAndStops()
+        Dim p As Integer = ReadNewProject()
+        ClickNode(p, 13)
+        Dim frm As frmFasteningResultMonitor = GL_System.Project(p).Spindle(0).frmFasteningResultMonitor_W
+        Dim started As DateTime = DateTime.Now
+        Drive(Sub() frm.ButtonCtlRead.PerformClick(),
+              Until(Function() DateTime.Now > started.AddSeconds(2)),
+              Reply(Of frmFasteningResultMonitor)(Sub(f) f.ButtonStop.PerformClick()),
+              Until(Function() frm.ButtonCtlRead.Enabled))
+    End Sub
+
+    ''' <summary>
+    ''' Issue 32: PFCS of a project read from the controller (which holds a controller's PFCS
+    ''' defaults) shows the retries 3 and 3, and OK keeps the settings unchanged.
+    ''' </summary>
+    <Fact>
+    Public Sub PFCSOfAProjectReadFromTheControllerIsKept()
+        Dim p As Integer = ReadNewProject()
+        ClickNode(p, 38)
+        Dim frm As frmPFCSSetup = Main.MdiChildren.OfType(Of frmPFCSSetup)().First()
+        Assert.Equal({"3", "3"}, {CStr(frm.ComboBox_RECEIVED_NAK.SelectedItem), CStr(frm.ComboBox_TIME_OUT.SelectedItem)})
+        ' OK asks to save the settings: Yes
+        Drive(Sub() frm.Button_OK.PerformClick(), Until(Function() Not frm.Visible))
+        With GL_System.Project(p).Spindle(0).PFCSSetupData
+            Assert.Equal({1, 3, 3}, {.Update, .RETRY_RECEIVED_NAK, .RETRY_TIME_OUT})
+        End With
     End Sub
 
 End Class

@@ -220,52 +220,6 @@ Public Class ParameterScreenTests
         Assert.Equal("4545", ReadIniString("PFCS_SETTINGS", "EH2_PORT_NUMBER", "", GL_System.Project(0).iniFile.FILE_FILEDIRECTORY))
     End Sub
 
-    ''' <summary>
-    ''' PFCS of a project read with Online > Read from the controller (the stand-in, which holds a
-    ''' controller's PFCS defaults): the retries show 3 and 3, and OK keeps the settings unchanged.
-    ''' </summary>
-    <Fact>
-    Public Sub PFCSOfAProjectReadFromTheControllerIsKept()
-        Dim ctl As Hnr2KController.Hnr2KController = StartController()
-        Dim frm As frmPFCSSetup = Nothing
-        Try
-            GL_InitIni.COMM_FLAG = PORT_MODE_LAN
-            GL_InitIni.COMM_IP = "127.0.0.1"
-            GL_InitIni.COMM_PORTHNR = ctl.Port
-            ReDim GL_LanCfg(0)
-            GL_LanCfg(0).Name = "STAND-IN"
-            GL_LanCfg(0).IPAddress = "127.0.0.1"
-            GL_LanCfgCnt = 1
-            m_Steps.Enqueue(Function()
-                                Dim dlg As frmDownload = Dialog(Of frmDownload)()
-                                If dlg Is Nothing Then Return False
-                                dlg.BeginInvoke(New MethodInvoker(Sub()
-                                                                      dlg.RadioButtonLAN.Checked = True
-                                                                      dlg.ComboBoxLan.SelectedIndex = 0
-                                                                      dlg.OK_Button.PerformClick()
-                                                                  End Sub))
-                                Return True
-                            End Function)
-            m_Main.ONLINEMENU_READ.PerformClick()
-            Pump()
-            Assert.Empty(m_Steps)
-            Assert.True(GL_System.ProjectCnt = 1, String.Join(" | ", m_Messages))
-
-            frm = OpenFromTree(Of frmPFCSSetup)(38)
-            Assert.Equal({"3", "3"}, {CStr(frm.ComboBox_RECEIVED_NAK.SelectedItem), CStr(frm.ComboBox_TIME_OUT.SelectedItem)})
-            frm.Button_OK.PerformClick()
-            Pump()
-            Assert.False(frm.Visible, String.Join(" | ", m_Messages))
-            With GL_System.Project(0).Spindle(0).PFCSSetupData
-                Assert.Equal({1, 3, 3}, {.Update, .RETRY_RECEIVED_NAK, .RETRY_TIME_OUT})
-            End With
-        Finally
-            ' Closed while its input-error messages are still answered (left open when OK failed)
-            If frm IsNot Nothing AndAlso frm.Visible Then frm.Close()
-            ctl.Stop()
-        End Try
-    End Sub
-
     ' The ToolsNet settings go to the controller with the project; the project file keeps none.
     <Fact>
     Public Sub ToolsNetSettingIsKeptInTheProject()
