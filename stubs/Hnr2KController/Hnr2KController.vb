@@ -2,8 +2,9 @@
 ' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
 ' written, fills the system-information and status registers the Hnr2K classes read with one tool
 ' of the program's tool list (HNRManagementData ToolModel), holds a controller's default in the
-' fourth external input (Lock) and both fieldbus bit-map lists empty, keeps the PLC sequence
-' status, and clears each handshake coil once it has served the request.
+' fourth external input (Lock), both fieldbus bit-map lists empty, code address 1 and the
+' program's PFCS defaults, keeps the PLC sequence status, and clears each handshake coil once it
+' has served the request.
 Imports System.Threading
 Imports Modbus
 
