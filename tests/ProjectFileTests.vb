@@ -205,10 +205,10 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Types path into the system's save dialog (the form Mono shows for a SaveFileDialog) and
-    ''' clicks its Save button.
+    ''' Types path into the system's save (or open) dialog (the form Mono shows for a FileDialog)
+    ''' and clicks its Save (Open) button.
     ''' </summary>
-    Private Shared Sub SaveAs(ByVal f As Form, ByVal path As String)
+    Friend Shared Sub SaveAs(ByVal f As Form, ByVal path As String)
         Const ANY As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
         Dim dlg As Object = f.GetType.GetField("owner", ANY).GetValue(f)
         Dim name As ComboBox = DirectCast(GetType(FileDialog).GetField("fileNameComboBox", ANY).GetValue(dlg), ComboBox)

@@ -91,15 +91,16 @@ Public Class ZenvaLiaTests
     End Function
 
     ''' <summary>
-    ''' File > New, as a user fills the dialog: a single-spindle project named name with the first
-    ''' tool and unit offered.
+    ''' File > New, as a user fills the dialog: a single-spindle project named name for the
+    ''' controller type with the first tool and unit offered.
     ''' </summary>
-    Private Sub NewProject(ByVal name As String)
+    Private Sub NewProject(ByVal name As String, Optional ByVal controller As Enum_ControllerType = Enum_ControllerType.Handy2000)
         Assert.True(WithDialog(Sub() main.FILEMENU_NEW.PerformClick(),
                                Function(f) TypeOf f Is frmProjectNew,
                                Sub(f)
                                    Dim d As frmProjectNew = DirectCast(f, frmProjectNew)
                                    d.TextBoxProName.Text = name
+                                   d.cmbController.SelectedValue = CInt(controller).ToString
                                    d.OK_Button.PerformClick()
                                End Sub))
         Pump(100)
@@ -258,11 +259,12 @@ Public Class ZenvaLiaTests
     ''' <summary>
     ''' Issue 29: the ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
     ''' words), opened as the ladder and the I/O monitor open them, show their English captions;
-    ''' issue 32: so does the System error history.
+    ''' issue 32: so does the System error history; issue 35: so do a cordless project's Energy
+    ''' scan and LQI check, and the System error history's file dialogs offer its own files.
     ''' </summary>
     <Fact>
     Public Sub ForceAndBitEditorDialogs_ShowTheirCaptions()
-        NewProject("CAPT29")
+        NewProject("CAPT29", Enum_ControllerType.Handy2000CordLess)
         Using force As New frmPlcLadderForceIO
             force.Show()
             Pump(50)
@@ -281,14 +283,30 @@ Public Class ZenvaLiaTests
             End Using
             Assert.Equal({"Bit edit", "OK", "Cancel"}, captions)
         Next editor
-        ' Issue 32: the System error history, opened from the project tree
+        ' Issue 32: the System error history, opened from the project tree (issue 35: Energy scan, LQI check)
         Dim tree As TreeView = GL_System.Project(0).TreeView1
-        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(17))
-        GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
-        Pump(100)
+        For Each msg As Integer In {17, 23, 24}
+            Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(msg))
+            GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
+            Pump(100)
+        Next msg
+        Assert.Equal({"Energy scan[CAPT29 - 1]", "LQI check[CAPT29 - 1]"}, {GL_System.Project(0).Spindle(0).frmEnergyScan_W.Text, GL_System.Project(0).Spindle(0).frmLQICheck_W.Text})
         Dim sysErr As frmSystemErrorResultView = GL_System.Project(0).Spindle(0).frmSystemErrorResultView_W
         Assert.Equal({"System error history[CAPT29]", "Spindle (SPD) select", "Read history", "Read file", "Save file", "Print", "Close"},
                      {sysErr.Text, sysErr.Label4.Text, sysErr.ButtonCtlRead.Text, sysErr.ButtonFR.Text, sysErr.ButtonFW.Text, sysErr.ButtonPri.Text, sysErr.Cancel_Button.Text})
+        ' Issue 35: Read file (a list of one error) and Save file offer system error history files
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ZenvaLiaTest_" & Guid.NewGuid.ToString("N") & ".csv")
+        IO.File.WriteAllLines(path, {FILE_SYSTEMNG_HEAD, "", "2023/12/31 23:59:00,41,1,S1"})
+        Dim filters As New List(Of String)
+        For Each b As Button In {sysErr.ButtonFR, sysErr.ButtonFW}
+            Assert.True(WithDialog(Sub() b.PerformClick(), Function(f) f.GetType.Name = "DialogForm",
+                                   Sub(f)
+                                       filters.Add(DirectCast(f.GetType.GetField("owner", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), FileDialog).Filter)
+                                       If b Is sysErr.ButtonFR Then ProjectFileTests.SaveAs(f, path) Else f.Close()
+                                   End Sub))
+        Next b
+        IO.File.Delete(path)
+        Assert.Equal({"System error history files (*.csv)|*.csv", "System error history files (*.csv)|*.csv"}, filters)
         sysErr.Close()
     End Sub
 

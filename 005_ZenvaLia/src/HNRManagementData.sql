@@ -63,6 +63,7 @@ INSERT INTO ControlDataForms VALUES ('frmDownload', 'GroupBoxCom', 'シリアル
 INSERT INTO ControlDataForms VALUES ('frmDownload', 'Label2', '装置名', 'Device name', 'Device name', 'Device name');
 INSERT INTO ControlDataForms VALUES ('frmDownload', 'RadioButtonCom', 'シリアル', 'Serial', 'Serial', 'Serial');
 INSERT INTO ControlDataForms VALUES ('frmDownload', 'frmDownload', '読込み・ダウンロード(HNR to PC)', 'Read / download (HNR to PC)', 'Read / download (HNR to PC)', 'Read / download (HNR to PC)');
+INSERT INTO ControlDataForms VALUES ('frmEnergyScan', 'frmEnergyScan', 'Energy scan', 'Energy scan', 'Energy scan', 'Energy scan');
 INSERT INTO ControlDataForms VALUES ('frmFasteningResultAssign', 'TabPage1', '締付データ', 'Fastening data', 'Fastening data', 'Fastening data');
 INSERT INTO ControlDataForms VALUES ('frmFasteningResultAssign', 'ButtonToOut1', '解除 >>', 'Release >>', 'Release >>', 'Release >>');
 INSERT INTO ControlDataForms VALUES ('frmFasteningResultAssign', 'ButtonToIn1', '<< 割当', '<< Assign', '<< Assign', '<< Assign');
@@ -193,6 +194,7 @@ INSERT INTO ControlDataForms VALUES ('frmJobParameterSetup', 'Btn_AddDel', 'ｼ�
 INSERT INTO ControlDataForms VALUES ('frmJobParameterSetup', 'frmJobParameterSetup', 'JOB設定', 'Job settings', 'Job settings', 'Job settings');
 INSERT INTO ControlDataForms VALUES ('frmLQICheck', 'Label8', 'LQI(dBm)：', 'LQI (dBm):', 'LQI (dBm):', 'LQI (dBm):');
 INSERT INTO ControlDataForms VALUES ('frmLQICheck', 'lblLQI', 'LQI：', 'LQI:', 'LQI:', 'LQI:');
+INSERT INTO ControlDataForms VALUES ('frmLQICheck', 'frmLQICheck', 'LQI check', 'LQI check', 'LQI check', 'LQI check');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU', 'ファイル(&F)', 'File(&F)', 'File(&F)', 'File(&F)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_NEW', '新規作成(&N)', 'New(&N)', 'New(&N)', 'New(&N)');
 INSERT INTO ControlDataForms VALUES ('frmMdiMain', 'FILEMENU_OPEN', '開く(&O)', 'Open(&O)', 'Open(&O)', 'Open(&O)');
@@ -1564,6 +1566,7 @@ INSERT INTO MsgData VALUES ('CommonMsgData', 34, '', '', '', '');
 INSERT INTO MsgData VALUES ('CommonMsgData', 35, '', '', '', '');
 INSERT INTO MsgData VALUES ('CommonMsgData', 36, '', '', '', '');
 INSERT INTO MsgData VALUES ('CommonMsgData', 37, 'Statistics files (*.csv)|*.csv', 'Statistics files (*.csv)|*.csv', 'Statistics files (*.csv)|*.csv', 'Statistics files (*.csv)|*.csv');
+INSERT INTO MsgData VALUES ('CommonMsgData', 38, 'System error history files (*.csv)|*.csv', 'System error history files (*.csv)|*.csv', 'System error history files (*.csv)|*.csv', 'System error history files (*.csv)|*.csv');
 INSERT INTO MsgData VALUES ('SysErrorMsg', 1, 'Overcurrent', 'Overcurrent', 'Overcurrent', 'Overcurrent');
 INSERT INTO MsgData VALUES ('SysErrorMsg', 2, 'Overvoltage', 'Overvoltage', 'Overvoltage', 'Overvoltage');
 INSERT INTO MsgData VALUES ('SysErrorMsg', 3, 'Undervoltage', 'Undervoltage', 'Undervoltage', 'Undervoltage');

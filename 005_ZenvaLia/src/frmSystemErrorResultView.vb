@@ -142,7 +142,7 @@ Public Class frmSystemErrorResultView
         Dim strPath As String = Path.GetDirectoryName(GL_System.Project(PIdx).iniFile.FILE_SYSTEMNG)
         If Microsoft.VisualBasic.Right(strPath, 1) <> "\" Then strPath = strPath & "\"
         Dim strIni As String = strPath & "*INIT*.*"
-        If SaveFileNameSelect(Me, gCommonMsgData(37), strIni, FILE_SYSTEMNG_HEAD & Now.ToString("yyyy-MM-dd-HHmmss")) <> DialogResult.OK Then
+        If SaveFileNameSelect(Me, gCommonMsgData(38), strIni, FILE_SYSTEMNG_HEAD & Now.ToString("yyyy-MM-dd-HHmmss")) <> DialogResult.OK Then
             Exit Sub
         End If
         GL_System.Project(PIdx).iniFile.FILE_SYSTEMNG = strIni
@@ -155,7 +155,7 @@ Public Class frmSystemErrorResultView
     ''' </summary>
     Private Sub ButtonFR_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ButtonFR.Click
         Dim fileName As String = ""
-        If OpenFileNameSelect(Me, gCommonMsgData(37), fileName, GL_System.Project(PIdx).iniFile.FILE_SYSTEMNG) <> DialogResult.OK Then
+        If OpenFileNameSelect(Me, gCommonMsgData(38), fileName, GL_System.Project(PIdx).iniFile.FILE_SYSTEMNG) <> DialogResult.OK Then
             Exit Sub
         End If
         If HNRFileCheck(fileName, FILE_SYSTEMNG_HEAD) <> 0 Then Exit Sub
