@@ -434,6 +434,44 @@ Public Class ParameterScreenTests
         End With
     End Sub
 
+    ' Tab pressed as the message loop hands it on: to the focused control first, then its form.
+    Private Sub PressTab(ByVal field As Control)
+        Dim c As Control = field
+        Do Until c.Focused
+            c = c.Controls.Cast(Of Control)().First(Function(k) k.ContainsFocus)
+        Loop
+        c.PreProcessMessage(Message.Create(c.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero))
+        Pump()
+    End Sub
+
+    ''' <summary>
+    ''' Issue 35: a wrong PIM IP address left with Tab gives one message, the old address comes
+    ''' back and the focus returns to it, the program goes on; a port above its range gives its
+    ''' range.
+    ''' </summary>
+    <Fact>
+    Public Sub ToolsNetWrongEntryLeftWithTabIsPutBack()
+        NewProject()
+        Dim frm As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
+        frm.CheckboxUsed.Checked = True
+        frm.txtIpAddress.Select()
+        Pump()
+        frm.txtIpAddress.Text = "300.1.1.1"
+        PressTab(frm.txtIpAddress)
+        Assert.Equal({gMsgBoxData(gcMsg.Message03).Split(","c)(4)}, m_Messages)
+        Assert.Equal("0.0.0.0", frm.txtIpAddress.Text)
+        Assert.True(frm.txtIpAddress.Focused)
+        Assert.True(frm.Visible)
+        m_Messages.Clear()
+        frm.UNumPimPort.Select()
+        Pump()
+        frm.UNumPimPort.Text = "70000"
+        PressTab(frm.UNumPimPort)
+        Assert.Equal(1, m_Messages.Count)
+        Assert.EndsWith("[0 - 65535]", m_Messages(0))
+        Assert.True(frm.UNumPimPort.ContainsFocus)
+    End Sub
+
     ''' <summary>
     ''' Jobs 1 to 3 added and kept with OK show again when the screen is opened anew, and OK there
     ''' keeps all three.

@@ -329,16 +329,16 @@ Partial Public Class frmToolsNetSetup
         End If
 
         ' Focus goes back to the failed field so the user cannot move on while it holds the
-        ' restored value unnoticed.
+        ' restored value unnoticed, once the focus change under way has ended.
         If ErrorFg = True Then
 
             If TypeOf sender Is System.Windows.Forms.TextBox Then
                 With CType(sender, System.Windows.Forms.TextBox)
-                    .Focus()
+                    BeginInvoke(New Func(Of Boolean)(AddressOf .Focus))
                 End With
             ElseIf TypeOf sender Is Infragistics.Win.UltraWinEditors.UltraNumericEditor Then
                 With CType(sender, Infragistics.Win.UltraWinEditors.UltraNumericEditor)
-                    .Focus()
+                    BeginInvoke(New Func(Of Boolean)(AddressOf .Focus))
                 End With
             End If
         End If
