@@ -506,4 +506,26 @@ Public Class OnlineTests
         End With
     End Sub
 
+    ''' <summary>
+    ''' Issue 35: System parameters of a project read from a Cordless controller (which holds the
+    ''' program's default wireless channels) saves a change with OK, without the input error
+    ''' (message 196) that a controller with no wireless channel in use gave.
+    ''' </summary>
+    <Fact>
+    Public Sub SystemParametersOfACordlessProjectReadFromTheControllerAreSaved()
+        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless)
+        Try
+            GL_InitIni.COMM_PORTHNR = other.Port
+            Dim p As Integer = ReadNewProject()
+            ClickNode(p, 9)
+            Dim frm As frmSystemParameterSetup = Main.MdiChildren.OfType(Of frmSystemParameterSetup)().First()
+            ' row 11: reverse torque limit (%); OK asks to save the settings: Yes
+            frm.FpSpread_Sheet.Cells(11, 3).Value = 10
+            Drive(Sub() frm.OK_Button.PerformClick(), Expect(43, DialogResult.Yes))
+            Assert.Equal(10, GL_System.Project(p).Spindle(0).SysPara.S_PRM_RVS_TRQ_LIMIT)
+        Finally
+            other.Stop()
+        End Try
+    End Sub
+
 End Class

@@ -2,9 +2,9 @@
 ' TCP slave (unit 1) built on the project's own modMbSlave and modMbRegister. It keeps what is
 ' written, fills the system-information and status registers the Hnr2K classes read with one tool
 ' of the program's tool list (HNRManagementData ToolModel), holds a controller's default in the
-' fourth external input (Lock), both fieldbus bit-map lists empty, code address 1 and the
-' program's PFCS defaults, keeps the PLC sequence status, and clears each handshake coil once it
-' has served the request.
+' fourth external input (Lock), both fieldbus bit-map lists empty, code address 1, the
+' program's PFCS defaults and, Cordless, the program's default wireless channels, keeps the PLC
+' sequence status, and clears each handshake coil once it has served the request.
 Imports System.Threading
 Imports Modbus
 
@@ -105,6 +105,12 @@ Public Class Hnr2KController
     Private Const PFCS_TIMEOUT_ACK_DEFAULT As Integer = 5
     Private Const PFCS_TIMEOUT_TIME_TO_CONNECT_DEFAULT As Integer = 20
     Private Const PFCS_RETRY_DEFAULT As Integer = 3
+    ' The wireless channels of a Cordless controller (file 0, &HE0, mbHnr2K
+    ' EMF1_S_PRM_WIRELESS_CHANNEL, one bit a channel, which mbSysParam reads as its bit string), of
+    ' which System parameters wants one in use, and their default: the program's own for a new
+    ' cordless project (MdlHNRHeader InitCordlessData "0111111111111111", channels 11 to 25 in use)
+    Private Const EXTMF_WIRELESS_CHANNEL As Integer = &HE0
+    Private Const WIRELESS_CHANNEL_DEFAULT As Integer = &H7FFF
 
     Private pData As modMbRegister
     Private pPort As Integer
@@ -161,6 +167,7 @@ Public Class Hnr2KController
         pData.ExMF(0, EXTMF_PFCS_TIMEOUT_TIME_TO_CONNECT).Value = PFCS_TIMEOUT_TIME_TO_CONNECT_DEFAULT
         pData.ExMF(0, EXTMF_PFCS_RETRY_RECEIVED_NAK).Value = PFCS_RETRY_DEFAULT
         pData.ExMF(0, EXTMF_PFCS_RETRY_TIME_OUT).Value = PFCS_RETRY_DEFAULT
+        If ctrlType = ENUM_CTRL_TYPE.Cordless Then pData.ExMF(0, EXTMF_WIRELESS_CHANNEL).Value = WIRELESS_CHANNEL_DEFAULT
     End Sub
 
     ''' <summary>
