@@ -506,4 +506,28 @@ Public Class OnlineTests
         End With
     End Sub
 
+    ''' <summary>
+    ''' Issue 35: the external outputs OUT01 and OUT02 assigned to the Fieldbus input map of a
+    ''' project read from the controller are still there when the screen is opened again after OK.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldbusInputMapKeepsExternalOutputs()
+        Dim p As Integer = ReadNewProject()
+        ClickNode(p, 27)
+        Dim frm As frmFieldBusIOAssign = GL_System.Project(p).Spindle(0).frmFieldBusIOAssign_W
+        For i As Integer = 0 To 1
+            ClickCell(frm.FpSpreadOutsideOUT, i, 0)
+            ClickCell(frm.FpSpreadFieldbusIN, 0, i)
+            frm.ButtonToIn1.PerformClick()
+        Next i
+        ' OK asks to save the settings: Yes; then Cancel closes the screen
+        Drive(Sub()
+                  frm.OK_Button.PerformClick()
+                  frm.Cancel_Button.PerformClick()
+              End Sub)
+        ClickNode(p, 27)
+        frm = GL_System.Project(p).Spindle(0).frmFieldBusIOAssign_W
+        Assert.Equal({"OUT01", "OUT02", "2"}, {CStr(frm.FpSpread_FieldbusIN.GetValue(0, 0)), CStr(frm.FpSpread_FieldbusIN.GetValue(0, 1)), frm.LabelCntIN.Text})
+    End Sub
+
 End Class

@@ -339,6 +339,16 @@ Partial Public Class frmFieldBusIOAssign
 
         Dim bIsHighByte As Boolean
 
+        ' External outputs (typOutGai) first, as the map's display finds them
+        For iCount = 0 To UBound(typOutGai)
+            If (iRegisterType = typOutGai(iCount).iReg) And (lngAddr = typOutGai(iCount).lAdr) And Not typOutGai(iCount).bSpace Then
+                sDataName = typOutGai(iCount).sName
+                iFlag = typOutGai(iCount).iFlag
+                bolSub = True
+                Exit For
+            End If
+        Next iCount
+
         If bolSub = False Then
 
 
