@@ -401,6 +401,35 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
+    ''' Issue 35: a project read from the controller and saved, the program closed, and the file
+    ''' opened again at the next start (as its argument) keeps its connection: 127.0.0.1 on the
+    ''' stand-in's port, and Online > Verify reads from the stand-in (message 82).
+    ''' </summary>
+    <Fact>
+    Public Sub AProjectOpenedAfterTheProgramClosedKeepsItsConnection()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "OnlineTest_" & Guid.NewGuid.ToString("N") & ".hnr2b")
+        Try
+            GL_System.Project(ReadNewProject()).iniFile.FILE_FILEDIRECTORY = path
+            Drive(Sub() Main.FILEMENU_SAVE.PerformClick())
+            ' The program's window closes (save the project? No)
+            Drive(Sub() Main.Close(), Reply(Of frmMsgBox)(Sub(f) f.Button2.PerformClick()))
+            Main.Dispose()
+            GL_StartArgv = path
+            DisposeMenusWith(Main)
+            Drive(Sub() Main.Show(), Until(Function() Main.TabControlProject.TabCount = 1))
+            Dim p As Integer = CInt(Main.TabControlProject.TabPages(0).Tag)
+            Assert.Equal({"127.0.0.1", ctl.Port.ToString}, {Main.ToolStripStatusLabel.Text, GL_System.Project(p).iniFile.COMM_PORTHNR.ToString})
+            ' The start read the program's settings again (Verify takes their port): the stand-in's
+            GL_InitIni.COMM_PORTHNR = ctl.Port
+            Drive(Sub() Main.ONLINEMENU_VERIFY.PerformClick(), Reply(Of frmVerify)(Sub(f) f.ButtonCtlRead.PerformClick()), Expect(82))
+            GL_System.Project(p).Spindle(0).frmVerify_W.Close()
+        Finally
+            GL_StartArgv = ""
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Online > Verify names the differing parameter: the reverse torque limit changed on the
     ''' controller is listed by its group and name, the project's value under the PC caption and the
     ''' controller's under the Controller caption.

@@ -142,6 +142,14 @@ Partial Public Class frmMdiMain
                 projectWrite(GL_System.Project(i), SettingType)
             End If
         Next i
+        ' The program closes: each open project's connection goes to its port's settings file, as
+        ' on closing the project (Sw 1 the IP address, 2 "USB", otherwise the 1-based COM name).
+        For i As Integer = 0 To GL_System.Project.Length - 1
+            If GL_System.Project(i).Use <> 1 Then Continue For
+            With GL_System.Project(i).Spindle(0).Port
+                BinaryFileWrite(If(.Sw = PORT_MODE_LAN, .Lan.IPAddress, If(.Sw = PORT_MODE_USB, "USB", "COM" & Format(.Com.Port + 1, "0"))), GL_System.Project(i).iniFile)
+            End With
+        Next i
         GL_CloseFlag = True
         Timer1.Enabled = False
         Timer2.Enabled = False
