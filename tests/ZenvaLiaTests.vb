@@ -260,7 +260,8 @@ Public Class ZenvaLiaTests
     ''' Issue 29: the ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
     ''' words), opened as the ladder and the I/O monitor open them, show their English captions;
     ''' issue 32: so does the System error history; issue 35: so do a cordless project's Energy
-    ''' scan and LQI check, and the System error history's file dialogs offer its own files.
+    ''' scan and LQI check, and the System error history's file dialogs offer its own files;
+    ''' issue 38: so does the Write dialog's program check box.
     ''' </summary>
     <Fact>
     Public Sub ForceAndBitEditorDialogs_ShowTheirCaptions()
@@ -308,6 +309,14 @@ Public Class ZenvaLiaTests
         IO.File.Delete(path)
         Assert.Equal({"System error history files (*.csv)|*.csv", "System error history files (*.csv)|*.csv"}, filters)
         sysErr.Close()
+        ' Issue 38: Online > Write / upload, its program check box (no & taken as a shortcut)
+        Dim pro As String = Nothing
+        Assert.True(WithDialog(Sub() main.ONLINEMENU_WRITE.PerformClick(), Function(f) TypeOf f Is frmUpload,
+                               Sub(f)
+                                   pro = DirectCast(f, frmUpload).CheckBoxPro.Text
+                                   DirectCast(f, frmUpload).Cancel_Button.PerformClick()
+                               End Sub))
+        Assert.Equal("2. Program and multi-channel parameters", pro)
     End Sub
 
 End Class

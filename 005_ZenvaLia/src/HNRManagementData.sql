@@ -487,7 +487,7 @@ INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxAss', '5.締付結果
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxIO', '4.I/O割付', '4. I/O assignment', '4. I/O assignment', '4. I/O assignment');
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'GroupBoxUn', '運用設定', 'Operation settings', 'Operation settings', 'Operation settings');
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxJob', '3.JOBパラメータ', '3. Job parameters', '3. Job parameters', '3. Job parameters');
-INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxPro', '2.プログラム＆マルチチャンネルパラメータ', '2. Program & multi-channel parameters', '2. Program & multi-channel parameters', '2. Program & multi-channel parameters');
+INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxPro', '2.プログラム＆マルチチャンネルパラメータ', '2. Program and multi-channel parameters', '2. Program and multi-channel parameters', '2. Program and multi-channel parameters');
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxSys', '1.システムパラメータ', '1. System parameters', '1. System parameters', '1. System parameters');
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'CheckBoxMulti', '3.マルチチャンネルパラメータ', '3. Multi-channel parameters', '3. Multi-channel parameters', '3. Multi-channel parameters');
 INSERT INTO ControlDataForms VALUES ('frmUpload', 'RadioButtonManu', '選択送信', 'Send selected', 'Send selected', 'Send selected');
