@@ -206,10 +206,11 @@ Public Class OnlineTests
         Return CInt(Main.TabControlProject.TabPages(Main.TabControlProject.SelectedIndex).Tag)
     End Function
 
-    ' A click on the node gTreeViewMsg(caption) of project p's tree opens its screen.
+    ' A click on the node gTreeViewMsg(caption) of project p's tree (below its first spindle)
+    ' opens its screen.
     Private Sub ClickNode(ByVal p As Integer, ByVal caption As Integer)
         Dim tree As TreeView = GL_System.Project(p).TreeView1
-        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(caption))
+        Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(n.Nodes.Cast(Of TreeNode))).First(Function(n) n.Text = gTreeViewMsg(caption))
         GetType(TreeView).GetMethod("OnNodeMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(tree, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
     End Sub
 
@@ -579,6 +580,42 @@ Public Class OnlineTests
         ClickNode(p, 27)
         frm = GL_System.Project(p).Spindle(0).frmFieldBusIOAssign_W
         Assert.Equal({"OUT01", "OUT02", "2"}, {CStr(frm.FpSpread_FieldbusIN.GetValue(0, 0)), CStr(frm.FpSpread_FieldbusIN.GetValue(0, 1)), frm.LabelCntIN.Text})
+    End Sub
+
+    ''' <summary>
+    ''' Issue 38: Online > Disconnect with the focus in the project's tree (its connection port
+    ''' clicked last) closes the last of three tabs, then of two, then the only one, and the
+    ''' program runs on.
+    ''' </summary>
+    <Fact>
+    Public Sub DisconnectAfterAClickInTheTree()
+        ReadNewProject()
+        ReadNewProject(Expect(81, DialogResult.No, GL_LanCfg(0).Name))
+        ReadNewProject(Expect(81, DialogResult.No, GL_LanCfg(0).Name))
+        For left As Integer = 2 To 0 Step -1
+            Dim p As Integer = CInt(Main.TabControlProject.SelectedTab.Tag)
+            ' The click puts the focus in the tree; the port settings are left with Cancel
+            GL_System.Project(p).TreeView1.Focus()
+            Drive(Sub() ClickNode(p, 1), Reply(Of frmConnectionPortSetup)(Sub(f) f.Cancel_Button.PerformClick()))
+            ' Save the changed project? No
+            Drive(Sub() Main.ONLINEMENU_CLOSE.PerformClick(), Reply(Of frmMsgBox)(Sub(f) f.Button2.PerformClick()))
+            Assert.Equal(left, Main.TabControlProject.TabCount)
+        Next left
+    End Sub
+
+    ''' <summary>
+    ''' Issue 38: with two projects open, Online > Disconnect on the first tab leaves the second
+    ''' selected and showing its tree.
+    ''' </summary>
+    <Fact>
+    Public Sub TheTabLeftAfterADisconnectShowsItsTree()
+        ReadNewProject()
+        Dim tree As TreeView = GL_System.Project(ReadNewProject(Expect(81, DialogResult.No, GL_LanCfg(0).Name))).TreeView1
+        Main.TabControlProject.SelectedIndex = 0
+        ' Save the changed project? No
+        Drive(Sub() Main.ONLINEMENU_CLOSE.PerformClick(), Reply(Of frmMsgBox)(Sub(f) f.Button2.PerformClick()))
+        Assert.Same(tree.Parent, Main.TabControlProject.SelectedTab)
+        Assert.True(tree.Visible)
     End Sub
 
 End Class

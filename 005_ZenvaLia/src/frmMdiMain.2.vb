@@ -352,12 +352,18 @@ Partial Public Class frmMdiMain
         GL_SystemSort(idx)
 
         '//Tab sudane
+        ' No tab is selected while the page goes, which also takes the focus out of it (under Mono
+        ' the tab control would otherwise take it and read the removed index); then the first tab
+        ' left is selected, so that its page shows.
+        TabControlProject.SelectedIndex = -1
         TabControlProject.TabPages.RemoveAt(TabIdx)
 
         ' Once the last tab is gone, the splitter and base panel are hidden.
         If TabControlProject.TabPages.Count = 0 Then
             Splitter1.Visible = False
             PanelBase.Visible = False
+        Else
+            TabControlProject.SelectedIndex = 0
         End If
 
 
