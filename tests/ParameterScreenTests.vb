@@ -220,10 +220,10 @@ Public Class ParameterScreenTests
         Assert.Equal("4545", ReadIniString("PFCS_SETTINGS", "EH2_PORT_NUMBER", "", GL_System.Project(0).iniFile.FILE_FILEDIRECTORY))
     End Sub
 
-    ' The ToolsNet settings go to the controller with the project; the project file keeps none.
+    ' The ToolsNet settings (a Lite project's) are kept and go to the controller with the project.
     <Fact>
     Public Sub ToolsNetSettingIsKeptInTheProject()
-        NewProject()
+        NewProject(Nothing, Enum_ControllerType.Handy2000Lite)
         Dim frm As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
         Find(Of CheckBox)(frm, "CheckboxUsed").Checked = True
         Find(Of TextBox)(frm, "txtIpAddress").Text = "127.0.0.1"
@@ -288,8 +288,8 @@ Public Class ParameterScreenTests
     End Sub
 
     ''' <summary>
-    ''' The listed screens show the captions the database gives their Load: titles, ToolsNet's check
-    ''' box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
+    ''' The listed screens (a Lite project's) show the captions the database gives their Load: titles,
+    ''' ToolsNet's check box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
     ''' button heading a channel of the program parameters, and the ladder window's OK and Close buttons.
     ''' </summary>
     <Fact>
@@ -300,7 +300,7 @@ Public Class ParameterScreenTests
                        ' a trace arm: its table selected
                        GL_System.Project(0).Spindle(0).TraceArmSysPara.S_PRM_TABLE_SELECT = 1
                        GL_System.Project(0).Spindle(0).TraceArmSysParaPrev.S_PRM_TABLE_SELECT = 1
-                   End Sub)
+                   End Sub, Enum_ControllerType.Handy2000Lite)
         Dim tools As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
         Assert.StartsWith("ToolsNet[", tools.Text)
         Assert.Equal("Use ToolsNet", Find(Of CheckBox)(tools, "CheckboxUsed").Text)
@@ -414,7 +414,7 @@ Public Class ParameterScreenTests
     ''' </summary>
     <Fact>
     Public Sub ToolsNetFieldsShowTheirRangeAndKeepTypedValues()
-        NewProject()
+        NewProject(Nothing, Enum_ControllerType.Handy2000Lite)
         Dim frm As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
         frm.CheckboxUsed.Checked = True
         frm.txtIpAddress.Select()
@@ -451,7 +451,7 @@ Public Class ParameterScreenTests
     ''' </summary>
     <Fact>
     Public Sub ToolsNetWrongEntryLeftWithTabIsPutBack()
-        NewProject()
+        NewProject(Nothing, Enum_ControllerType.Handy2000Lite)
         Dim frm As frmToolsNetSetup = OpenFromTree(Of frmToolsNetSetup)(40)
         frm.CheckboxUsed.Checked = True
         frm.txtIpAddress.Select()

@@ -243,6 +243,11 @@ Public Class ProjectFileTests
         For i As Integer = 2 To 10
             NewProject("P" & i.ToString, Enum_ControllerType.Handy2000, 1)
         Next i
+        ' a Standard project keeps no PFCS or ToolsNet: its tree offers neither
+        Dim screens As List(Of String) = GL_System.Project(Current).TreeView1.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(t) t.Nodes.Cast(Of TreeNode)).Select(Function(t) t.Text).ToList
+        Assert.Contains(gTreeViewMsg(10), screens)
+        Assert.DoesNotContain(gTreeViewMsg(38), screens)
+        Assert.DoesNotContain(gTreeViewMsg(40), screens)
         Assert.Equal(10, main.TabControlProject.TabCount)
         Dim asked As Boolean = WithDialog(Of frmProjectNew)(Sub() main.FILEMENU_NEW.PerformClick(), Sub(d) d.Close())
         Pump(200)
@@ -502,33 +507,57 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Issue 25: what the ToolsNet screen took with OK stands on it again after Save and Open.
+    ''' Issue 25, issue 38: what the ToolsNet screen of a Lite project took with OK (Use ToolsNet,
+    ''' PIM IP, system and station number) stands on it again after File > Save As, Online >
+    ''' Disconnect and File > Open.
     ''' </summary>
     <Fact>
     Public Sub SaveThenOpen_KeepsTheToolsNetSettings()
         NewProject("TN25", Enum_ControllerType.Handy2000Lite, 1)
         Dim path As String = IO.Path.Combine(m_Dir, "tn25.hnr2c")
-        GL_System.Project(Current).iniFile.FILE_FILEDIRECTORY = path
         Dim open As Func(Of frmToolsNetSetup) =
             Function()
                 ClickSpindleNode(40)
                 Return GL_System.Project(Current).Spindle(0).frmToolsNetSetup_W
             End Function
+        ' the menu item's file dialog given path
+        Dim withFile As Action(Of ToolStripMenuItem) =
+            Sub(item)
+                Dim typed As Boolean = False
+                Dim tm As New Timer With {.Interval = 200}
+                AddHandler tm.Tick, Sub()
+                                        Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Visible AndAlso d.GetType.Name = "DialogForm")
+                                        If f IsNot Nothing AndAlso Not typed Then
+                                            typed = True
+                                            SaveAs(f, path)
+                                        End If
+                                    End Sub
+                tm.Start()
+                item.PerformClick()
+                tm.Stop()
+                tm.Dispose()
+                Pump(100)
+                Assert.True(typed)
+            End Sub
         Dim frm As frmToolsNetSetup = open()
         frm.CheckboxUsed.Checked = True
-        frm.txtIpAddress.Text = "10.1.2.3"
+        frm.txtIpAddress.Text = "192.168.10.5"
+        frm.UNumSystemNumber.Value = 7
         frm.UNumStationNumber.Value = 77
         frm.btnOK.PerformClick()
         Pump(100)
-        main.FILEMENU_SAVE.PerformClick()
-        Assert.Equal(0, main.projectOpen(path))
+        withFile(main.FILEMENU_SAVEAS)
+        main.ONLINEMENU_CLOSE.PerformClick()
         Pump(100)
+        Assert.Equal(0, main.TabControlProject.TabCount)
+        withFile(main.FILEMENU_OPEN)
+        Assert.Equal(1, main.TabControlProject.TabCount)
 
         frm = open()
-        Dim shown() As String = {frm.CheckboxUsed.Checked.ToString, frm.txtIpAddress.Text, CStr(frm.UNumStationNumber.Value)}
+        Dim shown() As String = {frm.CheckboxUsed.Checked.ToString, frm.txtIpAddress.Text, CStr(frm.UNumSystemNumber.Value), CStr(frm.UNumStationNumber.Value)}
         frm.Close()
         Pump(100)
-        Assert.Equal({"True", "10.1.2.3", "77"}, shown)
+        Assert.Equal({"True", "192.168.10.5", "7", "77"}, shown)
     End Sub
 
     <Fact>

@@ -211,6 +211,8 @@ Partial Public Class frmMdiMain
             root.Nodes.Add(gTreeViewMsg(3))
             Dim para As TreeNode = root.Nodes.Add(gTreeViewMsg(4))
             For Each n As Integer In New Integer() {9, 10, 11, 12, 38, 40}
+                ' PFCS and ToolsNet: only Lite and Cordless projects keep them
+                If (n = 38 OrElse n = 40) AndAlso GL_System.Project(idx).ControllerType = Enum_ControllerType.Handy2000 Then Continue For
                 para.Nodes.Add(gTreeViewMsg(n)).ForeColor = Color.Black
             Next n
             If GL_System.Project(idx).IsSocketTrayAvailable Then para.Nodes.Add(gTreeViewMsg(41))
