@@ -523,21 +523,8 @@ Public Class ProjectFileTests
         ' the menu item's file dialog given path
         Dim withFile As Action(Of ToolStripMenuItem) =
             Sub(item)
-                Dim typed As Boolean = False
-                Dim tm As New Timer With {.Interval = 200}
-                AddHandler tm.Tick, Sub()
-                                        Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(d) d.Visible AndAlso d.GetType.Name = "DialogForm")
-                                        If f IsNot Nothing AndAlso Not typed Then
-                                            typed = True
-                                            SaveAs(f, path)
-                                        End If
-                                    End Sub
-                tm.Start()
-                item.PerformClick()
-                tm.Stop()
-                tm.Dispose()
+                Assert.True(ZenvaLiaTests.WithDialog(Sub() item.PerformClick(), Function(f) f.GetType.Name = "DialogForm", Sub(f) SaveAs(f, path)))
                 Pump(100)
-                Assert.True(typed)
             End Sub
         Dim frm As frmToolsNetSetup = open()
         frm.CheckboxUsed.Checked = True

@@ -48,7 +48,7 @@ Public Class ZenvaLiaTests
     ''' answer, as a user would; a window still open after 10 s is closed so nothing hangs.
     ''' Returns whether such a window appeared.
     ''' </summary>
-    Private Shared Function WithDialog(ByVal act As Action, ByVal fits As Func(Of Form, Boolean), ByVal answer As Action(Of Form)) As Boolean
+    Friend Shared Function WithDialog(ByVal act As Action, ByVal fits As Func(Of Form, Boolean), ByVal answer As Action(Of Form)) As Boolean
         Dim seen As Boolean = False
         Dim started As DateTime = Now
         Dim tm As New Timer With {.Interval = 100}
