@@ -370,6 +370,9 @@ Public Function AscToRtu( ByVal strSource As String, ByRef Response() As Byte ) 
         ' Drops the leading colon, so only hex digits are decoded.
         strSource = strSource.Substring(1)
         bytSource = fromHexString(strSource, strSource.Length)
+        If bytSource Is Nothing Then
+            Return False
+        End If
         ' Response must be sized by the caller. It needs at least one byte more than the decoded
         ' frame, because CRC16 below writes two bytes starting at the LRC position.
         Array.Copy(bytSource, Response, bytSource.Length)
@@ -415,7 +418,7 @@ Private Function fromHexString( ByVal strSource As String, ByVal intLen As Integ
             bytLow = CByte("&H" + Mid(strSource, intIndex + 1, 1))
             bytReturn(CInt(((intIndex - 1) / 2))) = bytHigh * 16 + bytLow
         Catch exc
-            Exit For
+            Return Nothing
         End Try
     Next intIndex
     Return bytReturn
