@@ -15,7 +15,7 @@ Public Class mbCalControl
         ' The fastening-state check runs before any coil write. A code other than 1 is returned
         ' unchanged, so callers get the controller's own code rather than 0.
         Dim ret As Integer = CheckFastenExecFlag(id, False)
-        If CheckFastenExecFlag(id, False) <> 1 Then
+        If ret <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "CheckFastenExecFlag:Error:" & ret.ToString)
             Return ret
         End If
