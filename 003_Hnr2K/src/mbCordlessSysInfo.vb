@@ -177,6 +177,8 @@ Public Class mbCordlessSysInfo
                 MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF1_RELAY_UNIT_SOFT_VERSION")
                 Return False
             End If
+        Else
+            Return False
         End If
 
         Return True
