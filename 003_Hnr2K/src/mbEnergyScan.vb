@@ -97,10 +97,14 @@ Public Class mbEnergyScan
 
     Private Sub InitStatus()
 
-        ' One entry per channel, 16 in all. Entries hold 0, not InitStatus, until
+        ' One entry per channel, 16 in all. Entries hold InitStatus until
         ' ReadWirelessResult succeeds.
         ReDim mWirelessSts(15)
         ReDim mToolWirelessSts(15)
+        For i As Integer = 0 To 15
+            mWirelessSts(i) = enmCommLevel.InitStatus
+            mToolWirelessSts(i) = enmCommLevel.InitStatus
+        Next
 
     End Sub
 
