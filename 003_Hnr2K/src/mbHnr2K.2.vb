@@ -486,7 +486,7 @@ Public Class mbJobParam
   End Function
 
   ''' <summary>Write channel parameter data</summary>
-  ''' <param name="job">Job number designation(1-100)</param>
+  ''' <param name="job">Job number designation(1-99)</param>
   ''' <param name="writeFlash">True to write data into flash ROM(Database). False, not to write into flash ROM.</param>
   ''' <returns>1 for success, minus value for HNR tightening error or 0 for unexpected error.</returns>
   Public Function WriteJobParam(job As Integer, Optional ByVal writeFlash As Boolean = True) As Integer
@@ -496,8 +496,8 @@ Public Class mbJobParam
     Dim isOK As Boolean
 
     WriteJobParam = 0
-    ' Accepts jobs 1 to 100 and returns -4 outside that range.
-    If job < 1 Or job > 100 Then
+    ' Accepts jobs 1 to 99 and returns -4 outside that range.
+    If job < 1 Or job > 99 Then
       LogMessage = "CH parameter error. : job=" & job.ToString
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString, "PARAM_ERR")
       Return -4
@@ -580,10 +580,10 @@ Public Class mbJobParam
 
     '書込み中か不定なので確認する
     If WaitCoilFlagOff(id, 245) <> 1 Then
-      ' Every failure from here on returns 0 with coil 83 still set, because only the final step
-      ' clears it.
+      ' Every failure from here on clears coil 83 and returns 0.
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_WRITE_JOB_PARAM")
+      WriteCoilFlagOff(id, 83)
       Exit Function
     End If
 
@@ -591,6 +591,7 @@ Public Class mbJobParam
     If WriteCoilFlagOn(id, 242) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOn:COIL_INIT_JOB_PARAM")
+      WriteCoilFlagOff(id, 83)
       Exit Function
     End If
 
@@ -598,6 +599,7 @@ Public Class mbJobParam
     If WaitCoilFlagOff(id, 242) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_INIT_JOB_PARAM")
+      WriteCoilFlagOff(id, 83)
       Exit Function
     End If
 
@@ -605,6 +607,7 @@ Public Class mbJobParam
     If WriteCoilFlagOn(id, 245) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOn:COIL_WRITE_JOB_PARAM")
+      WriteCoilFlagOff(id, 83)
       Exit Function
     End If
 
@@ -612,6 +615,7 @@ Public Class mbJobParam
     If WaitCoilFlagOff(id, 245) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_WRITE_JOB_PARAM")
+      WriteCoilFlagOff(id, 83)
       Exit Function
     End If
 
