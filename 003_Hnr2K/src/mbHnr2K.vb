@@ -1188,7 +1188,7 @@ Public Class mbHnr2K
     Public Const EMF1_LM12_PEAK_TRQ_MIN As Integer = &HA00C
     Public Const EMF1_LM13_PEAK_TRQ_MAX As Integer = &HA00D
     Public Const EMF1_LM14_FINAL_ANGLE_MIN As Integer = &HA00E
-    Public Const EMF1_LM15_TARGET_ANGLE As Integer = &HA000F
+    Public Const EMF1_LM15_TARGET_ANGLE As Integer = &HA00F
     Public Const EMF1_LM16_FINAL_ANGLE_MAX As Integer = &HA010
     Public Const EMF1_LM17_TARGET_T_R As Integer = &HA011
     Public Const EMF1_LM18_TR_FILTER_ANGLE As Integer = &HA012
@@ -2543,7 +2543,7 @@ Public Class mbHnr2K
         If value < 0 Then
             value = value + 1
             value = value * -1
-            pMbData(pRegHndlIdx).IReg(Addr).Value = (((value And &H7FFFFFFF) / &H10000) Xor &HFFFF)
+            pMbData(pRegHndlIdx).IReg(Addr).Value = (((value And &H7FFFFFFF) \ &H10000) Xor &HFFFF)
             pMbData(pRegHndlIdx).IReg(Addr + 1).Value = ((value And &HFFFF) Xor &HFFFF)
             ' Sets the sign bit of the high word so that the register's SValue reads negative. The
             ' sign check in ConvIRegToSLong depends on that bit.
@@ -2764,7 +2764,7 @@ Public Class mbHnr2K
         If value < 0 Then
             value = value + 1
             value = value * -1
-            pMbData(pRegHndlIdx).HReg(Addr).Value = (((value And &H7FFFFFFF) / &H10000) Xor &HFFFF)
+            pMbData(pRegHndlIdx).HReg(Addr).Value = (((value And &H7FFFFFFF) \ &H10000) Xor &HFFFF)
             pMbData(pRegHndlIdx).HReg(Addr + 1).Value = ((value And &HFFFF) Xor &HFFFF)
             pMbData(pRegHndlIdx).HReg(Addr).Value = (pMbData(pRegHndlIdx).HReg(Addr).Value Or &H8000)
         Else
@@ -2977,7 +2977,7 @@ Public Class mbHnr2K
         If value < 0 Then
             value = value + 1
             value = value * -1
-            pMbData(pRegHndlIdx).ExMF(Fno, Addr).Value = (((value And &H7FFFFFFF) / &H10000) Xor &HFFFF)
+            pMbData(pRegHndlIdx).ExMF(Fno, Addr).Value = (((value And &H7FFFFFFF) \ &H10000) Xor &HFFFF)
             pMbData(pRegHndlIdx).ExMF(Fno, Addr + 1).Value = ((value And &HFFFF) Xor &HFFFF)
             pMbData(pRegHndlIdx).ExMF(Fno, Addr).Value = (pMbData(pRegHndlIdx).ExMF(Fno, Addr).Value Or &H8000)
         Else
