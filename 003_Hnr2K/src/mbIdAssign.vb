@@ -253,7 +253,11 @@ Public Class mbIdAssign
         ' Every entry is put into pData before the base and extended writes, which send the same
         ' 1600 and 6400 words that were read.
         For i As Integer = 0 To pArrIdAssign.Length - 1
-            pArrIdAssign(i).SetRegister(pData, i)
+            If Not pArrIdAssign(i).SetRegister(pData, i) Then
+                LogMessage = "Fails to ID Assign write."
+                MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "SetRegister:" & i.ToString)
+                Return 0
+            End If
         Next
 
         cnt = 1600
@@ -314,10 +318,12 @@ Public Class mbIdAssign
         End If
         If WriteCoilFlagOn(id, COIL_CLEAR_ID_AREA) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WriteCoilFlagOn:COIL_CLEAR_ID_AREA")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, COIL_CLEAR_ID_AREA) <> OK Then
             MakeLogMsg(Me.GetType.ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString, "WaitCoilFlagOff:COIL_CLEAR_ID_AREA")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WriteCoilFlagOff(id, COIL_LOCK) <> OK Then
