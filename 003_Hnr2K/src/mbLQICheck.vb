@@ -301,7 +301,7 @@ Public Class mbLQICheck
         Dim index As Integer
         Dim i As Integer
         Dim iSign As Integer
-        Dim num As Integer = 63
+        Dim num As Integer = 64
         res = pMbHnr.ReadInputRegMulti(id, 32816, num)
         If res <> num Then
             Return False
