@@ -1896,12 +1896,10 @@ Public Class mbProgParam
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WaitCoilFlagOff:" & "COIL_WRITE_MANAGEMENT_AREA")
                 Return 0
             End If
-            ' The count is 8 * ch registers from the start of the easy pulse area, so channels 1
-            ' through ch are sent, not only this channel. For example, ch = 3 sends 24 registers
-            ' from &H9B70, and this channel's four values sit at &H9B80..&H9B83. The registers of
-            ' the other channels go out as they stand in the register image.
-            Dim sz As Integer = 8 * ch
-            Dim addr As Integer = &H9B70
+            ' Only this channel's four easy pulse registers are sent, the same slot ReadProgParam
+            ' reads. For example, ch = 3 sends the four registers &H9B80..&H9B83.
+            Dim sz As Integer = 4
+            Dim addr As Integer = (ch - 1) * 8 + &H9B70
             ' The easy pulse area (&H25) is sent and, when writeFlash is set, coil 328 is raised
             ' before the program blocks are written. If a later block write fails, the easy pulse
             ' values have already been sent.
@@ -1953,6 +1951,9 @@ Public Class mbProgParam
                 LogMessage = "Fails to Program Parameter 1 write. : ch=" & ch.ToString
                 MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "Fails to Program Parameter 1 write. : ch=" & ch.ToString)
             End If
+        Else
+            LogMessage = "Fails to set Program Parameter. : ch=" & ch.ToString
+            MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "SetRegister:Error")
         End If
     End Function
 
@@ -1975,6 +1976,7 @@ Public Class mbProgParam
         ' requested.
         If WaitCoilFlagOff(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_WRITE_FAS_PARAM")
+            WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
@@ -1982,22 +1984,26 @@ Public Class mbProgParam
         ' cycled the same way, after the reset has completed.
         If WriteCoilFlagOn(id, 241) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:" & "COIL_INIT_FAS_PARAM")
+            WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If WaitCoilFlagOff(id, 241) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_INIT_FAS_PARAM")
+            WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If WriteCoilFlagOn(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:" & "COIL_WRITE_FAS_PARAM")
+            WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If WaitCoilFlagOff(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_WRITE_FAS_PARAM")
+            WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
-        ' Coil 83 is released last, and only when every step before it succeeded.
+        ' Coil 83 is released last; a failed step above also releases it before returning.
         If WriteCoilFlagOff(id, 83) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_LOCK")
             Return 0
