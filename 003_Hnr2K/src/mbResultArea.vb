@@ -346,6 +346,9 @@ Public Class mbResultArea
 		For i = 0 To 2 Step +1
 			pData.ExMF(2, 16 + i).Value = 0
 		Next
+		If (_ModeInspectionTorque) Then
+			pData.ExMF(2, 39).Value = 0
+		End If
 
 		pResultDataLength = 0
 		Dim ind, iixx, jjxx, kkxx, regsz, addr As Integer
@@ -356,7 +359,7 @@ Public Class mbResultArea
 				If (arr(ind) > 2) Then
 					If (bitarr(arr(ind) - 1) > 0) Then
 						' EMF3_BLOCK_0_RESULT_ALLOCATION
-						iixx = bitarr(ind) - 1
+						iixx = bitarr(arr(ind) - 1) - 1
 						If (iixx < 48) Then
 							' Bit iixx lands in word 18 − iixx \ 16, at bit iixx Mod 16.
 							' Example: iixx 19 → word 17, bit 3; iixx 40 → word 16, bit 8.
@@ -381,7 +384,7 @@ Public Class mbResultArea
 				If (arr(ind) > 2) Then
 					If (bitarr(arr(ind) - 1) > 0) Then
 						' EMF3_BLOCK_0_RESULT_ALLOCATION
-						iixx = bitarr(ind) - 1
+						iixx = bitarr(arr(ind) - 1) - 1
 						If (iixx < 48) Then
 							jjxx = 19 - Int(iixx / 16) - 1
 							pData.ExMF(2, jjxx).Value += CUShort(1 << (iixx Mod 16))
@@ -653,7 +656,7 @@ Public Class mbResultArea
 		For ind = 0 To arr.Length - 1 Step +1
 			If (arr(ind) > 2) Then
 				If (bitarr(arr(ind) - 1) > 0) Then
-					iixx = bitarr(ind) - 1
+					iixx = bitarr(arr(ind) - 1) - 1
 					If (iixx < 48) Then
 						' Bits 0 to 15 go to word 642, 16 to 31 to 641, and 32 to 47 to 640.
 						jjxx = 643 - Int(iixx / 16) - 1
@@ -726,7 +729,7 @@ Public Class mbResultArea
 		For ind = 0 To arr.Length - 1 Step +1
 			If (arr(ind) > 2) Then
 				If (bitarr(arr(ind) - 1) > 0) Then
-					iixx = bitarr(ind) - 1
+					iixx = bitarr(arr(ind) - 1) - 1
 					If (iixx < 48) Then
 						' Bits 0 to 15 go to word 646, 16 to 31 to 645, and 32 to 47 to 644.
 						jjxx = 647 - Int(iixx / 16) - 1
@@ -795,7 +798,7 @@ Public Class mbResultArea
 		For ind = 0 To arr.Length - 1 Step +1
 			If (arr(ind) > 2) Then
 				If (bitarr(arr(ind) - 1) > 0) Then
-					iixx = bitarr(ind) - 1
+					iixx = bitarr(arr(ind) - 1) - 1
 					If (iixx < 48) Then
 						' Bits 0 to 15 go to word 650, 16 to 31 to 649, and 32 to 47 to 648.
 						jjxx = 651 - Int(iixx / 16) - 1
@@ -1282,11 +1285,13 @@ Public Class mbResultArea
 		' off again. Coil 83 stays on throughout and is released last.
 		If (WriteCoilFlagOn(id, 289) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_CLR_RESULT_DATA")
+			WriteCoilFlagOff(id, 83)
 			Exit Function
 		End If
 
 		If (WaitCoilFlagOff(id, 289) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLR_RESULT_DATA")
+			WriteCoilFlagOff(id, 83)
 			Exit Function
 		End If
 
