@@ -130,7 +130,7 @@ Public Class mbSocketTray
     Public Function WriteSocketTrayParam(ByVal ControllerType As mbHnr2K.Enum_ControllerType, _
                                          Optional ByVal writeFlash As Boolean = True) As Integer
         Dim ret As Integer = 0
-        If Me.pID = -1 Then
+        If Me.pID = -1 OrElse Me.pSocketTrayParam Is Nothing Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "NOT_READ")
             Return -3
         End If
