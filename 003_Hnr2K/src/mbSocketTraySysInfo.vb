@@ -38,9 +38,9 @@ Public Class mbSocketTraySysInfo
         End If
         'Parse!
         pSocketTraySysParam = New SocketTraySysParamEntity(pData)
-        ' pID changes only after a full read, and WriteSocketTryaSysParam refuses to run while it
-        ' is still -1.
-        pID = id
+        ' pID is cleared here because the four parameters are not read, and WriteSocketTryaSysParam
+        ' refuses to run while it is still -1.
+        pID = -1
         Return 1
     End Function
 
@@ -130,14 +130,6 @@ Public Class mbSocketTraySysInfo
                 Return 0
             End If
 
-            If writeFlash Then
-                If WriteCoilFlagOn(pID, &HF3) <> 1 Then
-                    LogMessage = "Fails to Socket tray Parameter coil write."
-                    MakeLogMsg(Me.GetType().ToString(), Reflection.MethodBase.GetCurrentMethod().ToString(), _
-                   "WriteCoilFlagOn:COIL_WRITE_SYS_PARAM")
-                    Return 0
-                End If
-            End If
             len = 1
         End If
         ' 1 means written, 0 means a failed step, -3 means never read, and other values come from
