@@ -207,7 +207,7 @@ Partial Public Class mbStatistics
             If AbortReq Then
                 AbortReq = False
                 ret = 0
-                Exit Do
+                Return ret
             End If
 
             ' With flag 0, reaching index 0 ends the walk. With a nonzero flag the walk restarts
@@ -676,6 +676,7 @@ Partial Public Class mbStatistics
                 reg.ExMF(fileNo, point + 2072).Value = CUShort(mAngCPK)
                 reg.ExMF(fileNo, point + 2073).Value = CUShort(mAngUSL)
                 reg.ExMF(fileNo, point + 2074).Value = CUShort(mAngLSL)
+                SetRegister = True
 
             Catch ex As Exception
 
