@@ -58,7 +58,8 @@ Public Class mbStsCheck
     Protected Friend Sub MakeLogMsg(ByVal ModuleNm As String, ByVal FunctionNm As String, ByVal OutPutStr As String)
         ' Only the latest message is kept, because each call overwrites LogMsg. Format: timestamp
         ' with milliseconds, tab, [module --> function], tab, text, CRLF.
-        LogMsg = Date.Now.ToString("yyyy-MM-dd HH:mm:ss ") & Date.Now.Millisecond.ToString("000") & vbTab & "[" & ModuleNm & " --> " & FunctionNm & "]" & vbTab & OutPutStr & vbCrLf
+        Dim nowTime As Date = Date.Now
+        LogMsg = nowTime.ToString("yyyy-MM-dd HH:mm:ss ") & nowTime.Millisecond.ToString("000") & vbTab & "[" & ModuleNm & " --> " & FunctionNm & "]" & vbTab & OutPutStr & vbCrLf
     End Sub
 
     '==== 状態フラグの書込み関連 ====================================================================================================
@@ -123,12 +124,12 @@ Public Class mbStsCheck
             System.Threading.Thread.Sleep(100)
         Next
 
-        ' The results of these writes are not checked. Only the final wait on coil 351 decides the
-        ' return value.
-        WriteCoilFlagOn(id, flag)
+        ' The target flag write and the final wait on coil 351 both decide the return value.
+        Dim retFlag As Integer = WriteCoilFlagOn(id, flag)
 
         WriteCoilFlagOff(id, 351)          '>>>補正開始指令(ON)の後OFFすると補正実行→再度補正開始指令が来ないと更新されない様子
         If WaitCoilFlagOff(id, 351) = 0 Then Exit Function
+        If retFlag = 0 Then Exit Function
 
         WriteCoilFlagOnByForced = 1
     End Function
@@ -160,10 +161,11 @@ Public Class mbStsCheck
             System.Threading.Thread.Sleep(100)
         Next
 
-        WriteCoilFlagOff(id, flag)
+        Dim retFlag As Integer = WriteCoilFlagOff(id, flag)
 
         WriteCoilFlagOff(id, 351)          '>>>補正開始指令(ON)の後OFFすると補正実行→再度補正開始指令が来ないと更新されない様子
         If WaitCoilFlagOff(id, 351) = 0 Then Exit Function
+        If retFlag = 0 Then Exit Function
 
         WriteCoilFlagOffByForced = 1
     End Function
@@ -244,10 +246,9 @@ Public Class mbStsCheck
         isLeng = pMbHnr.ReadInputRegMulti(id, 1546, LENG)
         If isLeng <> LENG Then Exit Function
 
-        ' Registers 1546 and 1547 must agree. A mismatch returns NG (0), the same value as a
-        ' spindle status of 0.
+        ' Registers 1546 and 1547 must agree. A mismatch returns NOT_READ.
         If Me.pData.IReg(1546).Value <> Me.pData.IReg(1547).Value Then
-            CheckSpindleStatus = Me.NG
+            CheckSpindleStatus = NOT_READ
             Exit Function
         End If
 
