@@ -96,10 +96,12 @@ Partial Public Class mbSysErr
         End If
         If WriteCoilFlagOn(id, COIL_CLR_SYS_ERR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_CLR_SYS_ERR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, COIL_CLR_SYS_ERR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLR_SYS_ERR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
