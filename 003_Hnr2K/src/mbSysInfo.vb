@@ -922,6 +922,7 @@ Public Class mbSysInfo
                     ' characters, or Nothing, makes this throw, and the function returns False.
                     reg.IReg(368 + i).CnvString = mFileSystemVersion.Substring(i * 2, 2)
                 Next
+                Return True
             Catch ex As Exception
                 Return False
             End Try
@@ -939,6 +940,7 @@ Public Class mbSysInfo
                 ' This writes only into pData. WriteSoftDipSw is what sends the two words.
                 reg.HReg(224).BitString = mSoftDipSw1
                 reg.HReg(225).BitString = mSoftDipSw2
+                Return True
             Catch ex As Exception
                 Return False
             End Try
