@@ -1775,12 +1775,14 @@ Public Class mbSysParam
         iRet = Me.WaitCoilFlagOff(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         '初期化要求
         iRet = Me.WriteCoilFlagOn(id, 240)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_INIT_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         '初期化完了待ち
@@ -1788,18 +1790,21 @@ Public Class mbSysParam
         ' The flash request must wait until coil 240 clears, which marks the end of the reset.
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_INIT_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         'フラッシュROMに書き込む
         iRet = Me.WriteCoilFlagOn(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         '書込み完了待ち
         iRet = Me.WaitCoilFlagOff(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         'アンロック
