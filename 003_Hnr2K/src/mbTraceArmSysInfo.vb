@@ -211,19 +211,22 @@ Public Class mbTraceArmSysInfo
         'TCU ゼロリセット指令 ON
         If Me.WriteCoilFlagOn(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_ZERO_RESET")
-            ' A failure from this step onward returns with coil 83 still on.
+            ' A failure from this step onward turns coil 83 off before returning.
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
         'TCU ゼロリセット指令 OFF
         If Me.WriteCoilFlagOff(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_ZERO_RESET")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
         'Ack Wait
         If Me.WaitCoilFlagOff(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_ZERO_RESET")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
