@@ -136,7 +136,7 @@ Inherits mbStsCheck
             Return ret
         End If
 
-        If WaitCoilFlagOff(pID, COIL_WRITE_JOB_PARAM) = 1 Then
+        If WaitCoilFlagOff(pID, COIL_WRITE_TRACE_JOB_PARAM) = 1 Then
             ' SetRegister places the entity in the slot of the job argument, which need not be the
             ' job that was read, so reading one job and writing another copies it. If SetRegister
             ' returns False (a Nothing name, or a value rejected by CUShort or CShort), this
@@ -191,7 +191,7 @@ Inherits mbStsCheck
             End If
         Else
             LogMessage = "While writing from a different. : job=" + job.ToString
-            MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_JOB_PARAM")
+            MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_TRACE_JOB_PARAM")
         End If
 
         Return p
@@ -209,8 +209,7 @@ Inherits mbStsCheck
             Return p
         End If
 
-        ' From here on every failure returns 0 with COIL_LOCK still on, because the release at the
-        ' end is skipped.
+        ' From here on every failure releases COIL_LOCK before returning 0.
         If Me.WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
@@ -219,28 +218,33 @@ Inherits mbStsCheck
         ' Waits for any pending write to finish before asking the controller to initialise.
         If Me.WaitCoilFlagOff(id, COIL_WRITE_TRACE_JOB_PARAM) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_TRACE_JOB_PARAM")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         If Me.WriteCoilFlagOn(id, COIL_INIT_TRACE_JOB_PARAM) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_INIT_TRACE_JOB_PARAM")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         ' The write flag is raised only after the init flag has been cleared.
         If Me.WaitCoilFlagOff(id, COIL_INIT_TRACE_JOB_PARAM) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_INIT_TRACE_JOB_PARAM")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         '初期化したジョブは書込み必須
         If Me.WriteCoilFlagOn(id, COIL_WRITE_TRACE_JOB_PARAM) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_TRACE_JOB_PARAM")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         If Me.WaitCoilFlagOff(id, COIL_WRITE_TRACE_JOB_PARAM) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_WRITE_TRACE_JOB_PARAM")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
@@ -268,8 +272,7 @@ Inherits mbStsCheck
             Return 0
         End If
 
-        ' This follows the same lock pattern as InitJobParam: any failure after COIL_LOCK is set
-        ' returns 0 with the lock still on.
+        ' Any failure after COIL_LOCK is set returns 0 with the lock still on.
         If Me.WaitCoilFlagOff(id, COIL_WRITE_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_TRACE_POSITION")
             Return 0
