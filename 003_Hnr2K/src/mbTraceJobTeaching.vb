@@ -175,7 +175,7 @@ Public Class mbTraceJobTeaching
     ''' <param name="id">スレーブアドレス(IPモジュラの場合1)</param>
     ''' <param name="pBusy">True : ビジー中 , False : ビジーでない</param>
     ''' <returns>True:実行 , False:実行できない</returns>
-    Public Function CheckTeachingBusy(ByVal id As Integer, ByVal pBusy As Boolean) As Integer
+    Public Function CheckTeachingBusy(ByVal id As Integer, ByRef pBusy As Boolean) As Integer
         Dim ret As Integer
         Dim iCount As Integer
 
