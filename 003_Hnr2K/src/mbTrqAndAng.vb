@@ -76,12 +76,12 @@ Public Class mbTrqAndAng
         If ret <> iCount Then Return 0
 
         ' Register 171 is the low word and 172 the high word. For example, high 1 and low 5 give
-        ' 65541. When the high word is negative, its lower 15 bits are inverted, the low word is
-        ' added unchanged, and the sum is negated. For example, high FFFE and low 3 give -65539.
+        ' 65541. When the high word is negative, the two words are read as a 32-bit two's
+        ' complement value. For example, high FFFE and low 3 give -131069.
         If pData.HReg(172).SValue < 0 Then
-            bit64 = ((Not (pData.HReg(172).Value And &H7FFF)) And &H7FFF) * &H10000L
+            bit64 = (pData.HReg(172).Value And &HFFFF&) * &H10000L
             bit64 = bit64 + (pData.HReg(171).Value And &HFFFF&)
-            bit64 = bit64 * -1
+            bit64 = bit64 - &H100000000L
         Else
             bit64 = (pData.HReg(172).Value And &HFFFF&) * &H10000L
             bit64 = bit64 + (pData.HReg(171).Value And &HFFFF&)
