@@ -1134,6 +1134,7 @@ m_exit:
         End If
 
         ' 現在の最終トルク値の読み取り
+        recCount = 2
         ret_readCount = pMbHnr.ReadInputRegMulti(id, regAddr, recCount)
         If ret_readCount = recCount Then
             val = tmp
@@ -1227,9 +1228,10 @@ m_exit:
         '最終トルクカーブポインターの書き込み
         recCount = &H2
         regAddr = &H2
-        ' A failed write here or below returns 0 before WriteCoilFlagOff is reached.
+        ' A failed write here or below clears coil 83 and returns 0.
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_LAST_TRC_POINTER")
+            WriteCoilFlagOff(id, 83)
             ret = 0
             GoTo m_exit
         End If
@@ -1242,6 +1244,7 @@ m_exit:
         Next
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_OK_TRC_LAST_AREA_POINT")
+            WriteCoilFlagOff(id, 83)
             ret = 0
             GoTo m_exit
         End If
@@ -1254,6 +1257,7 @@ m_exit:
         Next
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_NG_TRC_LAST_AREA_POINT")
+            WriteCoilFlagOff(id, 83)
             ret = 0
             GoTo m_exit
         End If
