@@ -105,7 +105,7 @@ Public Module mbUtils
         offset = offset * 2
         Dim iStrLen As Integer = Len(strData)
         'レジスタ数
-        Dim iRegNum As Integer = Int((iStrLen + 1) / 16)
+        Dim iRegNum As Integer = Int(iStrLen / 16)
         Dim i As Integer
         Dim bytChar As Byte
         For i = 0 To iRegNum * 2 - 1
