@@ -92,6 +92,7 @@ Module PrintCommon
     Private pTitleArr As New ArrayList
     Private pCutPointArr As New ArrayList
     Private pCntMax As Integer = 0
+    Private pSideMax As Integer = 0
 
     ''=== 外部設定 =============================================
     '印刷制御項目
@@ -495,6 +496,8 @@ Module PrintCommon
               fnt,
               BrushBlk,
               getPointF(0, CurrY), sf)
+            fnt.Dispose()
+            sf.Dispose()
 
         End If
 
@@ -540,6 +543,7 @@ Module PrintCommon
 
             GraphEvt.Graphics.DrawImage(img, drawRect)
         End If
+        img.Dispose()
 
     End Sub
     '-----------------------------------------
@@ -549,8 +553,8 @@ Module PrintCommon
             Dim lineLen As Single
             Dim topY As Single
             Dim iPage As Integer = pCrrSide
-            Dim iMax As Integer = pCntMax
-            ' Before any title has been split pCntMax is 0, so it is treated as a single side.
+            Dim iMax As Integer = pSideMax
+            ' Before any layout has finished pSideMax is 0, so it is treated as a single side.
             If iMax = 0 Then
                 iMax = 1
             End If
@@ -600,6 +604,8 @@ Module PrintCommon
         If pCntMax > 0 Then
             LastPage *= pCntMax
         End If
+        ' Side count that LastPage was computed with, for the footers of the next layout.
+        pSideMax = pCntMax
 
         CurrPage = 1
         pOrigPage = 1
@@ -628,13 +634,16 @@ Module PrintCommon
             .TrimWhiteSpace = False
 
             'Iterate through the rows
-            While Not objParser.EndOfData
-                'Get the current row
-                line = .ReadFields()
-                ' Each row is stored as a String() array, and Preview casts it back.
-                lstAll.Add(line)
-            End While
-            .Close()
+            Try
+                While Not objParser.EndOfData
+                    'Get the current row
+                    line = .ReadFields()
+                    ' Each row is stored as a String() array, and Preview casts it back.
+                    lstAll.Add(line)
+                End While
+            Finally
+                .Close()
+            End Try
         End With
 
         pDataArr = lstAll
@@ -656,16 +665,25 @@ Module PrintCommon
         fntWidth = GraphEvt.Graphics.MeasureString(stFind, tgtFont).Width * 10
         ' Assumes every byte prints at the same width, as in a fixed-pitch font. A 200-byte title
         ' measuring 3000 on an 1800-wide line gives Int(200 * 1800 / 3000) = 120 bytes per piece.
-        p1Len = Int(LenB(stFind) * lineLen / fntWidth)
+        If fntWidth > 0 Then
+            p1Len = Int(LenB(stFind) * lineLen / fntWidth)
+        Else
+            p1Len = LenB(stFind) + 1
+        End If
 
         If pTitleArr.Count > 0 Then pTitleArr.Clear()
         If pCutPointArr.Count > 0 Then pCutPointArr.Clear()
         While p1Len <= LenB(stFind)
             Dim stLine As String = MidB(stFind, 0, p1Len)
             ' Each piece ends just after its last run of two spaces, so a column is not cut in
-            ' half. LastIndexOf counts characters, which equals bytes only for single-byte text.
-            ' With no double space, i is 1.
-            i = stLine.TrimEnd(" "c).LastIndexOf("  ") + 2
+            ' half. The character index from LastIndexOf is converted to a byte count.
+            ' With no double space, the whole piece is taken.
+            Dim iPos As Integer = stLine.TrimEnd(" "c).LastIndexOf("  ")
+            If iPos < 0 Then
+                i = Math.Max(LenB(stLine), 1)
+            Else
+                i = LenB(stLine.Substring(0, iPos + 2))
+            End If
             stFind = MidB(stFind, i)
             pTitleArr.Add(MidB(stLine, 0, i))
             ' Cut points are cumulative byte offsets. Pieces of 40 and 35 bytes give 40 and 75,
