@@ -62,6 +62,7 @@ Module MdlCommon
     ''' Expects the dash-separated form convUTF8_Hex produces, for example "41-42" gives "AB".
     ''' </summary>
     Public Function convHex_UTF8(ByVal data As String) As String
+        If data.Length = 0 Then Return ""
         Dim hexValues As String() = data.Split("-"c)
         Dim byteData As Byte() = New Byte(hexValues.Length - 1) {}
         For i As Integer = 0 To hexValues.Length - 1
@@ -319,8 +320,9 @@ Module MdlCommon
         ' MsgNo is the zero-based row position loaded by gBaseMsgNoRead. Field 2 is the type,
         ' field 3 the caption and field 4 the text, so text after a further comma is dropped.
         msgArray = gMsgBoxData(MsgNo).Split(",")
-        If (msgArray.GetLength(0) < 4) Then
-            ReDim msgArray(4)
+        If (msgArray.GetLength(0) < 5) Then
+            ReDim Preserve msgArray(4)
+            msgArray(4) = ""
         End If
         ' Types 1 and unknown give Yes/No (4), 2 gives OK only (0), and 3 gives Yes/No/Cancel (3).
         ' The return is the MsgBoxResult, for example 6 for Yes.
@@ -460,9 +462,9 @@ Module MdlCommon
                 End Try
                 Exit While
             End While
-            ' Returns False only for an empty name or a missing file. Otherwise it returns True
+            ' Returns False for an empty name, a missing file, or a file that is still present
             ' once the loop ends.
-            rr = True
+            rr = Not File.Exists(fnm)
         End If
 
         Return rr
@@ -476,7 +478,7 @@ Module MdlCommon
         Dim ModelProcess_Log As Models.ModelProcess_Log = Models.ModelProcess_Log.GetInstance()
         ' Seconds-resolution time plus three-digit milliseconds, then "[module --> function]" and
         ' the text, separated by tabs.
-        OutPutStr = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss ") & DateTime.Now.Millisecond.ToString("000") & vbTab & _
+        OutPutStr = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss fff") & vbTab & _
             "[" & ModuleNm & " --> " & FunctionNm & "]" & vbTab & _
             OutPutStr & vbCrLf
 
