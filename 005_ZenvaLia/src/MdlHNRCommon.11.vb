@@ -64,9 +64,10 @@ Partial Module MdlHNRCommon
         ReDim gVerify(Pidx).gVerifyDt(0)
         gVerifycnt(Pidx) = 0
 
-        ' This flag is also reused below as a scratch flag. Several groups reset it to True, clear
+        ' This flag serves below as a scratch flag. Several groups reset it to True, clear
         ' it on any mismatch among their fields, and write one combined entry when it is False.
         Dim RESULT_Verify As Boolean = True
+        Dim blnPrjResult As Boolean = True
 
         Dim strToVal As String
         Dim strFromVal As String
@@ -76,8 +77,8 @@ Partial Module MdlHNRCommon
             ' Spindles are counted from FromPro, and ToPro.Spindle is indexed with the same iSp,
             ' so ToPro must hold at least FromPro.SpindleCnt spindles. ToolSw and Type only clear
             ' the flag; no report entry is written for them.
-            If ToPro.Spindle(iSp).ToolSw <> FromPro.Spindle(iSp).ToolSw Then RESULT_Verify = False
-            If ToPro.Spindle(iSp).Type <> FromPro.Spindle(iSp).Type Then RESULT_Verify = False
+            If ToPro.Spindle(iSp).ToolSw <> FromPro.Spindle(iSp).ToolSw Then blnPrjResult = False
+            If ToPro.Spindle(iSp).Type <> FromPro.Spindle(iSp).Type Then blnPrjResult = False
             ' System info items are compared only when gVerifySystemInfo is nonzero. Everything
             ' after this block in the loop runs regardless.
             If gVerifySystemInfo <> 0 Then
@@ -823,7 +824,7 @@ Partial Module MdlHNRCommon
                 End If
             End If
         Next iSp
-        Return RESULT_Verify
+        Return blnPrjResult AndAlso gVerifycnt(Pidx) = 0
     End Function
 
 #End Region
