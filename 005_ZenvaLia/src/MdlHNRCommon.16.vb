@@ -272,7 +272,7 @@ Partial Module MdlHNRCommon
 
 		' The test reduces to iType = 0 at both i and i + 8, so a space slot already typed as byte
 		' or word never triggers the swap. Only full 16-slot blocks are visited.
-		For i = 0 To iEnable - 16 Step 16
+		For i = 0 To iEnable - 15 Step 16
 			'空きデータがある場合-->
 			If (tData(i).iType = 0 Or tData(i).bSpace = True) And _
 			   Not (tData(i).iType <> 0 And tData(i).bSpace = True) And _
