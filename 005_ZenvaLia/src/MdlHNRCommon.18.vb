@@ -177,7 +177,7 @@ Partial Module MdlHNRCommon
     ''' </summary>
     Public Function CheckTimeOut(ByVal StartTimeTick As Integer, ByVal TimeOutValue As Integer) As Boolean
         '時間経過ﾁｪｯｸ処理
-        Dim TimeDiff As Integer = Environment.TickCount - StartTimeTick
+        Dim TimeDiff As Long = ((CLng(Environment.TickCount) - StartTimeTick + &H80000000L) And &HFFFFFFFFL) - &H80000000L
 
         'かなり起動時間が後の場合
         If TimeDiff < 0 Then
