@@ -11,7 +11,7 @@ Partial Module MdlHNRCommon
         Dim fmtStr() As String
         Dim FilterIndex As Integer
         Dim rc As Boolean
-        Dim f As New frmSelectSettingType
+        Dim f As frmSelectSettingType
         Dim strVer As String
         FilterIndex = 0
         rc = True
@@ -49,7 +49,9 @@ Partial Module MdlHNRCommon
                     FilterIndex = 30  '2000Cl Basic
                 Else
                     ' Cancelling the type dialog returns 0 and leaves retFileName unchanged.
+                    f = New frmSelectSettingType
                     If f.ShowDialog(cl) <> System.Windows.Forms.DialogResult.OK Then
+                        f.Dispose()
                         SaveProjectFileNameSelect = 0
                         Exit Function
                     End If
@@ -68,6 +70,7 @@ Partial Module MdlHNRCommon
                             FilterIndex = 25 'H6 Basic
                             rc = CheckDriveSlope(pro)
                         Case Else
+                            f.Dispose()
                             SaveProjectFileNameSelect = 0
                             Exit Function
                     End Select
@@ -220,6 +223,7 @@ Partial Module MdlHNRCommon
             RetMsgData = 1
         End If
 
+        ofile.Dispose()
         OpenProjectFileNameSelect = RetMsgData
 
     End Function
@@ -335,6 +339,7 @@ Partial Module MdlHNRCommon
         For i = b To e
             For j = 0 To GL_System.Project(i).SpindleCnt - 1
                 GL_System.Project(i).Spindle(j).SysPara.Update = 0
+                GL_System.Project(i).Spindle(j).PFCSSetupData.Update = 0
                 'システムパラメータ
                 GL_System.Project(i).Spindle(j).ToolLedAssign.Update = 0
                 'トレースパラメータ
