@@ -141,14 +141,14 @@ Partial Module MdlHNRCommon
         'VARIABLE DECLARATION PART
         Dim s_Stream As System.IO.StreamReader
         ' The first line must equal Type exactly. Any failure to open returns -1, and only error
-        ' number 57 also shows message 60. The file is read with Encoding.Default, the system ANSI
+        ' number 53 or 57 also shows message 60. The file is read with Encoding.Default, the system ANSI
         ' code page.
         ReturnCode = 0
 
         Try
             s_Stream = New StreamReader(FNm, System.Text.Encoding.Default)
         Catch ex As Exception
-            If Err.Number = 57 Then                         'No FILE Error
+            If Err.Number = 53 Or Err.Number = 57 Then      'No FILE Error
                 Call gMsgOut(60, "")                           'NOT File
             End If
             ReturnCode = -1
