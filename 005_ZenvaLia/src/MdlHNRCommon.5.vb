@@ -224,7 +224,7 @@ Partial Module MdlHNRCommon
         ' characters are compared against each model's strModel.
         If strType.Length >= 12 Then
             For idx As Integer = 0 To gL_ToolModelCnt - 1
-                If GL_ToolModel(idx).strType.Length >= 12 AndAlso strType.Substring(0, 12) = GL_ToolModel(idx).strModel.Substring(0, 12) Then
+                If GL_ToolModel(idx).strModel.Length >= 12 AndAlso strType.Substring(0, 12) = GL_ToolModel(idx).strModel.Substring(0, 12) Then
                     GetCordlessToolModel = idx
                     tool = gL_ToolModel(idx)
                     Exit For
@@ -342,8 +342,7 @@ Partial Module MdlHNRCommon
                 End If
             Next
             For idx As Integer = 0 To (iSearchIndexVIn - 1) Step 1
-                If MdlHNRHeader.geoSTR_VIO_IN(idx).iReg = 0 And _
-                    MdlHNRHeader.geoSTR_VIO_IN(idx).iNo = data Then
+                If MdlHNRHeader.geoSTR_VIO_IN(idx).iNo = data Then
                     SetVirtualSearchIndex(0, idx)
                     If MdlHNRHeader.geoSTR_VIO_IN(idx).iReg = 0 Then
                         Return CInt(MdlHNRHeader.geoSTR_VIO_IN(idx).lAdr)
