@@ -87,6 +87,11 @@ Partial Module MdlHNRCommon
         End If
 
 
+        ' The direction flag is taken from bit &H40 of ResultBit2 whether or not this column is selected.
+        If (Convert.ToUInt32(Mid(trc.ResultBit2.ToString("X16"), 9, 8), 16) And &H40UL) = &H40UL Then
+            bCCWFlag = True
+        End If
+
         If assign.DataA(4) <> 0 Then
             a1 = trc.ResultBit.ToString("X16")
             ' Mid is 1-based, so characters 9 to 16 of the 16-digit hex text are the low 32 bits
@@ -97,8 +102,7 @@ Partial Module MdlHNRCommon
             a1 = Mid(a1, 9, 8)
             Rf2 = Convert.ToUInt32(a1, 16)
             Rf = Rf2
-            ' The direction flag is read only inside this block, so this block has to stay ahead
-            ' of the Final Torque and Peak Torque columns that use it.
+            ' The direction flag was already read above; this repeats the same check.
             Rf2 = (Rf2 And &H40UL)
             '*** ref:InitMeasWork() *********************************************
             If Rf2 = &H40UL Then
@@ -114,7 +118,7 @@ Partial Module MdlHNRCommon
 
         'Final Torque 
         If assign.DataA(5) <> 0 Then
-            ' Negated only when bit &H40 of ResultBit2 was found in the Result Bit block above.
+            ' Negated only when bit &H40 of ResultBit2 was found above.
             If bCCWFlag = True Then
                 eorStr.Append(trc.FinalTrq * (-1) & ",")
             Else
@@ -547,7 +551,7 @@ Partial Module MdlHNRCommon
             wf.Show()                   'ダイアログ表示
         End If
 
-        '小数点が入った数字をソートする場合に正しく比較できるよう、配列の数字の左側をゼロ埋めして長さを統一する
+        '小数点が入った数字をソートする場合に正しく比較できるよう、配列の数字を順序を保つ固定長の文字列に変換する
         If gLang = "US_" Then
 
             ReDim ret(mx - 1)
@@ -572,11 +576,9 @@ Partial Module MdlHNRCommon
                 End If
                 If nA11Type = 0 Then    '数値扱い
                     Try
-                        a1(k) = CStr(Val(a11(k)))
-                        ' Keys are compared as text, so numbers are left-padded with zeros to six
-                        ' characters. "7" becomes "000007" and sorts before "000012". Padding
-                        ' never shortens longer values.
-                        a1(k) = a1(k).PadLeft(6, "0")
+                        ' Keys are compared as text, so numbers are turned into fixed-length text
+                        ' whose order matches numeric order, decimals and negatives included.
+                        a1(k) = NumSortKey(Val(a11(k)))
                     Catch
                         a1(k) = a11(k)
                     End Try
@@ -610,8 +612,7 @@ Partial Module MdlHNRCommon
                 End If
                 If nA22Type = 0 Then    '数値扱い
                     Try
-                        a2(k) = CStr(Val(a22(k)))
-                        a2(k) = a2(k).PadLeft(6, "0")
+                        a2(k) = NumSortKey(Val(a22(k)))
                     Catch
                         a2(k) = a22(k)
                     End Try
@@ -643,8 +644,7 @@ Partial Module MdlHNRCommon
                 End If
                 If nA33Type = 0 Then    '数値扱い
                     Try
-                        a3(k) = CStr(Val(a33(k)))
-                        a3(k) = a3(k).PadLeft(6, "0")
+                        a3(k) = NumSortKey(Val(a33(k)))
                     Catch
                         a3(k) = a33(k)
                     End Try
@@ -694,11 +694,10 @@ Partial Module MdlHNRCommon
                     System.Windows.Forms.Application.DoEvents()
                 End If
 
-                ' Same numeric padding as the US_ branch, but without date handling.
+                ' Same numeric key conversion as the US_ branch, but without date handling.
                 If nA11Type = 0 Then    '数値扱い
                     Try
-                        a1(k) = CStr(Val(a11(k)))
-                        a1(k) = a1(k).PadLeft(6, "0")
+                        a1(k) = NumSortKey(Val(a11(k)))
                     Catch
                         a1(k) = a11(k)
                     End Try
@@ -722,8 +721,7 @@ Partial Module MdlHNRCommon
                 End If
                 If nA22Type = 0 Then    '数値扱い
                     Try
-                        a2(k) = CStr(Val(a22(k)))
-                        a2(k) = a2(k).PadLeft(6, "0")
+                        a2(k) = NumSortKey(Val(a22(k)))
                     Catch
                         a2(k) = a22(k)
                     End Try
@@ -747,8 +745,7 @@ Partial Module MdlHNRCommon
                 End If
                 If nA33Type = 0 Then    '数値扱い
                     Try
-                        a3(k) = CStr(Val(a33(k)))
-                        a3(k) = a3(k).PadLeft(6, "0")
+                        a3(k) = NumSortKey(Val(a33(k)))
                     Catch
                         a3(k) = a33(k)
                     End Try
@@ -779,7 +776,7 @@ Partial Module MdlHNRCommon
 
         ' Exchange sort on the first key: after pass k, position k holds its final value. Every
         ' swap is applied to a2, a3 and ret together so each row's keys and index stay aligned.
-        ' This needs a22 and a33 to be at least as long as a11.
+        ' This needs a22 and a33 to be empty or at least as long as a11.
         For k = 0 To mx - 2             'バブルソート。上位から自分より小さな要素を上にあげていく
             If gSortBreak <> 0 Then
                 If wf Is Nothing Then
@@ -808,12 +805,16 @@ Partial Module MdlHNRCommon
                         w3 = a1(k)
                         a1(k) = a1(ii)
                         a1(ii) = w3
-                        w3 = a2(k)
-                        a2(k) = a2(ii)
-                        a2(ii) = w3
-                        w3 = a3(k)
-                        a3(k) = a3(ii)
-                        a3(ii) = w3
+                        If a2.GetLength(0) > 0 Then
+                            w3 = a2(k)
+                            a2(k) = a2(ii)
+                            a2(ii) = w3
+                        End If
+                        If a3.GetLength(0) > 0 Then
+                            w3 = a3(k)
+                            a3(k) = a3(ii)
+                            a3(ii) = w3
+                        End If
                         w2 = ret(k)
                         ret(k) = ret(ii)
                         ret(ii) = w2
@@ -823,12 +824,16 @@ Partial Module MdlHNRCommon
                         w3 = a1(k)
                         a1(k) = a1(ii)
                         a1(ii) = w3
-                        w3 = a2(k)
-                        a2(k) = a2(ii)
-                        a2(ii) = w3
-                        w3 = a3(k)
-                        a3(k) = a3(ii)
-                        a3(ii) = w3
+                        If a2.GetLength(0) > 0 Then
+                            w3 = a2(k)
+                            a2(k) = a2(ii)
+                            a2(ii) = w3
+                        End If
+                        If a3.GetLength(0) > 0 Then
+                            w3 = a3(k)
+                            a3(k) = a3(ii)
+                            a3(ii) = w3
+                        End If
                         w2 = ret(k)
                         ret(k) = ret(ii)
                         ret(ii) = w2
@@ -930,9 +935,11 @@ Partial Module MdlHNRCommon
                         w3 = a2(k)
                         a2(k) = a2(ii)
                         a2(ii) = w3
-                        w3 = a3(k)
-                        a3(k) = a3(ii)
-                        a3(ii) = w3
+                        If a3.GetLength(0) > 0 Then
+                            w3 = a3(k)
+                            a3(k) = a3(ii)
+                            a3(ii) = w3
+                        End If
                         w2 = ret(k)
                         ret(k) = ret(ii)
                         ret(ii) = w2
@@ -942,9 +949,11 @@ Partial Module MdlHNRCommon
                         w3 = a2(k)
                         a2(k) = a2(ii)
                         a2(ii) = w3
-                        w3 = a3(k)
-                        a3(k) = a3(ii)
-                        a3(ii) = w3
+                        If a3.GetLength(0) > 0 Then
+                            w3 = a3(k)
+                            a3(k) = a3(ii)
+                            a3(ii) = w3
+                        End If
                         w2 = ret(k)
                         ret(k) = ret(ii)
                         ret(ii) = w2
@@ -974,5 +983,18 @@ Partial Module MdlHNRCommon
 
 
     End Sub
+
+    ''
+    ''　数値を大小順と文字列順が一致する固定長文字列に変換する
+    ''
+    Private Function NumSortKey(ByVal d As Double) As String
+        Dim bits As Long = System.BitConverter.DoubleToInt64Bits(d + 0.0)
+        If bits < 0 Then
+            bits = Not bits
+        Else
+            bits = bits Xor Long.MinValue
+        End If
+        Return bits.ToString("X16")
+    End Function
 
 End Module
