@@ -442,7 +442,12 @@ Partial Module MdlHNRCommon
         path = GetBRIRITECSystemPath("\Temp") & "\" & "ZenvaLia2" & "_" & Section & ".dat"
         If File.Exists(path) Then
             Try
-                iFile = CType(LoadFromBinaryFile(path), STR_INIFILE)
+                Dim loaded As Object = LoadFromBinaryFile(path)
+                If loaded Is Nothing Then
+                    iFile.Init()
+                Else
+                    iFile = CType(loaded, STR_INIFILE)
+                End If
             Catch ex As Exception
                 iFile.Init()
             End Try
@@ -524,7 +529,7 @@ Partial Module MdlHNRCommon
         SaveFileDialog1.Filter = msg
         SaveFileDialog1.InitialDirectory = FileDir
         If SaveFileDialog1.ShowDialog(cl) = Windows.Forms.DialogResult.OK Then
-            Fpass = SaveFileDialog1.FileName.ToUpper()
+            Fpass = System.IO.Path.GetFileNameWithoutExtension(SaveFileDialog1.FileName).ToUpper()
             For i = 1 To 255
                 tmpstr = "COM" + i.ToString()
                 If tmpstr = Fpass Then
