@@ -3008,7 +3008,7 @@ Public Module MdlHNRHeader
                                 Exit Do
                             End If
                         Loop
-                        If (Me.PlcLadderImage.Count > 0) AndAlso (svQnt <> Me.PlcLadderImage(pwQnt)) Then
+                        If (Me.PlcLadderImage.Count > 0) AndAlso ((pwQnt >= Me.PlcLadderImage.Count) OrElse (svQnt <> Me.PlcLadderImage(pwQnt))) Then
                             Me.LadderImageUpdate = 1
                             Exit For
                         Else
@@ -3022,7 +3022,7 @@ Public Module MdlHNRHeader
             ' "$".
             If (svQnt = "$") Then
                 If (Me.PlcLadderImage.Count > 0) Then
-                    If (((svQnt = "$") And (Me.PlcLadderImage(pwQnt) <> "$")) AndAlso (Me.PlcLadderImage.Count > 1)) Then
+                    If ((Me.PlcLadderImage.Count > 1) AndAlso ((pwQnt >= Me.PlcLadderImage.Count) OrElse (Me.PlcLadderImage(pwQnt) <> "$"))) Then
                         Me.LadderImageUpdate = 1
                     End If
                 End If
