@@ -43,6 +43,7 @@ Partial Module MdlHNRPrn
         ' Encoding.Default is the system ANSI code page, so whatever reads this file must decode
         ' it with the same code page.
         outfile = New StreamWriter(fileData, False, Encoding.Default)
+        Try
 
         Dim intRow As Integer
         intRow = 1
@@ -587,9 +588,11 @@ Partial Module MdlHNRPrn
 
         End If
 
+        Finally
         ' Closing flushes the buffered writer. Until this runs, the file may be incomplete on
         ' disk.
         outfile.Close()
+        End Try
 
         PrintDataOutSysPara = blnResult
 
