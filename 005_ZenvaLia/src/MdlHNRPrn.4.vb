@@ -53,6 +53,7 @@ Partial Module MdlHNRPrn
         ' Append is False, so each call overwrites the one fixed print file and the previous
         ' channel's output is replaced. Encoding.Default writes in the system ANSI code page.
         fl_sw = New System.IO.StreamWriter(FileNameString, False, System.Text.Encoding.Default)
+        Try
 
         cntr = 1
         ' The number before the comma is a row kind, not a running count. 1 to 3 are the title
@@ -481,8 +482,10 @@ Partial Module MdlHNRPrn
             WriteString = CStr(cntr) + "," + str_x
             fl_sw.Write(WriteString + vbCrLf)
         End If
+        Finally
         'ファイルのクローズ
         fl_sw.Close()
+        End Try
 
         Return f_ret
     End Function
