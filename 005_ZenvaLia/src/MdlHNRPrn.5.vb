@@ -12,7 +12,7 @@ Partial Module MdlHNRPrn
     ''' comma and text: 1 to 3 are title lines, 10 a section heading, 12 an item name, and 11 a
     ''' value belonging to the nearest heading or item above it. Nothing is caught here, so an
     ''' exception from a lookup, a format call or the file itself reaches the caller, and the writer
-    ''' is then left unclosed.
+    ''' is closed first.
     ''' </summary>
     Public Function PrintDataOutProgPara(ByVal pro As STR_PROJECT, ByVal SIdx As Integer, ByVal CIdx As Integer) As Boolean
 
@@ -67,6 +67,7 @@ Partial Module MdlHNRPrn
 
         'ファイル書き込み用に開く
         sw = New StreamWriter(strFileName, False, System.Text.Encoding.Default)
+        Try
 
         '< ファイルタイトル部 >
         'U_COL_0&U_LINE_0にて出力
@@ -140,7 +141,7 @@ Partial Module MdlHNRPrn
         Idx = 11
         ' The stored fastening method is an index into the array read from the constant master. A
         ' value outside that array throws IndexOutOfRangeException, and nothing here catches it,
-        ' so the report stops part-way and Close is not reached.
+        ' so the report stops part-way; the writer is still closed.
         str = U_FASTENING_METHOD(pro.Spindle(SIdx).ProgPara.CH(CIdx).CH01_02_FASTENING_METHOD)
         strLine = Idx & "," & str
         sw.Write(strLine & vbCrLf)
@@ -1568,7 +1569,9 @@ Partial Module MdlHNRPrn
         End If
         '↑V1.3.4.0
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         ' Callers get True on every normal return, because ResultSW is never changed; failures
         ' show up only as exceptions.
         PrintDataOutProgPara = ResultSW
