@@ -456,6 +456,11 @@ Partial Module MdlHNRPrn
                     data(1) = CStr(iNo) & "," & Hidarizume(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JOB01_JOB_NAME, size, 0)
 
                     iNo = 12
+                    hdr(2) = CStr(iNo) & ",  VIN NO"
+                    iNo = 11
+                    data(2) = CStr(iNo) & "," & Hidarizume(MdlHNRPrn.getVINNo(pro, SIdx, Jjobno2(No)), size, 0)
+
+                    iNo = 12
                     hdr(3) = CStr(iNo) & ",1.START TIME"
                     iNo = 11
                     data(3) = CStr(iNo) & "," & Hidarizume(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JOB01_START_WAIT_TIME.ToString, size, 0)
@@ -509,24 +514,24 @@ Partial Module MdlHNRPrn
                     data(9) = data(9) & Hidarizume(LIST_JOB_STEP_CONTINUE(CInt(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JOB01_STEP_CONTINUE And &H3)), size, 0)
                     data(10) = data(10) & Hidarizume(LIST_JOB_TOOL_LOCKED(CInt(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JOB01_TOOL_LOCKED And &H1)), size, 0)
                 End If
-                ' There are 30 steps, held in slots 9 through 38. A step with CH above 0 prints as
+                ' There are 30 steps, held in slots 11 through 40. A step with CH above 0 prints as
                 ' "CH<ch>-<batch>CN", so CH 2 with batch 4 gives "CH2-4CN". Otherwise the column
                 ' is left blank to keep later jobs aligned.
                 For i = 0 To 29
                     If title = 0 Then
                         iNo = 12
-                        hdr(9 + i) = CStr(iNo) & ",STEP " & (i + 1).ToString
+                        hdr(11 + i) = CStr(iNo) & ",STEP " & (i + 1).ToString
                         iNo = 11
                         If pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH > 0 Then
-                            data(9 + i) = CStr(iNo) & "," & Hidarizume("CH" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH) & "-" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_BATCH_SIZE) & "CN", size, 0)
+                            data(11 + i) = CStr(iNo) & "," & Hidarizume("CH" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH) & "-" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_BATCH_SIZE) & "CN", size, 0)
                         Else
-                            data(9 + i) = CStr(iNo) & "," & Hidarizume("", size, 0)
+                            data(11 + i) = CStr(iNo) & "," & Hidarizume("", size, 0)
                         End If
                     Else
                         If pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH > 0 Then
-                            data(9 + i) = data(9 + i) & Hidarizume("CH" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH) & "-" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_BATCH_SIZE) & "CN", size, 0)
+                            data(11 + i) = data(11 + i) & Hidarizume("CH" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_CH) & "-" & CStr(pro.Spindle(SIdx).JobPara.Job(Jjobno2(No)).JobStep(i).JOB01_STEP01_BATCH_SIZE) & "CN", size, 0)
                         Else
-                            data(9 + i) = data(9 + i) & Hidarizume("", size, 0)
+                            data(11 + i) = data(11 + i) & Hidarizume("", size, 0)
                         End If
                     End If
                 Next
@@ -539,8 +544,8 @@ Partial Module MdlHNRPrn
 
         Next
 
-        ' Slots 0 to 8 are written as header/data pairs, then a separator, then the 30 step pairs.
-        For i = 0 To 8
+        ' Slots 0 to 10 are written as header/data pairs, then a separator, then the 30 step pairs.
+        For i = 0 To 10
             sw.Write(hdr(i) & vbCrLf)
             sw.Write(data(i) & vbCrLf)
         Next
@@ -549,8 +554,8 @@ Partial Module MdlHNRPrn
         sw.Write("16, " & vbCrLf)
 
         For i = 0 To 29
-            sw.Write(hdr(9 + i) & vbCrLf)
-            sw.Write(data(9 + i) & vbCrLf)
+            sw.Write(hdr(11 + i) & vbCrLf)
+            sw.Write(data(11 + i) & vbCrLf)
         Next
 
         sw.Close()
