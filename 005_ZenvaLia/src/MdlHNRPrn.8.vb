@@ -63,6 +63,10 @@ Partial Module MdlHNRPrn
                     col = 11
                     data(1) = Hidarizume(pro.Spindle(SIdx).JobPara.Job(JPara(xx)).JOB01_JOB_NAME, size, 0)
                     col = 16
+                    head(2) = col & "," & Hidarizume("  VIN NO", size, 0)
+                    col = 11
+                    data(2) = Hidarizume(getVINNo(pro, SIdx, JPara(xx)), size, 0) ' VINNoの追加
+                    col = 16
                     head(3) = col & "," & Hidarizume("2.START TIME", size, 0)
                     col = 11
                     data(3) = Hidarizume(pro.Spindle(SIdx).JobPara.Job(JPara(xx)).JOB01_START_WAIT_TIME.ToString & "(sec)", size, 0)
@@ -352,6 +356,7 @@ Partial Module MdlHNRPrn
             path = GetBRIRITECSystemPath("\Temp") & "\Print_FasteningResultMonitor.dat"
         End If
         Dim oStreamWriter As New System.IO.StreamWriter(path, False, System.Text.Encoding.Default)
+        Try
 
         col = 1
         If MoniSw = 0 Then
@@ -448,7 +453,7 @@ Partial Module MdlHNRPrn
 
         ' ic holds the width of each printed column. ic(0) is the 5-character NO. column and
         ' ic(x+1) is the width for field x, so headers and data rows share the same cell widths.
-        ReDim ic(g_W_SpdMax - 1)
+        ReDim ic(g_W_SpdMax)
 
         col = 15
         lin = Hidarizume("NO.", 5, 0)
@@ -550,7 +555,9 @@ Partial Module MdlHNRPrn
                 oStreamWriter.Write(work + vbCrLf)
             End If
         Next xx
-        oStreamWriter.Close()
+        Finally
+            oStreamWriter.Close()
+        End Try
 
         PrintDataOutResult = ret
     End Function
