@@ -53,6 +53,7 @@ Partial Module MdlHNRPrn
         ' The ANSI default encoding must match the encoding PrintOutMultiYoko reads with, or wide
         ' characters will not survive the round trip.
         swt = New System.IO.StreamWriter(filename, False, System.Text.Encoding.Default)
+        Try
 
 
         pnum = 1
@@ -164,7 +165,7 @@ Partial Module MdlHNRPrn
         End If
         swt.Write(Datas & ControlChars.CrLf)
 
-        ReDim pwidth(dMax - 1)
+        ReDim pwidth(dMax)
 
         'Result data out of print
         pnum = 15
@@ -195,7 +196,7 @@ Partial Module MdlHNRPrn
             Dim sv As Integer
             indx = 0
             sv = 0
-            For c = 0 To selectLIST_EOR_RESULT_FLD_SZ.Length
+            For c = 0 To pwidth.GetLength(0) - 1
                 If ZenHanLength(sp2) + pwidth(c) > PRT_MAX_COULMN Then
                     ' The first chunk is written untagged. It must sit directly before the "%@01"
                     ' line because PrintOutMultiYoko tags that preceding line as page "%@00".
@@ -258,7 +259,7 @@ Partial Module MdlHNRPrn
                 Dim sv As Integer
                 indx = 0
                 sv = 0
-                For c = 0 To selectLIST_EOR_RESULT_FLD_SZ.Length
+                For c = 0 To pwidth.GetLength(0) - 1
                     If ZenHanLength(sp2) + pwidth(c) > PRT_MAX_COULMN Then
                         ' The same tagging rule as the header applies: the untagged first chunk
                         ' must come right before its "%@01" line.
@@ -294,7 +295,9 @@ Partial Module MdlHNRPrn
         Next
 
         'Close of output file
-        swt.Close()
+        Finally
+            swt.Close()
+        End Try
 
         Return True
 
