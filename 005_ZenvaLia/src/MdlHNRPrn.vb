@@ -93,9 +93,13 @@ Partial Module MdlHNRPrn
 
         leng = ZenHanLength(dt)
         If leng >= size Then
-            ' Cuts by character count, not width; Math.Min stops Substring throwing when the text
+            ' Cuts by display width; Math.Min stops Substring throwing when the text
             ' has fewer characters than size.
             wk = dt.Substring(0, Math.Min(size, dt.Length))
+            Do While ZenHanLength(wk) > size
+                wk = wk.Substring(0, wk.Length - 1)
+            Loop
+            wk = wk & Space(size - ZenHanLength(wk))
             Return wk
         End If
 
