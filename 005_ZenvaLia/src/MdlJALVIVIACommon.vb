@@ -119,7 +119,7 @@ Partial Module MdlHNRCommon
             SetVerifyTraceJobPrm(i, j, 16, Format(FromPro.Spindle(i).TraceJobPara.Job(j).JOB01_END_POSITION, "0"), Format(ToPro.Spindle(i).TraceJobPara.Job(j).JOB01_END_POSITION, "0"), Pidx, 0)
         End If
         If ToPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR <> FromPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR Then
-            SetVerifyTraceJobPrm(i, j, 16, Format(FromPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR, "0"), Format(ToPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR, "0"), Pidx, 0)
+            SetVerifyTraceJobPrm(i, j, 17, Format(FromPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR, "0"), Format(ToPro.Spindle(i).TraceJobPara.Job(j).JOB01_POSITION_MONITOR, "0"), Pidx, 0)
         End If
         ' Covers 63 trace steps, 0 through 62. TraceJobPara.Job(j).JobStep must hold at least 63
         ' entries in both projects.
