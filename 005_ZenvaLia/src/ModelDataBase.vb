@@ -125,6 +125,8 @@ Public Class ModelDataBase
                 Tran.Rollback()
             End If
             ret = False
+        Finally
+            cmd.Dispose()
         End Try
 
         Return ret
