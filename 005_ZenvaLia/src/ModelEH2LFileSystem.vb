@@ -415,8 +415,10 @@ Public Class ModelEH2LFileSystem
                 Dim bytePos As Integer = 0
 
 
+                ' The file holds one run of registers, from the start address in the first file
+                ' number to the end address in the last, as frmImport.copyRegValues reads it back.
                 For i = stfNo To enfNo
-                    For idx = staddr To enaddr
+                    For idx = If(i = stfNo, staddr, 0) To If(i = enfNo, enaddr, &HFFFF)
                         If regKind = Reg.ExMF Then
                             ' Each word is stored big-endian: 0x1234 is written as 0x12 then 0x34.
                             ' GetRegValues reads it back in the same order.
@@ -673,6 +675,7 @@ Public Class ModelEH2LFileSystem
         Catch ex As Exception
             If thisReader IsNot Nothing Then thisReader.Close()
             If thisWriter IsNot Nothing Then thisWriter.Close()
+            Return False
         Finally
             If thisReader IsNot Nothing Then thisReader.Close()
             If thisWriter IsNot Nothing Then thisWriter.Close()
