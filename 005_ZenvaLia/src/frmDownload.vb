@@ -373,6 +373,8 @@ Public Class frmDownload
                 ProjectPortClose(GL_DownloadPro, 0, True)              'HNRのポートクローズ
                 LabelMoniCol.StopBlink()
                 Cancel_Button.Enabled = True     'Make enable cancel botton
+            Else
+                ProjectPortClose(GL_DownloadPro, 0, True)              'HNRのポートクローズ
             End If
         Else
             Cancel_Button.Enabled = True     'Make enable cancel botton
@@ -2968,10 +2970,12 @@ cleanup:
         If al = True Then
             ' Devices already used by a project are drawn in red.
             e.Graphics.DrawString(ComboBoxCom.Items(e.Index).ToString, e.Font, _
-                  New SolidBrush(Color.Red), e.Bounds.X, e.Bounds.Y)
+                  Brushes.Red, e.Bounds.X, e.Bounds.Y)
         Else
-            e.Graphics.DrawString(ComboBoxCom.Items(e.Index).ToString, e.Font, _
-                              New SolidBrush(e.ForeColor), e.Bounds.X, e.Bounds.Y)
+            Using br As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(ComboBoxCom.Items(e.Index).ToString, e.Font, _
+                                  br, e.Bounds.X, e.Bounds.Y)
+            End Using
         End If
 
         ' The focus rectangle is drawn last, over the text.
@@ -3015,10 +3019,12 @@ cleanup:
         If al = True Then
             ' Devices already used by a project are drawn in red.
             e.Graphics.DrawString(ComboBoxLan.Items(e.Index).ToString, e.Font, _
-                  New SolidBrush(Color.Red), e.Bounds.X, e.Bounds.Y)
+                  Brushes.Red, e.Bounds.X, e.Bounds.Y)
         Else
-            e.Graphics.DrawString(ComboBoxLan.Items(e.Index).ToString, e.Font, _
-                              New SolidBrush(e.ForeColor), e.Bounds.X, e.Bounds.Y)
+            Using br As New SolidBrush(e.ForeColor)
+                e.Graphics.DrawString(ComboBoxLan.Items(e.Index).ToString, e.Font, _
+                                  br, e.Bounds.X, e.Bounds.Y)
+            End Using
         End If
 
         ' The focus rectangle is drawn last, over the text.
