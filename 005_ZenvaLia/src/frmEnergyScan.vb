@@ -202,6 +202,7 @@ Partial Public Class frmEnergyScan
         Dim j As Integer
         Dim str As String
 
+        Try
         stm.Write("EH2_EnergyScan_" + vbCrLf)
         ' Each version part is padded to two digits, e.g. 1, 2, 3 gives "01.02.03".
         stm.Write(String.Format("{0:00}.{1:00}.{2:00}", CONST_MAJOR, CONST_MINOR, CONST_BUILD) + vbCrLf)
@@ -223,7 +224,9 @@ Partial Public Class frmEnergyScan
             Next
         End With
 
+        Finally
         stm.Close()
+        End Try
 
         Return ret
     End Function
