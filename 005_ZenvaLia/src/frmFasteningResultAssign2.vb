@@ -385,7 +385,7 @@ Public Class frmFasteningResultAssign2
         Me.OperationFlag = 1
 
         ' 選択範囲の行を求める
-        row_end = 0
+        row_end = -1
         cr = FpSpread_SheetOUT1.GetSelection(0)
         If cr IsNot Nothing Then
             row_start = cr.Row
@@ -395,7 +395,6 @@ Public Class frmFasteningResultAssign2
         cr = FpSpread_SheetIN1.GetSelection(0)
         If cr IsNot Nothing AndAlso cr.RowCount > 1 Then
             ip2 = cr.Row
-            row_end = cr.Row + cr.RowCount - 1
         Else
             ip2 = FpSpread_SheetIN1.ActiveRowIndex
         End If
