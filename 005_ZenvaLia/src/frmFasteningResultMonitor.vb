@@ -314,7 +314,7 @@ Public Class frmFasteningResultMonitor
             Call UctJobChSelector.GetSelectionArray(uctIdJobChSelector.SheetKind.CH, GL_System.Project(PIdx).iniFile.MR_CH_USE)
         End If
 
-        Call UctJobChSelector.GetSelectionArray(uctIdJobChSelector.SheetKind.ID, GL_System.Project(PIdx).iniFile.MR_SPDL_USE)
+        Call UctIdSelector.GetSelectionArray(uctIdJobChSelector.SheetKind.ID, GL_System.Project(PIdx).iniFile.MR_SPDL_USE)
 
         ' A value of 1 turns on the daily CSV in newResultData.
         GL_System.Project(PIdx).iniFile.MR_AUTOSET = IIf((CheckBoxResultUse.Checked) = False, 0, 1)
@@ -1100,6 +1100,7 @@ Public Class frmFasteningResultMonitor
         End Try
 
         If ErrSw = 0 Then
+            Try
             readData = sr.ReadLine()
             Ver = sr.ReadLine() ' ver
             unit = Val(sr.ReadLine())        ' unit
@@ -1142,6 +1143,9 @@ Public Class frmFasteningResultMonitor
             Loop
             sr.Close()
             sr = Nothing
+            Finally
+                If sr IsNot Nothing Then sr.Close()
+            End Try
         Else
             OdIdx = 0
         End If
@@ -1217,6 +1221,7 @@ Public Class frmFasteningResultMonitor
         End Try
 
         If ErrSw = 0 Then
+            Try
             readData = sr.ReadLine()
             ' The version is written as "{0:00}.{1:00}.{2:00}" and its first five characters are
             ' parsed. A version starting "02.01" gives 2.01 and is rejected with message 164. One
@@ -1295,8 +1300,12 @@ Public Class frmFasteningResultMonitor
             Loop
             sr.Close()
             sr = Nothing
+            Finally
+                If sr IsNot Nothing Then sr.Close()
+            End Try
         Else
             OdIdx = 0
+            GoTo Ende
         End If
 
         ' Remember the loaded assignment, unit and path. lgDispDataKind no longer names the
@@ -2828,6 +2837,7 @@ Ende:
         Catch ex As Exception
             w = 0
         End Try
+        If blnMoniFlag AndAlso w > 0 Then w = w - 1
 
         page = pg
 
@@ -2868,6 +2878,7 @@ Ende:
         Catch ex As Exception
             w = 0
         End Try
+        If blnMoniFlag AndAlso w > 0 Then w = w - 1
 
         With FpSpread_SheetResult
             If w Mod .RowCount = 0 Then
