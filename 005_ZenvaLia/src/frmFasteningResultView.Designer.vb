@@ -591,7 +591,7 @@ Partial Class frmFasteningResultView
         'TextBoxHour
         '
         Me.TextBoxHour.Location = New System.Drawing.Point(153, 36)
-        Me.TextBoxHour.MaxLength = 4
+        Me.TextBoxHour.MaxLength = 2
         Me.TextBoxHour.Name = "TextBoxHour"
         Me.TextBoxHour.Size = New System.Drawing.Size(19, 19)
         Me.TextBoxHour.TabIndex = 4
