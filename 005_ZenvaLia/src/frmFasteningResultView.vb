@@ -715,7 +715,7 @@ Public Class frmFasteningResultView
         Call assignListMake(assign)
 
         id = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(4))
-        job = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(4))
+        job = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(38))
         tq = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(46))
         ch = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(5))
         sp = MdlHNRCommon.GetAssignListToIndex(assign, assign.DataA(12))
@@ -824,7 +824,7 @@ Public Class frmFasteningResultView
                                 BgColor(Cx - 2) = gGridColor(8)
                             End If
                         ElseIf Cx = ch Or Cx = sp Then
-                            If datd And Double.Parse(retgrp(Cx).Replace("""", "")) > 0 Then
+                            If datd AndAlso Double.Parse(retgrp(Cx).Replace("""", "")) > 0 Then
                                 ' Inserting at position 1 puts the minus sign just after the
                                 ' opening quote, so a quoted 12 shows as -12 once the quotes are
                                 ' removed. datd comes from the id column of the same row, so this
@@ -1082,6 +1082,7 @@ Public Class frmFasteningResultView
             Exit Sub
         End Try
 
+        Try
         '1行目　タイトル
         sw.Write("EH2_FasResult_" & vbCrLf)
         '2行目　バージョン
@@ -1149,7 +1150,9 @@ Public Class frmFasteningResultView
             sw.Write(str1 & vbCrLf)
         Next i
 
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         MdlHNRHeader.GL_StartIni.FILE_DATARESULT = MdlHNRHeader.GL_System.Project(PIdx).iniFile.FILE_DATARESULT
 
     End Sub
@@ -1184,10 +1187,14 @@ Public Class frmFasteningResultView
                 sr = New System.IO.StreamReader(fName, System.Text.Encoding.Default)
             Catch ex As Exception
                 psr = 1
+                Windows.Forms.Cursor.Current = Cursors.Default
+                MessageBox.Show(ex.Message)
+                Exit Sub
             End Try
 
             If psr = 0 Then
 #End If
+            Try
             dtHead = sr.ReadLine
             Me.Ver = sr.ReadLine
             readVerSion = Me.Ver.Substring(0, 5)
@@ -1256,7 +1263,9 @@ Public Class frmFasteningResultView
                 End If
 
             Loop
-            sr.Close()
+            Finally
+                If sr IsNot Nothing Then sr.Close()
+            End Try
             sr = Nothing
 #If _HNRDEBUG <> 1 Then
             End If
@@ -1267,7 +1276,7 @@ Public Class frmFasteningResultView
 
             _Unit = unitDt
 
-            ' A file with no rows leaves GridDt, Od and the sheet as they were.
+            ' A file with no rows clears GridDt, Od and the sheet.
             If sortData.Count > 0 Then
 
                 ' A loaded file is shown in file order, with Od as the identity.
@@ -1281,6 +1290,11 @@ Public Class frmFasteningResultView
                 Call dataDisp(assign)
                 Windows.Forms.Cursor.Current = Cursors.Default
 
+            Else
+                ReDim GridDt(-1)
+                ReDim Od(-1)
+                Call dataDisp(assign)
+                Windows.Forms.Cursor.Current = Cursors.Default
             End If
         End If
     End Sub
