@@ -493,7 +493,7 @@ Partial Public Class frmFieldBusIOAssign
             isScr = iRow * 16
             ' Clearing covers three rows when the entry now at the row start is a three-row word.
             ' This way, replacing a Word3 with a one-row word removes all of the old rows.
-            For isRow = iRow To iRow + IIf(tDst(isScr).iFlag = 8 And Not tData.bSpace, 2, iRowC)
+            For isRow = iRow To iRow + IIf(tDst(isScr).iFlag = 8 And Not tDst(isScr).bSpace, 2, iRowC)
                 '行方向
                 If .RowCount <= isRow Then Exit For
                 For isCol = 0 To 15
@@ -622,12 +622,16 @@ Partial Public Class frmFieldBusIOAssign
             '書き込み順はシート設定に依存
             iCol = .ActiveColumnIndex
             iRow = .ActiveRowIndex
-            'Word ロングワードは行頭よりスタート
-            If tData(0).iType <> 0 Then iCol = (iCol \ 8) * 8
             For iCnt = sRange.Row To sRange.Row + sRange.RowCount - 1
                 ' Skipped source rows do not advance the destination.
                 If Not shtSrc.Cells(iCnt, 0).CanFocus Then Continue For
                 If Not shtSrc.Rows(iCnt).Visible Then Continue For
+                'Word ロングワードは行頭よりスタート
+                If tData(iCnt).iType = TYP_WORD Or tData(iCnt).iType = TYP_LWORD Then
+                    iCol = 0
+                ElseIf tData(iCnt).iType <> TYP_BIT Then
+                    iCol = (iCol \ 8) * 8
+                End If
                 Select Case tData(iCnt).iType
                     Case TYP_BIT
                         Call SetBitData(tData(iCnt), iCol, iRow, uData, shtDst, bGaibuFlag)
