@@ -99,7 +99,7 @@ Partial Public Class frmFieldBusIOAssign
                     For cnt = lngStX To lngEnd
                         With uData(lngY * 16 + cnt)
                             If .bSpace = False And .iType = 0 Then
-                                uData(lngY * 16 + lngX + cnt).bSpace = True
+                                uData(lngY * 16 + cnt).bSpace = True
                             End If
                         End With
                     Next
@@ -107,6 +107,7 @@ Partial Public Class frmFieldBusIOAssign
                     If tData(idx).iType = 4 Then
 
                         If tData(idx).iFlag = 4 Then
+                            lngSx = (lngSx \ 8) * 8
 
                             ' A 32-entry expansion fills two half-rows per sheet row. It needs 16
                             ' rows from lngY, or 17 when it starts in the right half. Example with
@@ -136,7 +137,7 @@ Partial Public Class frmFieldBusIOAssign
                                 For cnt = lngStX To lngEnd
                                     With uData(lngY * 16 + cnt)
                                         If .bSpace = False And .iType = 0 Then
-                                            uData(lngY * 16 + lngSx + cnt).bSpace = True
+                                            uData(lngY * 16 + cnt).bSpace = True
                                         End If
                                     End With
                                 Next
@@ -648,6 +649,8 @@ Partial Public Class frmFieldBusIOAssign
         Dim cellRng As CellRange
         Dim chkCode As Boolean
         Dim chkTypeMse As Boolean
+        Dim tblSrc() As MdlHNRHeader.STR_FIELD = tblFieldbusIn
+        If FieldbusSheet Is FpSpread_FieldbusOUT Then tblSrc = tblFieldbusOut
 
         With FieldbusSheet
             Dim spanModel As DefaultSheetSpanModel = .Models.Span
@@ -690,7 +693,7 @@ Partial Public Class frmFieldBusIOAssign
                 chkCode = False
                 chkTypeMse = False
                 For cntX = rngSelect.Column To rngSelect.Column + rngSelect.ColumnCount - 1
-                    With tblFieldbusIn(cntY * 16 + cntX)
+                    With tblSrc(cntY * 16 + cntX)
                         If Not .bSpace Then
                             If .iType = 0 Then
                                 chkCode = True
