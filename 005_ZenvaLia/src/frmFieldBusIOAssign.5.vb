@@ -316,12 +316,12 @@ Partial Public Class frmFieldBusIOAssign
 
         SaveSettei = False
 
-        If TextBoxInByteLen.Text = "" Or IsNumeric(TextBoxInByteLen.Text) = False Then
+        If TextBoxInByteLen.Text = "" Or Integer.TryParse(TextBoxInByteLen.Text, NewInByteLen) = False Then
             gMsgOut(3, "")
             TextBoxInByteLen.Focus()
             Exit Function
         End If
-        If TextBoxOutByteLen.Text = "" Or IsNumeric(TextBoxOutByteLen.Text) = False Then
+        If TextBoxOutByteLen.Text = "" Or Integer.TryParse(TextBoxOutByteLen.Text, NewOutByteLen) = False Then
             gMsgOut(3, "")
             TextBoxOutByteLen.Focus()
             Exit Function
@@ -382,7 +382,7 @@ Partial Public Class frmFieldBusIOAssign
 
                     If ComboBox_Devicenet_BaudRate.SelectedIndex = -1 Then
                         gMsgOut(3, "")
-                        TextBox_Devicenet_MacID.Focus()
+                        ComboBox_Devicenet_BaudRate.Focus()
                         '戻り値の設定追加 2016/01/21
                         Exit Function
                     End If
@@ -492,7 +492,7 @@ Partial Public Class frmFieldBusIOAssign
                     Call ClearFieldbusSheet()
                 Else
                     'キャンセル
-                    If ChkRChange Then
+                    If SysPara.S_PRM_FIELD_BYTE_ORDER <> 1 Then
                         RadioButtonLittleEndian.Checked = True
                     Else
                         RadioButtonBigEndian.Checked = True
