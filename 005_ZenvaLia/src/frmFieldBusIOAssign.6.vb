@@ -587,7 +587,7 @@ Partial Public Class frmFieldBusIOAssign
                         If i4 = 7 Then
                             i5 = IIf(i5 > 7, 8, 0) ' ビット列インデックスをバイト対応へ置き換え
                         End If
-                        If i6 >= Me.FpSpread_FieldbusOUT.RowCount Then
+                        If i6 >= Math.Max(Me.FpSpread_FieldbusIN.RowCount, Me.FpSpread_FieldbusOUT.RowCount) Then
                             Continue For
                         End If
                         vStr = gVerify(Me.PIdx).gVerifyDt(i1).Set1
@@ -598,7 +598,7 @@ Partial Public Class frmFieldBusIOAssign
                                 If vStr.Substring(0, 2).ToUpper = "IN" Then
                                     ' IN時
 
-                                    If Me.FpSpread_FieldbusIN.ColumnCount <= i2 Then
+                                    If Me.FpSpread_FieldbusIN.ColumnCount <= i2 OrElse Me.FpSpread_FieldbusIN.RowCount <= i6 Then
                                         ' Change 2014/04/14
                                         Exit For
                                     End If
@@ -610,7 +610,7 @@ Partial Public Class frmFieldBusIOAssign
 
                                 Else
                                     ' OUT時
-                                    If Me.FpSpread_FieldbusOUT.ColumnCount <= i2 Then
+                                    If Me.FpSpread_FieldbusOUT.ColumnCount <= i2 OrElse Me.FpSpread_FieldbusOUT.RowCount <= i6 Then
                                         ' Change 2014/04/14
                                         Exit For
                                     End If
