@@ -69,7 +69,7 @@ Partial Public Class frmFieldBusIOAssign
     ''' Releasing Shift or Ctrl clears the latched flags that KeyDown set.
     ''' </summary>
     Private Sub FpSpreadFieldbusIN_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FpSpreadFieldbusIN.KeyUp
-        If e.Shift = True Then
+        If e.Shift = True OrElse e.KeyCode = Keys.ShiftKey Then
             bolShift = False
         End If
         If e.Control = True Then
@@ -158,8 +158,9 @@ Partial Public Class frmFieldBusIOAssign
 
     ''' <summary>
     ''' Parses the layout written by SheetFieldBusAssign_Save into the ByRef structures. The SYSTEM2
-    ''' header has no default: a missing entry, one shorter than 16 characters, or non-hex text
-    ''' throws. blLiteInfoDialog is only ever set to True here, never reset.
+    ''' header has no default: a missing entry or one shorter than 16 characters leaves the header
+    ''' fields at their Init values, and non-hex text throws. blLiteInfoDialog is only ever set to
+    ''' True here, never reset.
     ''' </summary>
     Private Sub SheetFieldBusAssign_Load(ByVal FilePath As String, _
                 ByRef FieldbusIOAssign As STR_FIELDBUSIOASSIGN, ByRef SysPara As STR_SYSPARA, ByRef blLiteInfoDialog As Boolean)
@@ -174,14 +175,16 @@ Partial Public Class frmFieldBusIOAssign
         Path = "FIELDBUS"
         dataStr = ReadIniString("SYSTEM2", "EMF01#" & Path, "", FilePath)
 
-        i = 0
-        SysPara.S_PRM_FIELD_TYPE = Convert.ToInt32(dataStr.Substring(i, 4), 16)
-        i = i + 4
-        SysPara.S_PRM_FIELD_BYTE_ORDER = Convert.ToInt32(dataStr.Substring(i, 4), 16)
-        i = i + 4
-        SysPara.S_PRM_FIELD_IN_BYTE_LENGTH = Convert.ToInt32(dataStr.Substring(i, 4), 16)
-        i = i + 4
-        SysPara.S_PRM_FIELD_OUT_BYTE_LENGTH = Convert.ToInt32(dataStr.Substring(i, 4), 16)
+        If dataStr.Length >= 16 Then
+            i = 0
+            SysPara.S_PRM_FIELD_TYPE = Convert.ToInt32(dataStr.Substring(i, 4), 16)
+            i = i + 4
+            SysPara.S_PRM_FIELD_BYTE_ORDER = Convert.ToInt32(dataStr.Substring(i, 4), 16)
+            i = i + 4
+            SysPara.S_PRM_FIELD_IN_BYTE_LENGTH = Convert.ToInt32(dataStr.Substring(i, 4), 16)
+            i = i + 4
+            SysPara.S_PRM_FIELD_OUT_BYTE_LENGTH = Convert.ToInt32(dataStr.Substring(i, 4), 16)
+        End If
 
         ' Always set True on load; the file does not store this flag.
         FieldbusIOAssign.bON15B = True              '.bOn15b
