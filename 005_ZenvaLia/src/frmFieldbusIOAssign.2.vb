@@ -106,12 +106,12 @@ Partial Public Class frmFieldBusIOAssign
                     ' Assigned rows can.
                     data.SetValue(row, 0, ghd_VIO_IN(0)) ' Row:項目数 Col:Name
                     typCellStyle.CanFocus = False
-                    typCellStyle.Locked = Not .Cells(row, 0).CanFocus
+                    typCellStyle.Locked = Not typCellStyle.CanFocus
                     typInpGai(row).sName = ghd_VIO_IN(0)            '
                 Else
                     data.SetValue(row, 0, GetVirtualSignalName(0, tblIn(row))) ' Row:項目数 Col:Name
                     typCellStyle.CanFocus = True
-                    typCellStyle.Locked = Not .Cells(row, 0).CanFocus
+                    typCellStyle.Locked = Not typCellStyle.CanFocus
                     typInpGai(row).sName = GetVirtualSignalName(0, tblIn(row))              '
 
                 End If
