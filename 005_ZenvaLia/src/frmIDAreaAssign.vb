@@ -356,7 +356,7 @@ Public Class frmIDAreaAssign
             sp.ColumnHeader.Cells(0, i - 1).Text = hd(i)
         Next
 
-        If iDispType = CALL_FORM Or iDispType = CALL_DISP_PRO_PARA Or iDispType = CALL_DISP_MULTI Then
+        If iDispType = CALL_FORM Or iDispType = CALL_DISP_PRO_PARA Or iDispType = CALL_DISP_MULTI Or iDispType = CALL_DISP_TRACE_ARM_SYS Then
             [cType] = SpreadIDInfo_SpreadIDInfo.Cells(0, enmIdInfoCol.Channel).CellType
             mList = New ArrayList
             mList.Clear()
@@ -373,7 +373,7 @@ Public Class frmIDAreaAssign
             [cType].Items = mList.ToArray(GetType(System.String))
             SpreadIDInfo_SpreadIDInfo.Cells(0, enmIdInfoCol.Channel, _Control.IDInfoAreaCount - 1, enmIdInfoCol.Channel).CellType = [cType]
         End If
-        If iDispType = CALL_FORM Or iDispType = CALL_DISP_MULTI Then
+        If iDispType = CALL_FORM Or iDispType = CALL_DISP_MULTI Or iDispType = CALL_DISP_TRACE_ARM_SYS Then
             [cType] = SpreadIDInfo_SpreadIDInfo.Cells(0, enmIdInfoCol.MultiChannel).CellType
             mList = New ArrayList
             mList.Add(hd2(0))
@@ -386,7 +386,7 @@ Public Class frmIDAreaAssign
             SpreadIDInfo_SpreadIDInfo.Cells(0, enmIdInfoCol.MultiChannel, _Control.IDInfoAreaCount - 1, enmIdInfoCol.MultiChannel).CellType = [cType]
         End If
 
-        If iDispType = CALL_FORM Or iDispType = CALL_DISP_JOB Then
+        If iDispType = CALL_FORM Or iDispType = CALL_DISP_JOB Or iDispType = CALL_DISP_TRACE_ARM_SYS Then
             cJob = SpreadIDInfo_SpreadIDInfo.Cells(0, enmIdInfoCol.Job).CellType
             listJob = New ArrayList
             listJob.Add(hd2(0))
