@@ -705,7 +705,7 @@ Partial Public Class frmIOManualOutput
                             Dim j As Integer
                             ' Capped at 24, the last of the 25 column slots per row.
                             If len > 24 Then len = 24
-                            For j = 0 To len
+                            For j = 0 To Math.Min(len, b.GetLength(0) - 1)
                                 m_enVinData(m_nVinDataPT, j) = CInt(b(j))
                             Next j
                             ' m_enVinData is a ring of MAX_VIN_CNT (50) rows. After the 50th ID
