@@ -468,6 +468,7 @@ Partial Public Class frmIOManualOutput
         skipFlg = False
 
         If hnrFieldbus Is Nothing Then Exit Sub
+        If m_resultOutputArr Is Nothing Then Exit Sub
 
         'm_resultArrの配列数（ワード配列での数）を取得する。
         'Fieldbusは入力データのみの群と出力データのみの群（スレープデバイス）がある。
@@ -555,7 +556,12 @@ Partial Public Class frmIOManualOutput
                                     iCol = 0
                                     iCnt += 16
                                     skipFlg = False
+                                Case Else
+                                    ix += 1
                             End Select
+                            If hnrFieldbus.OutMapList.Count - 1 < ix Then
+                                Exit Do
+                            End If
                             ' Continue Do bypasses the end test at the bottom, so tags do not
                             ' count toward ListInc.
                             Continue Do
@@ -644,6 +650,9 @@ Partial Public Class frmIOManualOutput
 
                                 skipFlg = Not skipFlg
                                 iCnt += 8
+                                ixFieldBusByte += 1
+                                ix += 1
+                                iCol += 8
 
                             Case 2      'データサイズが2byteのとき
 
