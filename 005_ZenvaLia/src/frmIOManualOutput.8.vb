@@ -517,7 +517,7 @@ Partial Public Class frmIOManualOutput
                                                     If Me.RadioButtonIn10.Checked Then
                                                         desNo = CType(UInt16.Parse(strWork2), UInt16)
                                                     ElseIf Me.RadioButtonIn16.Checked Then
-                                                        desNo = CType(System.Convert.ToInt16(strWork2, 16), UInt16)
+                                                        desNo = CType(System.Convert.ToUInt16(strWork2, 16), UInt16)
                                                     Else
                                                         blnErrCheck = True
                                                     End If
