@@ -393,6 +393,7 @@ Partial Public Class frmIOManualOutput
             Case Else
                 BitmapWriteData(iIdx).BitmapData.Value = 0
                 iAry += 1
+                iIdx += 1
         End Select
     End Sub
 
