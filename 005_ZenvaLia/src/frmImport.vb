@@ -170,8 +170,8 @@ Public Class frmImport
                     ListViewDrive.Items.Add(dInfo.Name, CInt(enmImageListDriveIndex.NetworkDrive))
                     ListViewDrive.Items(Drivenum).Group = grps(CInt(enmDriveType.NT))
                     Drivenum += 1
-                Case System.IO.DriveType.CDRom
                 Case System.IO.DriveType.Ram
+                Case System.IO.DriveType.CDRom
                     ListViewDrive.Items.Add(dInfo.Name, CInt(enmImageListDriveIndex.CDDrive))
                     ListViewDrive.Items(Drivenum).Group = grps(CInt(enmDriveType.CD))
                     Drivenum += 1
@@ -473,7 +473,7 @@ Public Class frmImport
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
     Private Sub ComboBoxBank_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxBank.SelectedIndexChanged
-        mySelectedBank = Integer.Parse(ComboBoxBank.SelectedItem)
+        If Not Integer.TryParse(ComboBoxBank.SelectedItem, mySelectedBank) Then mySelectedBank = -1
         Dim sysInfos As New ArrayList
         If mySelectedBank >= 0 Then
             sysInfos = EH2fs.GetProjName(mySelectedBank, 1)
