@@ -104,14 +104,6 @@ Public Class frmJobParameterSetup
 
         If gMsgOut(43, "") = MsgBoxResult.Yes Then
 
-            ' This writes into the project data before the ID info area check below. An early
-            ' return there still leaves the edited parameters in JobPara, while JobUse keeps the
-            ' old flags.
-            jobparaGet(GL_System.Project(PIdx).Spindle(SIdx).JobPara, wkJobUse)
-
-            GL_System.Project(PIdx).Update = 1
-            GL_System.Project(PIdx).Spindle(0).JobUseUpdate = 1
-
             ' A job referenced by an ID info area may not be removed; ID_AREA1_JOB is 1-based and
             ' 0 means none. If such a job was used and is now unused, message 87 is shown, the job
             ' is put back on screen, and the method returns.
@@ -135,6 +127,13 @@ Public Class frmJobParameterSetup
                     End If
                 End If
             Next Idx1
+
+            ' The sheet is written into the project data only after the ID info area check, while
+            ' JobUse still holds the old flags.
+            jobparaGet(GL_System.Project(PIdx).Spindle(SIdx).JobPara, wkJobUse)
+
+            GL_System.Project(PIdx).Update = 1
+            GL_System.Project(PIdx).Spindle(0).JobUseUpdate = 1
 
             ' Only once the check has passed are the use flags of jobs 0 to 98 committed and the
             ' unsaved-change flag cleared.
@@ -164,7 +163,7 @@ Public Class frmJobParameterSetup
 
         For idx = 0 To 98
             col = 3 + idx * 2
-            If use(idx) <> GL_System.Project(PIdx).Spindle(0).JobUse(idx) Then
+            If use(idx) <> GL_System.Project(PIdx).Spindle(SIdx).JobUse(idx) Then
                 If use(idx) = 0 Then
                     JobPara.Job(idx).Init(idx)
                 End If
