@@ -415,7 +415,7 @@ Public Class frmLQICheck
 
         'ディスプレイ表示
         Dim iCnt As Integer
-        For iCnt = 0 To 15
+        For iCnt = 0 To 14
             ' Row n holds channel n + 11, matching the CH column values 11 to 25.
             spdDataModelSheet.SetValue(iCnt, 2, hnrLqiCheck.LqiCheckResult(iCnt + 11).strTxPer)
             spdDataModelSheet.SetValue(iCnt, 3, hnrLqiCheck.LqiCheckResult(iCnt + 11).strRxPer)
