@@ -304,7 +304,7 @@ Partial Public Class frmMdiMain
                 ' A file name that starts with "*INIT*" marks a project that has not yet been
                 ' saved under a name the user chose, so the user is asked for a path before
                 ' anything is written.
-                If Path.GetFileName(GL_System.Project(idx).iniFile.FILE_FILEDIRECTORY).Substring(0, 6) = "*INIT*" Then
+                If Path.GetFileName(GL_System.Project(idx).iniFile.FILE_FILEDIRECTORY).StartsWith("*INIT*", StringComparison.Ordinal) Then
                     If SaveProjectFileNameSelect(Me, GL_System.Project(idx), GL_System.Project(idx).iniFile.FILE_FILEDIRECTORY, addExtentionHNR2(GL_System.Project(idx).Name), SettingType) <> 1 Then
                         '//Not writted
                         Exit Sub
@@ -403,7 +403,7 @@ Partial Public Class frmMdiMain
         SettingType = 0
         ' Same "*INIT*" test as in Close: an unnamed project goes through the save dialog, and a
         ' named one keeps the setting type already recorded for its file.
-        If Path.GetFileName(GL_System.Project(CInt(TabControlProject.TabPages.Item(TabControlProject.SelectedIndex).Tag)).iniFile.FILE_FILEDIRECTORY).Substring(0, 6) = "*INIT*" Then
+        If Path.GetFileName(GL_System.Project(CInt(TabControlProject.TabPages.Item(TabControlProject.SelectedIndex).Tag)).iniFile.FILE_FILEDIRECTORY).StartsWith("*INIT*", StringComparison.Ordinal) Then
             MsgRtn = SaveProjectFileNameSelect(Me, GL_System.Project(CInt(TabControlProject.TabPages.Item(TabControlProject.SelectedIndex).Tag)), GL_System.Project(CInt(TabControlProject.TabPages.Item(TabControlProject.SelectedIndex).Tag)).iniFile.FILE_FILEDIRECTORY, addExtentionHNR2(GL_System.Project(CInt(TabControlProject.TabPages.Item(TabControlProject.SelectedIndex).Tag)).Name), SettingType)
             ' Only a return of 0 stops the save here; any other return goes on to projectWrite.
             If MsgRtn = 0 Then
