@@ -504,6 +504,7 @@ Partial Public Class frmMdiMain
         ColorBackInact = New SolidBrush(GL_TabCtrl(selTabCtrl).BackColor)
         tbctrl1.TabPages(e.Index).BackColor = GL_TabCtrl(selTabCtrl).BackColor
 
+        format.Dispose()
         'Use a center-aligned format for the text
         format = New StringFormat
         format.Alignment = StringAlignment.Center
@@ -520,6 +521,9 @@ Partial Public Class frmMdiMain
 
         ColorFore.Dispose()
         ColorBack.Dispose()
+        ColorForeInact.Dispose()
+        ColorBackInact.Dispose()
+        format.Dispose()
 
     End Sub
 
