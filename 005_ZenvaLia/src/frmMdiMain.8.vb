@@ -24,7 +24,7 @@ Partial Public Class frmMdiMain
         Dim nFileType As Integer = 2
 
         '-----ADD------ '09/09/23 ＳＨ状態チェック処理追加 -------------------START
-        If checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
+        If TabControlProject.TabPages.Count <> 0 AndAlso checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
             ' Only spindle 0's system parameters are checked for units. On failure the handler
             ' returns before any dialog, so nothing is written.
             Return
@@ -60,19 +60,19 @@ Partial Public Class frmMdiMain
         Dim nFileType As Integer = 3
 
         '-----ADD-----START
-        If checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
+        If TabControlProject.TabPages.Count <> 0 AndAlso checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
             Return
         End If
         '-----ADD-----END
 
-        If CheckDriveSlope(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag)) = False Then
+        If TabControlProject.TabPages.Count <> 0 AndAlso CheckDriveSlope(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag)) = False Then
             'ドライブの傾きチェック
             gMsgOut(165)
             Return
         End If
 
-        ' The unit and slope checks above have already used the selected tab before this count is
-        ' tested.
+        ' The unit and slope checks above use the selected tab only when a tab is open; this count
+        ' is tested again here.
         If TabControlProject.TabPages.Count <> 0 Then
 
             If SaveFileNameSelect(Me, gCommonMsgData(24), GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).iniFile.FILE_FILEDIRECTORY, _
@@ -95,7 +95,7 @@ Partial Public Class frmMdiMain
         Dim nFileType As Integer = 4
 
         '-----ADD-----START
-        If checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
+        If TabControlProject.TabPages.Count <> 0 AndAlso checkUnit_inlbs(GL_System.Project(TabControlProject.TabPages(TabControlProject.SelectedIndex).Tag).Spindle(0).SysPara) = False Then
             Return
         End If
         '-----ADD-----END
