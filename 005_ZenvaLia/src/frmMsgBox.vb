@@ -68,8 +68,8 @@ Public Class frmMsgBox
         ' Msg.GetLength(0)が５で返ってきてしまう
         ' テキストを丸めて処理
         '----------------------------------------------
-        If Msg.GetLength(0) < 4 Then
-            ReDim Msg(4)
+        If Msg.GetLength(0) < 5 Then
+            ReDim Preserve Msg(4)
         End If
         '----------------------------------------------
 
