@@ -441,11 +441,9 @@ Public Class frmPFCSSetup
 
     If isSetBold Then
       If rst Then
-        Dim fnt As New Font(objVal.Font, FontStyle.Regular)
-        objVal.Font = fnt
+        setFontStyle(objVal, FontStyle.Regular)
       Else
-        Dim fnt As New Font(objVal.Font, FontStyle.Bold)
-        objVal.Font = fnt
+        setFontStyle(objVal, FontStyle.Bold)
       End If
     End If
 
@@ -465,16 +463,21 @@ Public Class frmPFCSSetup
 
     If isSetBold Then
       If rst Then
-        Dim fnt As New Font(objVal.Font, FontStyle.Regular)
-        objVal.Font = fnt
+        setFontStyle(objVal, FontStyle.Regular)
       Else
-        Dim fnt As New Font(objVal.Font, FontStyle.Bold)
-        objVal.Font = fnt
+        setFontStyle(objVal, FontStyle.Bold)
       End If
     End If
 
     Return rst
   End Function
+
+  Private Sub setFontStyle(ByVal objVal As Control, ByVal style As FontStyle)
+    If objVal.Font.Style = style Then Return
+    Dim oldFnt As Font = objVal.Font
+    objVal.Font = New Font(oldFnt, style)
+    If objVal.Parent IsNot Nothing AndAlso oldFnt IsNot objVal.Parent.Font Then oldFnt.Dispose()
+  End Sub
 
 #End Region
 
