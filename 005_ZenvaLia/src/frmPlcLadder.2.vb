@@ -620,6 +620,9 @@ EventExitSub:   '지정된 조건에 위배 경우 - 비정상(조건 미충족)
         Dim OrgCol, OrgRow As Integer
         Dim iReturn As Integer = 0
 
+        If col = -1 Then col = FpSpread_SheetLadder.ActiveColumnIndex
+        If row = -1 Then row = FpSpread_SheetLadder.ActiveRowIndex
+
         OrgCol = col : OrgRow = row
 
         '2013/06/02
