@@ -297,8 +297,8 @@ Partial Public Class frmPlcLadder
             ' Clearing stops at the first cell with an empty or white back colour. Without a block
             ' selection only the selected cell is cleared.
             For ladderLastCol = selectedCol To IMG_IDX_COIL_OFF
-                If sheet.Cells(xRow, ladderLastCol).BackColor = Color.Empty Then Exit Sub
-                If sheet.Cells(xRow, ladderLastCol).BackColor = Color.White Then Exit Sub
+                If sheet.Cells(xRow, ladderLastCol).BackColor = Color.Empty Then xRow = sheet.RowCount : Exit For
+                If sheet.Cells(xRow, ladderLastCol).BackColor = Color.White Then xRow = sheet.RowCount : Exit For
 
                 SheetLadder_ClearCell(False, ladderLastCol, xRow)
                 '--20160627
