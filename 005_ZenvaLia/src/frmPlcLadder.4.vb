@@ -499,9 +499,8 @@ Partial Public Class frmPlcLadder
             FileName_hnr2pl = .iniFile.FILE_PLCLADDER
         End With
 
-        ' Only ladder and comment edits trigger the discard prompt here. I/O assignment edits do
-        ' not.
-        If (SheetLdrChangedFlag Or SheetCmtChangedFlag) Then
+        ' Ladder, comment and I/O assignment edits trigger the discard prompt here.
+        If (SheetLdrChangedFlag Or SheetCmtChangedFlag Or SheetIoAChangedFlag) Then
             If (gMsgOut(44, "") <> MsgBoxResult.Yes) Then
                 Exit Sub
             End If
