@@ -453,6 +453,7 @@ Partial Public Class frmPlcLadder
                     End If
                 Next
             End With
+            Exit Function
         ElseIf regAdr >= "11A0" And regAdr <= "11A5" Then   ' TCUIN 6
             targetSheet = FpSpread_ExtIoInp
             tagIdx = addr - &H1A0 + 16 + 4 + 16
@@ -480,6 +481,7 @@ Partial Public Class frmPlcLadder
                     End If
                 Next
             End With
+            Exit Function
         ElseIf regAdr <= "101F" Then
             targetSheet = FpSpread_ExtIoInp
             tagIdx = addr
@@ -491,6 +493,7 @@ Partial Public Class frmPlcLadder
             tagIdx = addr - &H30 + 16 + 4
         Else
             SheetTab2_GetStatusByAddr = 0
+            Exit Function
         End If
 
         SheetTab2_GetStatusByAddr = targetSheet.Cells(tagIdx, 0).Tag
