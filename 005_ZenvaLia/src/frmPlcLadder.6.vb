@@ -659,6 +659,9 @@ Partial Public Class frmPlcLadder
                                 Next
                                 Verify = False
                             End If
+                            If Verify Then
+                                plcData.PlcComment.Add(tempStr)
+                            End If
                         Else
                             plcData.PlcComment.Add(tempStr)
                         End If
