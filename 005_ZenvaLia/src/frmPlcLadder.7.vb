@@ -71,6 +71,8 @@ Partial Public Class frmPlcLadder
                     End If
                     If pType = 1 Then
                         style.Locked = False
+                        style.CanFocus = True
+                        style.BackColor = Color.White
                     ElseIf pType = 2 Then
                         style.Locked = True
                         style.CanFocus = False
