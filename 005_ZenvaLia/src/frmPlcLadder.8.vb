@@ -13,7 +13,7 @@ Partial Public Class frmPlcLadder
 
         Dim FpSheetOut As FarPoint.Win.Spread.SheetView = FpSpread_SheetOUT
         ' IO(ｱｳﾄ)の TextColor を Blueに設定(常にBlue)
-        Dim RuleOut As New FarPoint.Win.Spread.TextConditionalFormattingRule(CType(2, FarPoint.Win.Spread.TextConditionOperator), ghd_VIO_IN(0))
+        Dim RuleOut As New FarPoint.Win.Spread.TextConditionalFormattingRule(CType(2, FarPoint.Win.Spread.TextConditionOperator), ghd_VIO_OUT(0))
         RuleOut.ForeColor = Color.Blue
         Dim cfOut As New FarPoint.Win.Spread.ConditionalFormatting(New FarPoint.Win.Spread.Model.CellRange(0, 0, FpSheetOut.RowCount, 1))
         cfOut.Add(RuleOut)
@@ -625,15 +625,15 @@ Partial Public Class frmPlcLadder
                         Data.SetValue(ofset, 0, geoSTR_VIO_OUT(j).sName)
                         style.Locked = False                                               '編集可
                         StyleM.SetDirectInfo(ofset, 0, style)                                                             '模様設定
-                        ' The stop test just below compares against .RowCount of the With target,
-                        ' which is the OUTIO source list, not the OUT table.
+                        ' The stop test just below compares against the row count of the OUT
+                        ' table, not the OUTIO source list.
                         tblOut(ofset) = geoSTR_VIO_OUT(j).iNo
 
                         ' Offset位置を進める
                         ofset = ofset + 1
 
                         ' Offset位置が行数を超えたら終了
-                        If ofset >= .RowCount Then Exit For
+                        If ofset >= FpSpread_SheetOUT.RowCount Then Exit For
 
                     End If
                 Next i
@@ -769,8 +769,9 @@ Partial Public Class frmPlcLadder
 
                 ' 移動していればカーソルを1行上にずらして再選択します
                 If flg Then
-                    ' AddSelection is called without ClearSelection, so the earlier selection
-                    ' stays added as well. Rows 5-7 with no fixed rows add rows 4-6.
+                    ' The earlier selection is cleared before the moved rows are added. Rows 5-7
+                    ' with no fixed rows become rows 4-6.
+                    .ClearSelection()
                     .AddSelection(rng.Row - stepofset, 0, rng.RowCount, rng.ColumnCount)
                 End If
 
@@ -868,6 +869,7 @@ Partial Public Class frmPlcLadder
                     If outKotei(rng.Row + stepofset) Then
                         stepofset = stepofset + 1
                     End If
+                    .ClearSelection()
                     .AddSelection(rng.Row + stepofset, 0, rng.RowCount, rng.ColumnCount)
                 End If
 
