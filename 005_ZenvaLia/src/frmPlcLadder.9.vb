@@ -233,7 +233,6 @@ Partial Public Class frmPlcLadder
                 IOAssign.Update = 1
             End If
         Next
-        Call WriteIniString(PLC_FILE_SECTION_STR02, PLC_FILE_REG_ADRRESS0 & sec_start.ToString("X4"), strbuf, plcFilePath)
 
         sec_start = &H740
         strbuf = ReadIniString(PLC_FILE_SECTION_STR03, PLC_FILE_REG_ADRRESS0 & sec_start.ToString("X4"), New String("0"c, 16), plcFilePath)
