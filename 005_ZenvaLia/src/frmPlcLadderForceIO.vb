@@ -108,6 +108,10 @@ Public Class frmPlcLadderForceIO
           End If
 
         Case 2
+          If Me.PlcLadderForm IsNot Nothing AndAlso Me.RadioButtonOK.Checked AndAlso Not String.IsNullOrEmpty(.Cells(Row, 0).Tag) Then
+            Me.PlcLadderForm.IoSignalRegAdr = .Cells(Row, 0).Tag
+            Me.PlcLadderForm.IoSignalOnOff = 1
+          End If
           .RemoveRows(Row, 1)
 
       End Select
