@@ -499,7 +499,7 @@ Public Class frmPrint
                 d.SetValue(Row, col, CInt(i + 1))
                 col = col + 1
                 ' Items not in use are locked and unfocusable, so they cannot be ticked.
-                If (GL_System.Project(PIdx).Spindle(0).JobUse(i) = 1) Then
+                If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).JobUse(i) = 1) Then
                     .Cells.Item(Row, col).CanFocus = True
                     .Cells(Row, col).Locked = False
                 Else
@@ -539,7 +539,7 @@ Public Class frmPrint
                 m.Copy(1, 0, Row, col, 1, 2)
                 d.SetValue(Row, col, CInt(i + 1))
                 col = col + 1
-                If (GL_System.Project(PIdx).Spindle(0).TraceJobUse(i) = 1) Then
+                If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).TraceJobUse(i) = 1) Then
                     .Cells.Item(Row, col).CanFocus = True
                     .Cells(Row, col).Locked = False
                 Else
@@ -569,5 +569,21 @@ Public Class frmPrint
             CheckBoxSocketTray.Checked = False
             CheckBoxSocketTray.Enabled = False
         End If
+        ' Rebuild the job grid so its enabled items follow the chosen spindle.
+        If hd IsNot Nothing Then
+            If RadioButtonJobParameter.Checked Then
+                Call SheetJOBSetJobParameterSelect()
+            ElseIf RadioButtonTraceJobParameter.Checked Then
+                Call SheetJOBSetTraceJobParameterSelect()
+            End If
+        End If
     End Sub
+
+    ' Index into Spindle() of the spindle chosen in the combo box, or 0 when none is chosen.
+    Private Function SelectedSpindleIdx() As Integer
+        If ComboBoxNumber.SelectedIndex = -1 Then Return 0
+        Dim idx As Integer = GetSpindleIDToIdx(GL_System.Project(PIdx), Val(ComboBoxNumber.Text))
+        If idx = -1 Then Return 0
+        Return idx
+    End Function
 End Class
