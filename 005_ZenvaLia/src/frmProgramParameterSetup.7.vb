@@ -345,7 +345,7 @@ Partial Public Class frmProgramParameterSetup
         If cpflag = False Then
             ' Copies the column 3 styles to column 3 + idx, then the values from row 4 down. Rows
             ' 0 to 3 keep their own values in each column.
-            Me.spdStyleModelSheet.Copy(0, 3, 0, 3 + idx, Me.FpSpread1_Sheet1.RowCount - 1, 1)
+            Me.spdStyleModelSheet.Copy(0, 3, 0, 3 + idx, Me.FpSpread1_Sheet1.RowCount, 1)
             Me.spdDataModelSheet.Copy(4, 3, 4, 3 + idx, Me.FpSpread1_Sheet1.RowCount - 4, 1)
             ' Row 1 of the new column is reset to white with window text after the style copy.
             Me.FpSpread1_Sheet1.Cells(1, 3 + idx).BackColor = Color.White
