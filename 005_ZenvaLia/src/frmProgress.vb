@@ -316,6 +316,7 @@ Public Class frmProgress
             e.Cancel = True
         Else
             cancelProc()
+            If thrRunning And Not _canceled Then e.Cancel = True
         End If
     End Sub
 
@@ -419,6 +420,7 @@ Public Class frmProgress
             Me.Timer1.Enabled = False
         End If
 
+        thrRunning = True
         Me.Timer2.Enabled = True
 
         ' A Thread cannot be restarted. Timer2 sets _threadProc to Nothing after a run, so the
