@@ -53,7 +53,9 @@ Public Class frmProjectNew
         Else
             Me.ComboBoxNumber.Enabled = True
             'Spindle Init
-            Call SheetInit(Me.ComboBoxNumber.SelectedIndex + 1)
+            If Me.ComboBoxNumber.SelectedIndex >= 0 Then
+                Call SheetInit(Me.ComboBoxNumber.SelectedIndex + 1)
+            End If
         End If
     End Sub
 
@@ -234,7 +236,7 @@ Public Class frmProjectNew
         ' A cordless tool cannot use the trace arm and is forced to a single spindle.
         If MdlHNRHeader.GL_ToolModel(ComboBoxTool.SelectedValue).blUsedByCordless = False Then
             Me.Panel_TraceArm.Enabled = True
-            EnableChangeMultiSpindle(Not Me.CheckBoxTraceArm.Checked)
+            EnableChangeMultiSpindle(Not (Me.CheckBoxTraceArm.Checked Or Me.ChkBoxSocketTray.Checked))
         Else
             Me.Panel_TraceArm.Enabled = False
             Me.CheckBoxTraceArm.Checked = False
