@@ -92,7 +92,7 @@ Partial Public Class frmSocketTraySetup
         For idx = 0 To 23
             ' Channel numbers here are 1-based, with 0 meaning none; a number that is too large is
             ' reset to 0 before it is used as an index into ChComboListAll.
-            If ((Me.datSocketTraySetup.ChannelTable(idx) - 1) > ChComboListAll.Count) Then
+            If ((Me.datSocketTraySetup.ChannelTable(idx) - 1) >= ChComboListAll.Count) Then
                 Me.datSocketTraySetup.ChannelTable(idx) = 0
             End If
 
@@ -124,7 +124,7 @@ Partial Public Class frmSocketTraySetup
             chComboPara = Me.ChComboListAll(idx2)
             ' Socket numbers are 1-based, with 0 meaning none; a number past the socket names is
             ' reset to 0 before it indexes SocketName.
-            If (Me.datSocketTraySetup.SocketTable(idx2) - 1) > Me.datSocketTraySetup.SocketName.Length Then
+            If (Me.datSocketTraySetup.SocketTable(idx2) - 1) >= Me.datSocketTraySetup.SocketName.Length Then
                 Me.datSocketTraySetup.SocketTable(idx2) = 0
             End If
 
@@ -401,7 +401,11 @@ Partial Public Class frmSocketTraySetup
             Else
                 fnt = New Font(cmbSender.Font, FontStyle.Bold)
             End If
+            Dim oldFnt As Font = cmbSender.Font
             cmbSender.Font = fnt
+            If cmbSender.Parent IsNot Nothing AndAlso oldFnt IsNot cmbSender.Parent.Font Then
+                oldFnt.Dispose()
+            End If
         End If
     End Sub
 
@@ -461,6 +465,7 @@ Partial Public Class frmSocketTraySetup
         chk_result = CheckBeforeRegister()
         If chk_result <> enmChkResult.CheckOk Then
             gMsgOut(chk_result, "")
+            Exit Sub
         End If
 
 
