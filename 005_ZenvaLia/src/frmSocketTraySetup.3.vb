@@ -366,20 +366,22 @@ Partial Public Class frmSocketTraySetup
             ' Timer1_Tick skips the state machine and only handles stopping.
             If GL_ThreadSw = 1 And 0 = SIdx Then              ' SocketTrayの時は一台のみ
                 StIdx = 0
-                ' First tick: ThreadCount 180 is already past the threshold ThreadInterval / 10 =
+                ' First tick in ReadData: ThreadCount 180 is already past the threshold ThreadInterval / 10 =
                 ' 18, so the first read starts at once. Later reads come after 18 idle ticks of 10
                 ' ms each, about 180 ms plus the time each tick takes.
                 ThreadInterval = 180
                 ThreadCount = 180
                 Timer1.Interval = 10
                 If RadioButtonOK.Checked = True Then        ' 20140223
-                    ' In operator-confirm mode the thread first switches IoStop on. Without it,
-                    ' the thread idles until the first tick requests a read.
+                    ' In operator-confirm mode the thread first switches IoStop on and then reads,
+                    ' while the timer waits in Checking. Without it, the thread idles until the
+                    ' first tick requests a read.
                     ThreadReq = enmThReq.SocketTrayIoStop
                 Else
                     ThreadReq = enmThReq.NoRequest
                 End If
                 ThreadTimerMode = enmTimerMode.ReadData     ' Timerの大待機
+                If RadioButtonOK.Checked = True Then ThreadTimerMode = enmTimerMode.Checking
             End If
 
             Timer1.Enabled = True
