@@ -62,6 +62,7 @@ Partial Public Class frmStatisticsResultView
             Exit Sub
         End Try
 
+        Try
         'ファイルバージョン
         oFile.Write("EH2_StaResult_" & vbCrLf)
         ' Each part is padded to two digits, so 1, 2, 3 gives "01.02.03".
@@ -135,7 +136,7 @@ Partial Public Class frmStatisticsResultView
         strData = ""
         For nCnt = 0 To 10
             strData = strData & ","
-            ' All 11 elements must be set; a Nothing element throws here and leaves the file open.
+            ' All 11 elements must be set; a Nothing element throws here and ends the save.
             strData = strData + m_estrTrqStatData(nCnt).ToString
         Next nCnt
         oFile.Write(strData & vbCrLf)
@@ -176,7 +177,9 @@ Partial Public Class frmStatisticsResultView
             oFile.Write(strData & vbCrLf)
         Next nDataCnt
 
-        oFile.Close()
+        Finally
+            oFile.Close()
+        End Try
         ' The start ini gets the same path, so the Open dialog begins there next time.
         GL_StartIni.FILE_STATISTICSRESULT = GL_System.Project(PIdx).iniFile.FILE_STATISTICSRESULT
 
