@@ -600,13 +600,12 @@ Partial Public Class frmStatisticsResultView
         Dim nPos As Integer
         Dim pSp As mbStatistics.StatSampEntity
 
-        ' A negative count is treated as no samples.
-        If nCount < 0 Then nCount = 0
+        ' A negative count, or no list, is treated as no samples.
+        If nCount < 0 Or IsNothing(eoData) Then nCount = 0
         m_nTrendDataCount = nCount
         Array.Resize(m_eoStatTrend, m_nTrendDataCount)
 
-        ' With no list, the array keeps nCount entries that are never filled, while
-        ' m_nTrendDataCount still reports nCount.
+        ' With no list, the array is left empty and m_nTrendDataCount reports 0.
         If IsNothing(eoData) = True Then
             Return
         End If
