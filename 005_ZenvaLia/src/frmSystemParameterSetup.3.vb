@@ -265,7 +265,7 @@ Partial Public Class frmSystemParameterSetup
 
             checkUpdateData(Sys, Sys.S_PRM_MLT_SYNC_CONTINUE, 82)
 
-            If Sys.S_PRM_MLT_SYNC_TIME <> .Cells(83, 3).Value Then
+            If Sys.S_PRM_MLT_SYNC_TIME <> CInt(.Cells(83, 3).Value * 10.0) Then
                 Sys.Update = 1
             End If
             ' The stored value is the cell × 10, so 1.5 is stored as 15.
@@ -333,10 +333,10 @@ Partial Public Class frmSystemParameterSetup
     '---------------------------------------------------------------------------
     Private Sub checkUpdateData(ByRef Sys As MdlHNRHeader.STR_SYSPARA, ByRef TargetData As Integer, ByVal targetRow As Integer, Optional ByVal multiplication As Double = 1)
         With Me.FpSpread_Sheet
-            ' The unrounded product is compared but the rounded CInt is stored. For example, 1.254
-            ' × 100 = 125.4 flags a change while 125 is stored again, and 0.125 × 100 = 12.5 is
+            ' The rounded CInt of the product is both compared and stored. For example, 1.254
+            ' × 100 = 125.4 is compared and stored as 125, and 0.125 × 100 = 12.5 is
             ' stored as 12 because CInt rounds halves to even.
-            If TargetData <> .Cells(targetRow, 3).Value * multiplication Then
+            If TargetData <> CInt(.Cells(targetRow, 3).Value * multiplication) Then
                 Sys.Update = 1
             End If
             TargetData = CInt(.Cells(targetRow, 3).Value * multiplication)
