@@ -682,7 +682,7 @@ Partial Class frmSystemParameterSetup
         Me.FpSpread_Sheet.Cells.Get(51, 2).CellType = GeneralCellType48
         ComboBoxCellType12.ButtonAlign = FarPoint.Win.ButtonAlign.Right
         ComboBoxCellType12.EditorValue = FarPoint.Win.Spread.CellType.EditorValue.Index
-        ComboBoxCellType12.Items = New String() {"9600", "19200", "34800", "56700", "115200"}
+        ComboBoxCellType12.Items = New String() {"9600", "19200", "38400", "57600", "115200"}
         Me.FpSpread_Sheet.Cells.Get(51, 3).CellType = ComboBoxCellType12
         Me.FpSpread_Sheet.Cells.Get(51, 4).Value = "BPS"
         Me.FpSpread_Sheet.Cells.Get(52, 0).CellType = GeneralCellType49
