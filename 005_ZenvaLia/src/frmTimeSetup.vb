@@ -17,6 +17,7 @@ Public Class frmTimeSetup
     Private ThreadTimerMode As Integer
     Private ThreadReq1Prm1 As Integer
     Private ThreadReq1Prm2 As DateTime
+    Private ThreadReq1Idx As Integer
     Private ThreadDebug As Integer = 0
 
     Public Sub New()
@@ -119,7 +120,7 @@ Public Class frmTimeSetup
                 Case 2
                     If ThreadReq = -11 Then
                         Dim ret As Integer
-                        ret = PortError(ThreadReq1Prm1, GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
+                        ret = PortError(ThreadReq1Prm1, GL_System.Project(PIdx).Spindle(ThreadReq1Idx).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
                         timerFlag = False
                         ThreadTimerMode = 0
                         ' Mode 0 with timerFlag False makes this same tick close the port.
@@ -172,6 +173,7 @@ Public Class frmTimeSetup
                     Dim NGFlag As Boolean = False
                     LabelMoniCol.PauseBlink()
                     CheckPortBusy(GL_System.Project(PIdx), 0, "frmTimeSetUp-W")
+                    Try
                     LabelMoniCol.StartBlink()
                     ' This path writes every spindle and stops at the first failure. The timer
                     ' path writes only spindle SIdx.
@@ -182,11 +184,14 @@ Public Class frmTimeSetup
                             ' The error code is stored before ThreadReq is set to -11, because the
                             ' tick reads it as soon as it sees -11.
                             ThreadReq1Prm1 = ret
+                            ThreadReq1Idx = i
                             NGFlag = True
                             Exit For
                         End If
                     Next i
+                    Finally
                     ReleasePortBusy(GL_System.Project(PIdx), 0)
+                    End Try
                     LabelMoniCol.PauseBlink()
                     If NGFlag = True Then
                         ThreadReq = -11
@@ -196,11 +201,14 @@ Public Class frmTimeSetup
                 Case 2
                     LabelMoniCol.PauseBlink()
                     CheckPortBusy(GL_System.Project(PIdx), 0, "frmTimeSetUp")
+                    Try
                     LabelMoniCol.StartBlink()
                     _DateTime = New mbDateTime(GL_System.Project(PIdx).Spindle(0).pMbHnr, 1)
                     ' ThreadReq1Prm2 is filled before ThreadReq is set to 21 for the same reason.
                     ThreadReq1Prm2 = _DateTime.ReadDateTime(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS)
+                    Finally
                     ReleasePortBusy(GL_System.Project(PIdx), 0)
+                    End Try
                     LabelMoniCol.PauseBlink()
                     ThreadReq = 21
             End Select
@@ -216,7 +224,7 @@ Public Class frmTimeSetup
             ThreadP(0).Join()
         End If
 
-        If timerFlag = True Then
+        If timerFlag = True Or TimerCtl.Enabled = True Then
             ' A stopped timer needs no port cleanup here. Only a running one is stopped and its
             ' port closed.
             If TimerCtl.Enabled = False Then
