@@ -22,6 +22,8 @@ Partial Public Class frmToolsNetSetup
 
     Dim BakMaxValue As Integer
 
+    Private bSaved As Boolean
+
     Public Sub New()
         InitializeComponent()
         AddHandler Load, AddressOf frmToolsNetSetup_Load
@@ -34,6 +36,7 @@ Partial Public Class frmToolsNetSetup
     ''' </summary>
     Private Function IsChangedItem() As Boolean
         If CheckboxUsed.Checked = False Then Return True
+        If CheckboxUsed.Checked <> (datToolsNetSetup.ToolsNetSel <> 0) Then Return True
         If UNumEH2Port.Value.ToString <> UNumEH2Port.Tag.ToString Then
             Return True
         End If
@@ -208,7 +211,8 @@ Partial Public Class frmToolsNetSetup
         If GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData.ToolsNetSel = 0 Then
             frmMdiMain.projectTreeMake(PIdx)
         End If
-        ' Close runs FormClosing, which still compares against the Tags holding the previous data.
+        ' The values are stored, so FormClosing does not ask about unsaved changes.
+        bSaved = True
         Me.Close()
     End Sub
 
@@ -219,7 +223,7 @@ Partial Public Class frmToolsNetSetup
 
     Private Sub frmToolsNetSetup_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' While GL_CloseFlag is set, the unsaved-changes prompt is skipped.
-        If IsChangedItem() = True And GL_CloseFlag = False Then
+        If IsChangedItem() = True And GL_CloseFlag = False And bSaved = False Then
             If gMsgOut(gcMsg.Message44, "") <> gcMsg.VALUE_YES Then
                 ' A cancelled close keeps the form open and skips the flag reset and position save
                 ' below.
