@@ -429,7 +429,7 @@ Public Class frmTorqueAndAngleMonitor
                         If sts = 1 Then
 
                             'CAL値取得
-                            sts = mb4.ReadCheckValue(curSIdx)
+                            sts = mb4.ReadCheckValue(GL_System.Project(PIdx).Spindle(curSIdx).SysPara.S_PRM_CODE_ADDRESS)
 
                         End If
 
@@ -894,15 +894,17 @@ Public Class frmTorqueAndAngleMonitor
 
                 Case 4
 
+                    Dim portAddr4 = GL_System.Project(PIdx).Spindle(curSIdx).SysPara.S_PRM_CODE_ADDRESS
+
                     LabelMoniCol.PauseBlink()
                     'ポートBUSYチェック
-                    CheckPortBusy(GL_System.Project(PIdx), GL_System.Project(PIdx).Spindle(curSIdx).SysPara.S_PRM_CODE_ADDRESS, "frmTorqueAndAngleMonitor_4")
+                    CheckPortBusy(GL_System.Project(PIdx), portAddr4, "frmTorqueAndAngleMonitor_4")
                     LabelMoniCol.StartBlink()
 
                     ioReq4()
 
                     'ポート開放
-                    ReleasePortBusy(GL_System.Project(PIdx), GL_System.Project(PIdx).Spindle(curSIdx).SysPara.S_PRM_CODE_ADDRESS)
+                    ReleasePortBusy(GL_System.Project(PIdx), portAddr4)
                     LabelMoniCol.PauseBlink()
 
             End Select
@@ -1107,7 +1109,7 @@ exitLine1:
 
     ''' <summary>
     ''' Writes CAL on (sw 1) or off (sw 0) to every spindle under one port hold. On failure the
-    ''' result is the index where writing stopped; the caller treats any nonzero result as an error.
+    ''' result is one more than the index where writing stopped; the caller treats any nonzero result as an error.
     ''' </summary>
     Private Function calSet(ByVal sw As Integer) As Integer
 
@@ -1140,7 +1142,7 @@ exitLine1:
                 End If
 
                 If Sts <> 1 Then
-                    calSet = i
+                    calSet = i + 1
                     Exit For
                 End If
 
@@ -1150,7 +1152,7 @@ exitLine1:
                 Sts = mb2.WriteCalOn(GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS)
                 Sts = PortError(Sts, GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
                 If Sts <> 1 Then
-                    calSet = i
+                    calSet = i + 1
                     Exit For
                 End If
 
@@ -1201,14 +1203,14 @@ exitLine1:
             Sts = mb3.ClearCurrAng(GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS)
             Sts = PortError(Sts, GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
             If Sts <> 1 Then
-                zeroSet = i
+                zeroSet = i + 1
                 Exit For
             End If
 
             Sts = mb3.ClearPeekTrq(GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS)
             Sts = PortError(Sts, GL_System.Project(PIdx).Spindle(i).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
             If Sts <> 1 Then
-                zeroSet = i
+                zeroSet = i + 1
                 Exit For
             End If
         Next
