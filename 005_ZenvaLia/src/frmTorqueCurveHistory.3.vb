@@ -542,10 +542,12 @@ Partial Public Class frmTorqueCurveHistory
             Me.LabelTRQAB.Visible = False
             Me.LabelAB.Visible = False
 
-            Chart(grp).ChartArea.AxisX.ValueLabels(1).GridLine = False
-            Chart(grp).ChartArea.AxisX.ValueLabels(0).GridLine = False
-            Chart(grp).ChartArea.AxisY.ValueLabels(1).GridLine = False
-            Chart(grp).ChartArea.AxisY.ValueLabels(0).GridLine = False
+            If Not IsNothing(Chart) Then
+                Chart(grp).ChartArea.AxisX.ValueLabels(1).GridLine = False
+                Chart(grp).ChartArea.AxisX.ValueLabels(0).GridLine = False
+                Chart(grp).ChartArea.AxisY.ValueLabels(1).GridLine = False
+                Chart(grp).ChartArea.AxisY.ValueLabels(0).GridLine = False
+            End If
         Else
             Me.LabelTRQA.Visible = True
             Me.LabelA.Visible = True
