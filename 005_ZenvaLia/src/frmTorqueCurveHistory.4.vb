@@ -763,13 +763,13 @@ Partial Public Class frmTorqueCurveHistory
                 For i = 0 To .RowCount - 1
 
                     ' A checkbox cell can hold either 1 or True, so both are tested.
-                    If (.Cells(i, 1).Value = 1 Or .Cells(i, 1).Value = True) Then
+                    If i <> RowIdx AndAlso (.Cells(i, 1).Value = 1 Or .Cells(i, 1).Value = True) Then
                         dataModel.SetValue(i, 1, 0)
 
                     End If
 
                 Next
-                ' The loop above clears column 1 on every row first, so at most one row ends up
+                ' The loop above clears column 1 on every other row first, so at most one row ends up
                 ' checked in that column.
                 If (.ActiveCell.Value = 1 Or .ActiveCell.Value = True) Then
                     dataModel.SetValue(RowIdx, 1, 1)
