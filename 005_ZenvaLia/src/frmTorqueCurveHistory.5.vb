@@ -174,7 +174,6 @@ Partial Public Class frmTorqueCurveHistory
                 For row As Integer = 0 To .RowCount - 1
                     'RowDelは常に未選択で開始する
                     defaultSheetDataModel.SetValue(row, 0, 0)
-                    defaultSheetDataModel.SetValue(row, row, 0)
                     .Cells(row, 0).BackColor = Color.White
                 Next row
             End With
@@ -247,6 +246,7 @@ Partial Public Class frmTorqueCurveHistory
             ' still resumed.
             If result1 = 1 Then GoTo FileReadData_err
 
+            Try
             'タイトル行
             strDa = sReaderRead.ReadLine
             Ver = sReaderRead.ReadLine
@@ -258,7 +258,7 @@ Partial Public Class frmTorqueCurveHistory
                 gMsgOut(164, "")
                 sReaderRead.Close()
                 sReaderRead = Nothing
-                Exit Function
+                GoTo FileReadData_err
             End If
 
             Dim unitD As Integer = Val(sReaderRead.ReadLine)
@@ -539,6 +539,9 @@ Partial Public Class frmTorqueCurveHistory
 
             sReaderRead.Close()
             sReaderRead = Nothing
+            Finally
+                If sReaderRead IsNot Nothing Then sReaderRead.Close()
+            End Try
 
             GoTo FileReadCurveData_Exit
 
@@ -785,6 +788,7 @@ FileReadCurveData_Exit:
             Else
                 '印刷対象データなし
                 gMsgOut(32, "")
+                eraseFile(newFnm)
             End If
 
         End With
