@@ -100,7 +100,7 @@ Partial Public Class frmTorqueCurveHistory
                 ' Empty rows are unchecked and locked so they cannot be selected.
                 If str.Length > 0 Then
                     .Cells(i, 0).Locked = False
-                    .Cells(i, 0).Locked = False
+                    .Cells(i, 1).Locked = False
                     sht.SetValue(i, 0, 1)
                     sht.SetValue(i, 1, 0)
                     chartIdx = CType(Val(.Cells(i, .ColumnCount - 1).Text), Integer)
