@@ -442,7 +442,7 @@ Partial Class frmTorqueCurveHistory
         Me.Cancel_Button.Name = "Cancel_Button"
         Me.Cancel_Button.Size = New System.Drawing.Size(129, 31)
         Me.Cancel_Button.TabIndex = 1
-        Me.Cancel_Button.Text = "n閉じる"
+        Me.Cancel_Button.Text = "閉じる"
         '
         'Button1
         '
@@ -924,7 +924,7 @@ Partial Class frmTorqueCurveHistory
         Me.LabelGrSw2.Name = "LabelGrSw2"
         Me.LabelGrSw2.Size = New System.Drawing.Size(46, 12)
         Me.LabelGrSw2.TabIndex = 2
-        Me.LabelGrSw2.Text = "ANG="
+        Me.LabelGrSw2.Text = "TIME="
         Me.LabelGrSw2.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
         'LabelTRQB
