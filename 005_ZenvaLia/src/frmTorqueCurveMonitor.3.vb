@@ -580,8 +580,8 @@ Partial Public Class frmTorqueCurveMonitor
             settingCheck = True
         End If
 
-        ' This compares against Val of the text, the same parse settingGet uses before CInt.
-        If GL_System.Project(PIdx).iniFile.DC_COUNT <> Val(TextBoxCurveSaveCnt.Text) Then
+        ' This compares against CInt of Val of the text, the same conversion settingGet uses.
+        If GL_System.Project(PIdx).iniFile.DC_COUNT <> CInt(Val(TextBoxCurveSaveCnt.Text)) Then
             settingCheck = True
         End If
 
