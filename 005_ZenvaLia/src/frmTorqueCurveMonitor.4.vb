@@ -324,10 +324,12 @@ Partial Public Class frmTorqueCurveMonitor
             LabelTRQAB.Visible = False
             LabelAB.Visible = False
             '**2010/02/17 Tサイン見えたまま
-            Chart(plotIdx).ChartArea.AxisX.ValueLabels(1).GridLine = False
-            Chart(plotIdx).ChartArea.AxisX.ValueLabels(0).GridLine = False
-            Chart(plotIdx).ChartArea.AxisY.ValueLabels(1).GridLine = False
-            Chart(plotIdx).ChartArea.AxisY.ValueLabels(0).GridLine = False
+            If IsNothing(Chart) = False Then
+                Chart(plotIdx).ChartArea.AxisX.ValueLabels(1).GridLine = False
+                Chart(plotIdx).ChartArea.AxisX.ValueLabels(0).GridLine = False
+                Chart(plotIdx).ChartArea.AxisY.ValueLabels(1).GridLine = False
+                Chart(plotIdx).ChartArea.AxisY.ValueLabels(0).GridLine = False
+            End If
             Exit Sub
         End If
 
@@ -546,9 +548,9 @@ Partial Public Class frmTorqueCurveMonitor
             If col = 1 Then
                 ' Column 1 is the data-select column. sheetSelectAtivePos keeps the chosen row for
                 ' Timer1_Tick, or -1 for none.
-                If .ActiveCell.Value = 1 Or .Cells(idx, 1).Value = True Then
+                If .ActiveCell.Value = 1 Or .Cells(row, 1).Value = True Then
                     For idx = 0 To .RowCount - 1
-                        If .Cells(idx, 1).Value = 1 Or .Cells(idx, 1).Value = True Then
+                        If idx <> row And (.Cells(idx, 1).Value = 1 Or .Cells(idx, 1).Value = True) Then
                             dataModel.SetValue(idx, 1, 0)
                         End If
                     Next
@@ -574,7 +576,7 @@ Partial Public Class frmTorqueCurveMonitor
                     ' skipping rows marked -1. Other negative values change nothing.
                     For idx = 0 To .RowCount - 1
                         dataRow = Val(.Cells(idx, .ColumnCount - 1).Text)
-                        If dataRow <> -1 Then
+                        If dataRow >= 0 Then
                             Chart(0).ChartGroups(0).ChartData.Item(dataRow).Display = lineVisibleCheck(idx)
                             Chart(1).ChartGroups(0).ChartData.Item(dataRow).Display = lineVisibleCheck(idx)
                             Chart(2).ChartGroups(0).ChartData.Item(dataRow).Display = lineVisibleCheck(idx)
