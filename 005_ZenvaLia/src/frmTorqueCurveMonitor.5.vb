@@ -32,6 +32,8 @@ Partial Public Class frmTorqueCurveMonitor
         End Try
 
         If ioErr = 0 Then
+            Dim layoutSuspended As Boolean = False
+            Try
             Dim readLine As String
             Dim assignCnt As Integer
             Dim i, j, k, n As Integer
@@ -93,6 +95,7 @@ Partial Public Class frmTorqueCurveMonitor
                 Next k
             End If
             FpSpreadResult.SuspendLayout()
+            layoutSuspended = True
             If nIndex = 0 Then
                 Call assignListMakeCurve(sAssign)
             End If
@@ -351,11 +354,17 @@ Partial Public Class frmTorqueCurveMonitor
             FpSpreadResult.ResumeLayout(True)
             SR.Close()
             SR = Nothing
+            Catch ex As Exception
+                If layoutSuspended Then FpSpreadResult.ResumeLayout(True)
+                If SR IsNot Nothing Then SR.Close()
+                SR = Nothing
+                errFlag = 0
+            End Try
         Else
             errFlag = 0
         End If
 
-        ' The result is True on success and False when the file cannot be opened.
+        ' The result is True on success and False when the file cannot be opened or read.
         Return errFlag <> 0
     End Function
 
