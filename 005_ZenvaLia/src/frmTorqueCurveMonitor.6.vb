@@ -325,7 +325,7 @@ Partial Public Class frmTorqueCurveMonitor
                     Do
                         '----- タイムオーバーチェック -----
                         nowCnt = Environment.TickCount
-                        If iniCnt + 30000 < nowCnt Then
+                        If ((CLng(nowCnt) - iniCnt) And &HFFFFFFFFL) > 30000 Then
                             Exit Do
                         End If
 
@@ -367,7 +367,7 @@ Partial Public Class frmTorqueCurveMonitor
                             '----- モニタトルク角度データの取得 -----
                             resultArr = hnrTrqC.GetTrqAngDataArrayClone
 
-                            If (Not (resultArr Is Nothing)) And resultArr.Count() > 0 Then
+                            If (Not (resultArr Is Nothing)) AndAlso resultArr.Count() > 0 Then
                                 '----- モニタトルク角度データのインフォメーションの取得 -----
                                 trqInfo = hnrTrqC.GetTrcInfoClone
 
@@ -454,7 +454,7 @@ Partial Public Class frmTorqueCurveMonitor
                                 Next
                                 '最新データを取得するように構成
                                 resultArr = hnrTrqC.GetTrqAngDataArrayClone
-                                If (Not (resultArr Is Nothing)) And resultArr.Count() > 0 Then
+                                If (Not (resultArr Is Nothing)) AndAlso resultArr.Count() > 0 Then
                                     trqInfo = hnrTrqC.GetTrcInfoClone
                                 End If
                                 hnrTrqC = New mbTrqCurve(GL_System.Project(PIdx).Spindle(0).pMbHnr, 1)
