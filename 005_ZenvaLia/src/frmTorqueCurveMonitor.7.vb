@@ -428,6 +428,7 @@ Partial Public Class frmTorqueCurveMonitor
                 ''''Delete a bmp file
                 Call eraseFile(filen)
             Else
+                Call eraseFile(filen)
                 gMsgOut(32, "")
             End If
         End With
