@@ -161,11 +161,11 @@ Partial Public Class frmTraceArmControlerDataClear
                         ReleasePortBusy(GL_System.Project(Thread), 0)
                         LabelMoniCol.PauseBlink()
                         iRtn = PortError(iRtn, GL_System.Project(Thread).Spindle(0).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(Thread).Name)
-                        GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_X = 0
-                        GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_Y = 0
-                        GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_Z = 0
 
                         If iRtn = 1 Then
+                            GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_X = 0
+                            GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_Y = 0
+                            GL_System.Project(Thread).Spindle(0).TraceArmSysInfo.TCU_COORDINATE_OFFSET_DATA_Z = 0
                             '書込み後のデータコピー
                             gMsgOut(170, "")
                             For para_Idx = 0 To 98 Step 1
