@@ -90,10 +90,10 @@ Public Class frmTraceArmSystemSetup
             LabelMoniCol.PauseBlink()
             Call CheckPortBusy(GL_System.Project(PIdx), 0, "frmTraceArmSystemSetup-W")
             LabelMoniCol.StartBlink()
-            iRtn = _trs.ReadTraceArmSysInfo(GL_System.Project(PIdx).Spindle(0).SysPara.S_PRM_CODE_ADDRESS)
+            iRtn = _trs.ReadTraceArmSysInfo(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS)
             Call ReleasePortBusy(GL_System.Project(PIdx), 0)
             LabelMoniCol.PauseBlink()
-            If iRtn = 0 Then
+            If iRtn <> 1 Then
                 '---------------------
                 '-ポートエラー表示-
                 '---------------------
@@ -105,6 +105,7 @@ Public Class frmTraceArmSystemSetup
                 '----------------
                 '-押下可能にする-
                 '----------------
+                ProjectPortClose(GL_System.Project(PIdx), 0, True)
                 Call bottonEnable(True)
                 Exit Sub
             End If
@@ -128,6 +129,7 @@ Public Class frmTraceArmSystemSetup
             '----------------------
             iRtn = PortError(iRtn, GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS, GL_System.Project(PIdx).Name)
             If iRtn <> 1 Then
+                ProjectPortClose(GL_System.Project(PIdx), 0, True)
                 Call bottonEnable(True)
                 Exit Sub
             End If
@@ -143,6 +145,7 @@ Public Class frmTraceArmSystemSetup
                 .SetValue(0, 1, 0)
                 .SetValue(0, 2, 0)
             End With
+            ProjectPortClose(GL_System.Project(PIdx), 0, True)
             LabelMoniCol.StopBlink()
         End If
         Call bottonEnable(True)
