@@ -769,11 +769,11 @@ Public Class frmTraceJobParameterSetup
                 Job.JOB01_SEAQUENCE = cmbSequence.SelectedIndex
                 Job.Update = 1
             End If
-            If Job.JOB01_START_WAIT_TIME <> txtStartTime.Text Then
+            If txtStartTime.Text <> "" AndAlso Job.JOB01_START_WAIT_TIME <> txtStartTime.Text Then
                 Job.JOB01_START_WAIT_TIME = CInt(txtStartTime.Text)
                 Job.Update = 1
             End If
-            If Job.JOB01_JOB_END_TIME <> txtEndTime.Text Then
+            If txtEndTime.Text <> "" AndAlso Job.JOB01_JOB_END_TIME <> txtEndTime.Text Then
                 Job.JOB01_JOB_END_TIME = txtEndTime.Text
                 Job.Update = 1
             End If
@@ -958,14 +958,6 @@ Public Class frmTraceJobParameterSetup
                 End If
             Next
 
-            ' TraceJobPara is replaced here, before the ID area check below. The early exit on
-            ' that check leaves TraceJobUse, the Update flags and the edit flags as they were, but
-            ' not TraceJobPara.
-            CopyStructJobPara(wkJobPara, GL_System.Project(PIdx).Spindle(SIdx).TraceJobPara)
-
-            GL_System.Project(PIdx).Update = 1
-            GL_System.Project(PIdx).Spindle(SIdx).TraceJobUseUpdate = 1
-
             '使用可否チェック
             For iH = 0 To IDInfoAreaCount - 1
                 jobi = GL_System.Project(PIdx).Spindle(SIdx).IdInfo.IDInfoArea(iH).ID_AREA1_JOB - 1
@@ -987,6 +979,14 @@ Public Class frmTraceJobParameterSetup
                     End If
                 End If
             Next
+            ' TraceJobPara is replaced here, after the ID area check above. The early exit on
+            ' that check leaves TraceJobPara, TraceJobUse, the Update flags and the edit flags as
+            ' they were.
+            CopyStructJobPara(wkJobPara, GL_System.Project(PIdx).Spindle(SIdx).TraceJobPara)
+
+            GL_System.Project(PIdx).Update = 1
+            GL_System.Project(PIdx).Spindle(SIdx).TraceJobUseUpdate = 1
+
             ' Clone so later edits to wkJobUse do not change the committed use flags.
             GL_System.Project(PIdx).Spindle(SIdx).TraceJobUse = CType(wkJobUse.Clone(), Integer())
 
@@ -1120,7 +1120,7 @@ Public Class frmTraceJobParameterSetup
                     If chkV = False Then
                         FpSpread1_Sheet1.Cells(0, 2).Locked = True
                         FpSpread1_Sheet1.Cells(0, 2).CanFocus = False
-                        .SetValue(1, 2, 0)
+                        .SetValue(0, 2, 0)
                     End If
                 Else
                     ' This range starts at the combo column itself, unlike the locking branch,
@@ -1231,7 +1231,7 @@ DispDataUpdate:
             For iH = 0 To 99 - 1
                 If chJp.wkCHUse(iH) = 0 Then
 
-                    GL_System.Project(PIdx).Spindle(SIdx).JobPara.Job(iH).Init(iH)
+                    GL_System.Project(PIdx).Spindle(SIdx).TraceJobPara.Job(iH).Init(iH)
                     wkJobPara.Job(iH).Init(iH)
 
                 Else
