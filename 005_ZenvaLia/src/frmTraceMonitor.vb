@@ -388,6 +388,7 @@ Public Class frmTraceMonitor
         End If
 
         If ProjectPortOpen(GL_System.Project(PIdx), 0, True, False, False) Then
+          Try
 
             Application.DoEvents()
 
@@ -414,8 +415,7 @@ Public Class frmTraceMonitor
                     LabelMoniCol.PauseBlink()
                     CheckPortBusy(GL_System.Project(PIdx), 0, "frmTraceMonitor" & SIdx.ToString("00"))
                     LabelMoniCol.PauseBlink()
-                    Dim result As Integer = ArmPosData.ReadTraceArmSysInfo(GL_System.Project(PIdx).Spindle(0).SysPara.S_PRM_CODE_ADDRESS)
-                    ReleasePortBusy(GL_System.Project(PIdx), 0)
+                    Dim result As Integer = ArmPosData.ReadTraceArmSysInfo(GL_System.Project(PIdx).Spindle(SIdx).SysPara.S_PRM_CODE_ADDRESS)
                     LabelMoniCol.PauseBlink()
                     If result <> 0 Then
                         stsR = True
@@ -423,6 +423,8 @@ Public Class frmTraceMonitor
                     End If
                 Catch ex As Exception
 
+                Finally
+                    ReleasePortBusy(GL_System.Project(PIdx), 0)
                 End Try
             Next
             If stsR = False Then
@@ -436,6 +438,9 @@ Public Class frmTraceMonitor
 
             LabelMoniCol.StopBlink()
 
+          Finally
+            ProjectPortClose(GL_System.Project(PIdx), 0, True)
+          End Try
         End If
 
     End Sub
