@@ -36,7 +36,9 @@ Partial Public Class frmUpload
             End If
         End If
 
-        Call CheckOKEnable()
+        If GL_UserLevel = 2 Or GL_UserLevel = 3 Then
+            Call CheckOKEnable()
+        End If
     End Sub
 
     ''' <summary>
@@ -194,6 +196,8 @@ Partial Public Class frmUpload
         CheckBoxTraceArmSysInfo.Enabled = bl
         CheckBoxTraceJob.Enabled = bl
         CheckBoxSocketTray.Enabled = bl
+        CheckBoxMulti.Enabled = bl
+        CheckBoxPLC.Enabled = bl
     End Sub
 
     ''' <summary>
