@@ -813,7 +813,7 @@ Skip_TOOL_CHANGE:
                         End If
 
                         '-----Job Parameter: init target------------------
-                        If (Me.CheckBoxJob.Checked = False Or Me.CheckBoxTraceJob.Checked = False) Then
+                        If (Me.CheckBoxJob.Checked = False And Me.CheckBoxTraceJob.Checked = False) Then
                             For j = 0 To 98
                                 'Job Parameter
                                 prPrj.Spindle(i).JobPara.Job(j).Update = work_prPrjBack.Spindle(i).JobPara.Job(j).Update
