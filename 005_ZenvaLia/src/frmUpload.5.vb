@@ -46,7 +46,7 @@ Partial Class frmUpload
         If res <> 1 Then
             SetLogMessageSystemArea(GL_System.swLogMessage.Elapsed.ToString & " : " & sysPara.LogMessage)
             gOutPutLog("mbSysParam", "ReadSysParam", "ReadError")
-            Return CInt(sendToLoggerMethod = -1)
+            Return -1
         End If
 
         ' System info is read and written back only when ControllerType is 1 or more. A failed
@@ -658,7 +658,7 @@ Partial Class frmUpload
                 ret = uploadSpJob(spdl.SysPara.S_PRM_CODE_ADDRESS, spdl.JobPara, MasSpdl.JobUse)
 
                 ' there is return from uploadSp
-                If ret = 1 Or isUpploadJob Then
+                If ret = 1 Or (isUpploadJob And ret = 0) Then
                     If spdl.JobUseUpdate = 1 Then
                         ret = uploadSpJobBitmap(spdl.SysPara.S_PRM_CODE_ADDRESS, spdl.JobUse)
 
@@ -708,7 +708,7 @@ Partial Class frmUpload
             ret = uploadSpTraceJob(spdl, MasSpdl.TraceJobUse)
 
             ' there is return from uploadSp
-            If ret = 1 Or isUpploadTraceJob Then
+            If ret = 1 Or (isUpploadTraceJob And ret = 0) Then
                 ' Trace jobs follow the same rule as jobs. The bitmap is written only when
                 ' TraceJobUseUpdate is 1, and the previous copies are updated only after that
                 ' write returns 0.
