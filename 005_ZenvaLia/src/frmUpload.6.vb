@@ -32,10 +32,11 @@ Partial Public Class frmUpload
 
             ' ジョブ総数取得
             JobCnt = 0
-            ' JobCnt becomes the 1-based number of the highest job marked Update. For example,
-            ' marks at index 4 and 10 give JobCnt = 11; with no mark it stays 0.
+            ' JobCnt becomes the 1-based number of the highest job that the loop below writes. For
+            ' example, marks at index 4 and 10 give JobCnt = 11; with no mark and the clear flag
+            ' False it stays 0, and with the clear flag True it is 99.
             For i As Integer = 0 To 98
-                If .Job(i).Update = 1 Then
+                If .Job(i).Update = 1 Or spdl.TraceArmSysInfo.TCU_OFFSET_DATA_CLEAR_FLAG = True Then
                     JobCnt = i + 1
                 End If
             Next i
