@@ -40,8 +40,10 @@ Public Class frmWaveAnalyzer
         CheckBox_Cordless.Enabled = False
         If ProjectPortOpen(GL_System.Project(PIdx), False, True) Then
             _uctShanViewModel.SetupMbHnr2K(GL_System.Project(PIdx).Spindle(0).pMbHnr, SIdx + 1, _trqDecPoint)
-            ' Spindle is set to 101 here whatever the Cordless box says.
-            _uctShanViewModel.ShanModel.MbHnr2KShan.Spindle = 101
+            ' Spindle is set to 101 here only when the Cordless box is checked.
+            If CheckBox_Cordless.Checked Then
+                _uctShanViewModel.ShanModel.MbHnr2KShan.Spindle = 101
+            End If
             _uctShanViewModel.ShanModel.MbHnr2KShan.GetShanSettings(Nothing, 0, 0)
 
             ' The port is released right after the read; only monitoring keeps it open.
