@@ -47,6 +47,7 @@ Public Class uctIdJobChSelector
         Else
             If skind = SheetKind.NONE Then
                 '新たに作る必要がなくて、まだ作り変えたことがない場合スルー
+                FpSpread1.ResumeLayout(True)
                 Exit Sub
             End If
         End If
