@@ -88,9 +88,9 @@ Public Class uctParaSetting
                 End If
 
                 'パラメータシートのアクセス用の、セルタイプと初期値データを取得します。
-                If IsNothing(tmpCellType.GetEditorValue) = False Then
+                If IsNothing(tmpLinkCell.Value) = False Then
 
-                    spdDataModel.SetValue(0, 0, tmpCellType.GetEditorValue.ToString)
+                    spdDataModel.SetValue(0, 0, tmpLinkCell.Value.ToString)
 
                 End If
 
@@ -241,7 +241,7 @@ Public Class uctParaSetting
 
         ' An empty string also equals Nothing here, so it re-checks the value already in the cell.
         If sVal = Nothing Then
-            sVal = Me.spdDataModel.GetValue(0, 0).ToString
+            sVal = Convert.ToString(Me.spdDataModel.GetValue(0, 0))
         End If
 
         Dim dblTemp As Double
