@@ -672,7 +672,7 @@ Public Class mbResultArea
 			For ind = &H30 To arr.Length - 1 Step +1
 				If (arr(ind) > 2) Then
 					If (bitarr(arr(ind) - 1) > 0) Then
-						iixx = bitarr(ind) - 1
+						iixx = bitarr(arr(ind) - 1) - 1
 						If (iixx < regsz) Then
 							kkxx = 643
 							pData.ExMF(2, kkxx).Value += CUShort(1 << (iixx Mod 16))
@@ -744,7 +744,7 @@ Public Class mbResultArea
 			For ind = &H30 To arr.Length - 1 Step +1
 				If (arr(ind) > 2) Then
 					If (bitarr(arr(ind) - 1) > 0) Then
-						iixx = bitarr(ind) - 1
+						iixx = bitarr(arr(ind) - 1) - 1
 						If (iixx < regsz) Then
 							kkxx = 647
 							pData.ExMF(2, kkxx).Value += CUShort(1 << (iixx Mod 16))
@@ -813,7 +813,7 @@ Public Class mbResultArea
 			For ind = &H30 To arr.Length - 1 Step +1
 				If (arr(ind) > 2) Then
 					If (bitarr(arr(ind) - 1) > 0) Then
-						iixx = bitarr(ind) - 1
+						iixx = bitarr(arr(ind) - 1) - 1
 						If (iixx < regsz) Then
 							kkxx = 651
 							pData.ExMF(2, kkxx).Value += CUShort(1 << (iixx Mod 16))
