@@ -183,14 +183,17 @@ Public Class mbSocketTray
 
         If Me.WaitCoilFlagOff(id, 352) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If Me.WriteCoilFlagOn(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SOCKET_TRAY_AREA")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If Me.WaitCoilFlagOff(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLEAR_SOCKET_TRAY_AREA")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
 
