@@ -141,10 +141,12 @@ Public Class Hnr2KTests
 
     ''' <summary>
     ''' Job: read and write program parameters of one channel; a channel out of 1..100 is refused.
+    ''' Writing channel 3 leaves the easy pulse settings of channel 1 as the controller holds them.
     ''' </summary>
     <Fact>
     Public Sub ProgramParameters()
         WithController(Sub(hnr, reg)
+                           reg.ExMF(&H25, &H9B70).Value = 2
                            Dim pp As New mbProgParam(hnr, False, ID)
                            Assert.Equal(mbStsCheck.PARAM_ERR, pp.ReadProgParam(ID, 0))
                            Assert.Equal(mbStsCheck.NOT_READ, pp.WriteProgParam(3))
@@ -155,6 +157,8 @@ Public Class Hnr2KTests
                            Dim back As New mbProgParam(hnr, False, ID)
                            Assert.Equal(1, back.ReadProgParam(ID, 3))
                            Assert.Equal("CH-THREE", back.Item.ChannelName.TrimEnd(ControlChars.NullChar))
+                           Assert.Equal(1, back.ReadProgParam(ID, 1))
+                           Assert.Equal(2, back.Item.EasyPulseMode)
                        End Sub)
     End Sub
 
@@ -498,6 +502,8 @@ Public Class Hnr2KTests
             Assert.Equal(&HFF9CUS, hnr.GetMbRegister(ID).HReg(1).Value)
             Assert.Equal(-100L, hnr.ConvHRegToSLong(ID, 0))
             Assert.Equal(4294967196L, hnr.ConvHRegToULong(ID, 0))
+            hnr.ConvLongToHReg(ID, 2, -40000)
+            Assert.Equal(-40000L, hnr.ConvHRegToSLong(ID, 2))
             hnr.ConvLongToExMF(ID, 1, 2, 70000)
             Assert.Equal(70000L, hnr.ConvExMFToSLong(ID, 1, 2))
         End Using
