@@ -164,18 +164,19 @@ Partial Public Class mbStatistics
             Return ret
         End If
 
-        ' Coil 83 stays on while the clear runs. Coil 83 is released only after coil 335 reads
-        ' back off.
+        ' Coil 83 stays on while the clear runs, and is released also when the clear fails.
         If WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
         End If
         If WriteCoilFlagOn(id, COIL_STAT_ALL_CLEAR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_STAT_ALL_CLEAR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, COIL_STAT_ALL_CLEAR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_STAT_ALL_CLEAR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
