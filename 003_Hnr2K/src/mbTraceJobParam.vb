@@ -272,19 +272,22 @@ Inherits mbStsCheck
             Return 0
         End If
 
-        ' Any failure after COIL_LOCK is set returns 0 with the lock still on.
+        ' Any failure after COIL_LOCK is set releases it before returning 0.
         If Me.WaitCoilFlagOff(id, COIL_WRITE_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_TRACE_POSITION")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         If Me.WriteCoilFlagOn(id, COIL_CLEAR_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_CLEAR_TRACE_POSITION")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         If Me.WaitCoilFlagOff(id, COIL_CLEAR_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLEAR_TRACE_POSITION")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
@@ -292,11 +295,13 @@ Inherits mbStsCheck
         ' for positions.
         If Me.WriteCoilFlagOn(id, COIL_WRITE_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_TRACE_POSITION")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         If Me.WaitCoilFlagOff(id, COIL_WRITE_TRACE_POSITION) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_TRACE_POSITION")
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
