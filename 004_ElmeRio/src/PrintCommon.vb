@@ -387,10 +387,12 @@ Module PrintCommon
                     Exit For
                 End If
                 'データ
+                Dim fnt As New Font(FontName, getFontSize(HeaderF(crrNo - 1)), FontStyle.Bold Or FontStyle.Underline)
                 GraphEvt.Graphics.DrawString(cols(1),
-                    New Font(FontName, getFontSize(HeaderF(crrNo - 1)), FontStyle.Bold Or FontStyle.Underline),
+                    fnt,
                     BrushBlk,
                     getPointF(HeaderX(crrNo - 1), HeaderY(crrNo - 1)))
+                fnt.Dispose()
                 ' CurrY follows the last header row read, not the lowest one, so header rows need
                 ' to be in ascending Y order.
                 CurrY = HeaderY(crrNo - 1)
@@ -399,10 +401,12 @@ Module PrintCommon
             '印刷用日付時刻(mm）
             Dim dataStr As String = FormatDateTime(PrintDate, DateFormat.LongDate) _
                                 & " " & FormatDateTime(PrintDate, DateFormat.ShortTime)
+            Dim fntDate As New Font(FontName, getFontSize(FontSizeS), FontStyle.Underline)
             GraphEvt.Graphics.DrawString("PRINT DATE - " & dataStr,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Underline),
+              fntDate,
               BrushBlk,
               getPointF(DateTimeX, DateTimeY))
+            fntDate.Dispose()
             ' With header rows up to id 7, the rule sits at 200 + 80 = 280, which becomes
             ' ItemTopY.
             CurrY += 80
@@ -431,10 +435,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(title) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Bold Or FontStyle.Underline)
             GraphEvt.Graphics.DrawString(title,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Bold Or FontStyle.Underline),
+              fnt,
               BrushBlk,
               getPointF(CurrX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -446,10 +452,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(name) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(name,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(CurrX + NameX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -459,10 +467,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(val) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(val,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(CurrX + ValueX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -573,10 +583,12 @@ Module PrintCommon
             Dim pageData As String = ((CurrPage - 1) Mod (LastPage / iMax)) + 1
             pageData = "YPage " & pageData & "/" & (LastPage / iMax).ToString()
             pageData += " : (XPage " & (pCrrSide + 1) & "/" & iMax & ")"
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(pageData,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(lineLen / 2.0 - 100.0, topY + 25.0))
+            fnt.Dispose()
         End If
     End Sub
     '-----------------------------------------
@@ -663,6 +675,7 @@ Module PrintCommon
         lineLen = PaperWidth - LeftMargin - RightMargin
         ' The measured width is scaled by 10 so it matches lineLen and the other coordinates.
         fntWidth = GraphEvt.Graphics.MeasureString(stFind, tgtFont).Width * 10
+        tgtFont.Dispose()
         ' Assumes every byte prints at the same width, as in a fixed-pitch font. A 200-byte title
         ' measuring 3000 on an 1800-wide line gives Int(200 * 1800 / 3000) = 120 bytes per piece.
         If fntWidth > 0 Then
