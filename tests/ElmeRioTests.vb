@@ -142,6 +142,27 @@ Public Class ElmeRioTests
         End Try
     End Sub
 
+    ' Pages of a one-row table under a title of 40 six-byte columns.
+    Private Shared Function TitlePages(ByVal column As Func(Of Integer, String)) As Integer
+        Dim title As String = String.Concat(Enumerable.Range(0, 40).Select(column))
+        Dim path As String = WritePrintFile({"15," & title, "16," & title})
+        Dim frm As ElmeRio.frmPreview = Show(path)
+        Try
+            Return Preview(frm).PageCount
+        Finally
+            Close(frm, path)
+        End Try
+    End Function
+
+    ' A wide title with single spaces is cut where the paper ends: no more sides than the same
+    ' width cut at double spaces.
+    <Xunit.Fact>
+    Public Sub WideTitleWithSingleSpacesIsSplitIntoSides()
+        Dim cutAtDoubleSpaces As Integer = TitlePages(Function(c) "CO" & c.ToString("00") & "  ")
+        Xunit.Assert.True(cutAtDoubleSpaces >= 2)
+        Xunit.Assert.InRange(TitlePages(Function(c) "COL" & c.ToString("00") & " "), 2, cutAtDoubleSpaces)
+    End Sub
+
     <Xunit.Fact>
     Public Sub PrintWithoutPrinterLeavesItUnprinted()
         ' Printing goes through the PrintDocument; where no printer is installed it refuses and

@@ -485,6 +485,20 @@ Public Class Hnr2KTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Job: the torque and angle monitor's check value, signed over two registers, low word first.
+    ''' </summary>
+    <Fact>
+    Public Sub TorqueAndAngleCheckValue()
+        WithController(Sub(hnr, reg)
+                           reg.HReg(mbHnr2K.HOLD_CHECK_VALUE).Value = &HFA24
+                           reg.HReg(mbHnr2K.HOLD_CHECK_VALUE + 1).Value = &HFFFF
+                           Dim ta As New mbTrqAndAng(hnr, ID)
+                           Assert.Equal(mbStsCheck.OK, ta.ReadCheckValue(ID))
+                           Assert.Equal(-1500L, ta.CheckValue)
+                       End Sub)
+    End Sub
+
 #End Region
 
 
