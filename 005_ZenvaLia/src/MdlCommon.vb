@@ -454,7 +454,7 @@ Module MdlCommon
                     File.Delete(fnm)
                 Catch ex As Exception
                     Thread.Sleep(100)
-                    tmp = My.Computer.Clock.TickCount - st
+                    tmp = CInt((CLng(My.Computer.Clock.TickCount) - st) And &HFFFFFFFFL)
                     If tmp > 2000 Then
                         Exit While
                     End If

@@ -1755,7 +1755,7 @@ Ende:
 
                         ' Give up after 30 s of TickCount milliseconds. ThreadReq is then still 1
                         ' and becomes -11 below.
-                        If (startTime + 30000) < currentTime Then
+                        If ((CLng(currentTime) - startTime) And &HFFFFFFFFL) > 30000 Then
                             Exit Do
                         End If
 
@@ -1829,7 +1829,7 @@ Ende:
                         currentTime = Environment.TickCount
 
                         ' Same 30 s retry as request 1, with the time check wrapping each attempt.
-                        If (startTime + 30000) >= currentTime Then
+                        If ((CLng(currentTime) - startTime) And &HFFFFFFFFL) <= 30000 Then
                             If GL_System.Project(PIdx).Spindle(0).OpenFlag = True Then
                                 LabelMoniCol.PauseBlink()
 
