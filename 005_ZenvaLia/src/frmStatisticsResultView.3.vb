@@ -187,7 +187,7 @@ Partial Public Class frmStatisticsResultView
 
     ''' <summary>
     ''' Only the first field of the first line is compared, trimmed, with Type. Any open failure
-    ''' returns False, and only error 57 shows a message.
+    ''' returns False, and only errors 53 and 57 show a message.
     ''' </summary>
     Public Function CsvFileCheck(ByVal FNm As String, ByVal Type As String) As Boolean
 
@@ -203,7 +203,7 @@ Partial Public Class frmStatisticsResultView
         Try
             InFileStr = New StreamReader(FNm, System.Text.Encoding.Default)
         Catch ex As Exception
-            If Err.Number = 57 Then
+            If Err.Number = 53 Or Err.Number = 57 Then
                 gMsgOut(60, "") 'ファイルが読み込み専用です。指定場所の設定を再確認してください。
             End If
             Exit Function
