@@ -202,6 +202,32 @@ Public Class PrintTests
     End Sub
 
     ''' <summary>
+    ''' File > Print with two jobs chosen: the VIN row has its caption and a value for each job,
+    ''' as the other rows do.
+    ''' </summary>
+    <Fact>
+    Public Sub PrintsTheJobParameters_WithTheVinRowCaptioned()
+        NewProject("P1")
+        GL_System.Project(0).Spindle(0).JobUse(0) = 1
+        GL_System.Project(0).Spindle(0).JobUse(1) = 1
+        m_Answer = Sub(f)
+                       Dim frm As frmPrint = CType(f, frmPrint)
+                       frm.RadioButtonJobParameter.Checked = True
+                       frm.FpSpread_SheetJOB.Cells(1, 1).Value = True
+                       frm.FpSpread_SheetJOB.Cells(2, 1).Value = True
+                       frm.OK_Button.PerformClick()
+                   End Sub
+        m_Main.FILEMENU_PRINT.PerformClick()
+        Assert.Empty(m_Faults)
+
+        Dim shown As Shown = Assert.Single(m_Shown)
+        Dim jobNo As String = shown.Rows.First(Function(r) r.StartsWith("15,  JOB NO"))
+        Dim vin As String = shown.Rows(shown.Rows.IndexOf(jobNo) + 2)
+        Assert.StartsWith("16,  VIN NO", vin)
+        Assert.Equal(jobNo.Length, vin.Length)
+    End Sub
+
+    ''' <summary>
     ''' File > Print layout shows the current settings and keeps the paper and orientation
     ''' chosen; the next print's preview lays its pages out on them.
     ''' </summary>

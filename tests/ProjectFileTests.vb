@@ -575,4 +575,12 @@ Public Class ProjectFileTests
         Assert.Equal({0, 1, 2, 3}, MdlHNRCommon.Sort3D(k1, 0, k2, 0, k3, 0, {2, 2, 1}))
     End Sub
 
+    <Fact>
+    Public Sub Sort3D_OrdersNumbersWithDecimalsAndSignsByValue()
+        ' (the result screens' numeric keys: result values such as torques)
+        Dim k1() As String = {"12", "1.5", "-3", "-5", "7"}
+        Dim none() As String = {"", "", "", "", ""}
+        Assert.Equal({3, 2, 1, 4, 0}, MdlHNRCommon.Sort3D(k1, 0, none, 0, none, 0, {2, 2, 2}))
+    End Sub
+
 End Class
