@@ -119,11 +119,11 @@ Partial Public Class frmProgramParameterSetup
                 Me.FpSpread1.SuspendLayout()
                 For ch As Integer = 0 To 98
                     If dlg.selCopyCH(ch) = frmVariousParameterCopy.selData.ByCopyTo Then
-                        ' Styles are copied from row 0 over RowCount - 1 rows. Values are copied
+                        ' Styles are copied from row 0 over all RowCount rows. Values are copied
                         ' from row 2 to the last row, so the channel name row travels with the
                         ' values. The source is the clicked column: clicking column 5 gives CHIdx
                         ' 3, and 3 + 3 - 1 = 5.
-                        spdStyleModelSheet.Copy(0, 3 + dlg.CHIdx - 1, 0, 3 + ch, FpSpread1_Sheet1.RowCount - 1, 1)
+                        spdStyleModelSheet.Copy(0, 3 + dlg.CHIdx - 1, 0, 3 + ch, FpSpread1_Sheet1.RowCount, 1)
                         spdDataModelSheet.Copy(2, 3 + dlg.CHIdx - 1, 2, 3 + ch, FpSpread1_Sheet1.RowCount - 2, 1)
                         Me.wkChUse(ch) = 1
                         ' Clearing iChannel lets the copied channel appear in the quick-edit list
