@@ -276,6 +276,49 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
+    ''' A program file of the older version (.plc) read back keeps all its comments: once a comment
+    ''' edit is dropped (message 44, Yes), the sheet shows the file's comments again.
+    ''' </summary>
+    <Fact>
+    Public Sub OlderPlcFileKeepsItsComments()
+        Dim main As frmMdiMain = StartProgram(FreePort())
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "plcladder_" & Guid.NewGuid.ToString("N") & ".plc")
+        Using ans As New MsgAnswer
+            Try
+                Dim frm As frmPlcLadder = OpenLadder(main)
+                frm.FpSpread_CmtExtInp.Cells(0, 1).Value = "Start"
+                frm.FpSpread_CmtExtInp.Cells(1, 1).Value = "Stop"
+                Dim data As MdlHNRHeader.STR_PLCLADDER_DATA = GL_System.Project(0).Spindle(0).PlcData.DeepCopy
+                CallPrivate(frm, "SheetIOAssign_Save", file)
+                For Each name As String In {"SavePlcTimerSetVal", "SheetCmt_Save", "SheetLadder_Save"}
+                    CallPrivate(frm, name, data, file)
+                Next
+                frm.Close()
+                Pump()
+
+                Dim frm2 As frmPlcLadder = OpenLadder(main)
+                ' btnFileRead_Click once the file is chosen
+                CallPrivate(frm2, "frmPlcLadder_ShowInit", file, False)
+                frm2.TabControlTop1.SelectedTab = frm2.CommentTab
+                Pump()
+                frm2.FpSpread_CmtExtInp.Cells(2, 1).Value = "Edit"
+                frm2.FpSpread_CmtExtInp.ActiveRowIndex = 2
+                frm2.FpSpread_CmtExtInp.ActiveColumnIndex = 1
+                frm2.FpSpreadCmtExtInp.EditMode = True
+                frm2.FpSpreadCmtExtInp.EditMode = False
+                frm2.TabControlTop1.SelectedTab = frm2.LadderTab
+                Pump()
+                Assert.True(ans.Shown(44))
+                Assert.Equal("Start", frm2.FpSpread_CmtExtInp.Cells(0, 1).Text)
+                Assert.Equal("Stop", frm2.FpSpread_CmtExtInp.Cells(1, 1).Text)
+            Finally
+                CloseAll(main)
+                IO.File.Delete(file)
+            End Try
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' A parallel branch (IN01 or not IN02) converts to the controller's command, and the
     ''' program's own recovery draws that command back into the same ladder.
     ''' </summary>
