@@ -449,6 +449,10 @@ Public Class MonitorTests
             frm.ButtonCurveRead.PerformClick()
             Assert.True(PumpUntil(Function() points() = 3))
             Pump(300)
+            ' ticking the row's select box keeps it ticked
+            ClickCell(frm.FpSpreadResult, 0, 1)
+            Pump()
+            Assert.True(CBool(sheet.Cells(0, 1).Value))
 
             Dim path As String = IO.Path.Combine(dir, "history.csv")
             Assert.True(CBool(CallPrivate(frm, "fileWriteCurveData", {path})))

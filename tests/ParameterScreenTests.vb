@@ -786,6 +786,23 @@ Public Class ParameterScreenTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' A trace job whose start time the user clears: OK keeps the start time the job had.
+    ''' </summary>
+    <Fact>
+    Public Sub TraceJobKeepsItsStartTimeWhenTheFieldIsCleared()
+        NewTraceArmProject(Sub() GL_System.Project(0).Spindle(0).TraceJobUse(0) = 1)
+        Dim frm As frmTraceJobParameterSetup = OpenFromTree(Of frmTraceJobParameterSetup)(34, 32)
+        Find(Of ComboBox)(frm, "comboSelectJOBNo").SelectedIndex = 0
+        Pump()
+        Dim startTime As TextBox = Find(Of TextBox)(frm, "txtStartTime")
+        Dim shown As String = startTime.Text
+        startTime.Text = ""
+        Find(Of Button)(frm, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(shown, CStr(GL_System.Project(0).Spindle(0).TraceJobPara.Job(0).JOB01_START_WAIT_TIME))
+    End Sub
+
 #End Region
 
 End Class
