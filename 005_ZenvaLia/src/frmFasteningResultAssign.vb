@@ -621,9 +621,8 @@ Public Class frmFasteningResultAssign
         GL_System.Project(PIdx).Spindle(SIdx).frmFasteningResultAssign_Edit = True
 
         startRow = 0
-        endRow = 0
-        ' With no OUT1 selection, the range is row 0 alone. A multi-row selection in IN1 replaces
-        ' the end row of the range.
+        endRow = -1
+        ' With no OUT1 selection, the range is empty.
         r = FpSpread_SheetOUT1.GetSelection(0)
         If r IsNot Nothing Then
             startRow = r.Row
@@ -634,7 +633,6 @@ Public Class frmFasteningResultAssign
         r = FpSpread_SheetIN1.GetSelection(0)
         If r IsNot Nothing AndAlso r.RowCount > 1 Then
             currentRow = r.Row
-            endRow = r.Row + r.RowCount - 1
         Else
             currentRow = FpSpread_SheetIN1.ActiveRowIndex
         End If
