@@ -57,7 +57,7 @@ Partial Public Class frmFieldBusIOAssign
         End If
     End Sub
     Private Sub FpSpreadFieldbusOUT_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles FpSpreadFieldbusOUT.KeyUp
-        If e.Shift = True Then
+        If e.Shift = True OrElse e.KeyCode = Keys.ShiftKey Then
             bolShift = False
         End If
         If e.Control = True Then
