@@ -363,7 +363,7 @@ Partial Public Class frmFieldBusIOAssign
                 Case 1
                     'Device Net
 
-                    If TextBox_Devicenet_MacID.Text = "" Or IsNumeric(TextBox_Devicenet_MacID.Text) = False Then
+                    If TextBox_Devicenet_MacID.Text = "" Or Integer.TryParse(TextBox_Devicenet_MacID.Text, iMacId) = False Then
                         gMsgOut(3, "")
                         TextBox_Devicenet_MacID.Focus()
                         '戻り値の設定追加 2016/01/21
@@ -389,7 +389,7 @@ Partial Public Class frmFieldBusIOAssign
                 Case 2
                     'Profibus
 
-                    If TextBox_Profibus_NodeAdr.Text = "" Or IsNumeric(TextBox_Profibus_NodeAdr.Text) = False Then
+                    If TextBox_Profibus_NodeAdr.Text = "" Or Integer.TryParse(TextBox_Profibus_NodeAdr.Text, iMacId) = False Then
                         gMsgOut(3, "")
                         TextBox_Profibus_NodeAdr.Focus()
                         '戻り値の設定追加 2016/01/21
@@ -404,7 +404,7 @@ Partial Public Class frmFieldBusIOAssign
                     End If
                 Case 3
                     'CC-Link
-                    If TextBox_CCLink_StationNum.Text = "" Or IsNumeric(TextBox_CCLink_StationNum.Text) = False Then
+                    If TextBox_CCLink_StationNum.Text = "" Or Integer.TryParse(TextBox_CCLink_StationNum.Text, iMacId) = False Then
                         gMsgOut(3, "")
                         TextBox_CCLink_StationNum.Focus()
                         '戻り値の設定追加 2016/01/21
@@ -428,7 +428,7 @@ Partial Public Class frmFieldBusIOAssign
 
                 Case 4
                     'EtherNet/IP
-                    If TextBox_EthernerIP_Address.Text = "" Or IsNumeric(TextBox_EthernerIP_Address.Text) = False Then
+                    If TextBox_EthernerIP_Address.Text = "" Or Integer.TryParse(TextBox_EthernerIP_Address.Text, iMacId) = False Then
                         gMsgOut(3, "")
                         TextBox_EthernerIP_Address.Focus()
                         '戻り値の設定追加 2016/01/21
@@ -445,7 +445,7 @@ Partial Public Class frmFieldBusIOAssign
 
                 Case 5
                     'Profi-net
-                    If TextBox_ProfiNet_Address.Text = "" Or IsNumeric(TextBox_ProfiNet_Address.Text) = False Then
+                    If TextBox_ProfiNet_Address.Text = "" Or Integer.TryParse(TextBox_ProfiNet_Address.Text, iMacId) = False Then
                         gMsgOut(3, "")
                         TextBox_ProfiNet_Address.Focus()
                         '戻り値の設定追加 2016/01/21
