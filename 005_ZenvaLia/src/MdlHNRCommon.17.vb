@@ -47,7 +47,7 @@ Partial Module MdlHNRCommon
 
         'INIファイル形式以外で読み込まれた場合、INI形式にする
 
-        If (Path.GetFileName(Pro.iniFile.FILE_FILEDIRECTORY).Substring(0, 6) <> "*INIT*") Then
+        If Not Path.GetFileName(Pro.iniFile.FILE_FILEDIRECTORY).StartsWith("*INIT*", StringComparison.Ordinal) Then
             ' Reached only when the file name does not start with "*INIT*". For such a name the
             ' sub returns without writing, without any message and without changing the cursor.
             Try
