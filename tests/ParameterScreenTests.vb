@@ -505,6 +505,53 @@ Public Class ParameterScreenTests
     End Sub
 
     ''' <summary>
+    ''' Job 1, called by an ID info area, taken off in Add/Delete: OK refuses with message 87, and
+    ''' job 1 stays in the project with its parameters.
+    ''' </summary>
+    <Fact>
+    Public Sub JobCalledByAnIDAreaIsNotRemovedAndKeepsItsParameters()
+        NewProject()
+        Dim frm As frmJobParameterSetup = OpenFromTree(Of frmJobParameterSetup)(12)
+        m_Steps.Enqueue(Function()
+                            Dim dlg As frmVariousParameterNew = Dialog(Of frmVariousParameterNew)()
+                            If dlg Is Nothing Then Return False
+                            TickNumber(dlg, 1)
+                            Find(Of Button)(dlg, "OK_Button").PerformClick()
+                            Return True
+                        End Function)
+        frm.Btn_AddDel.PerformClick()
+        Pump()
+        TypeIntoCell(frm.FpSpread, 2, 3, "FRONT")
+        frm.OK_Button.PerformClick()
+        Pump()
+
+        ' ID info area 1 calls job 1: the first item after "no setting" in the job list
+        Dim ids As frmIDAreaAssign = OpenFromTree(Of frmIDAreaAssign)(28)
+        Dim spread As FarPoint.Win.Spread.FpSpread = Find(Of FarPoint.Win.Spread.FpSpread)(ids, "SpreadIDInfo")
+        TypeIntoCell(spread, 0, 0, "ID0000000000000000000000000000000000".Substring(0, Math.Max(intS_PRM_ID_POSITIONLength, 2)))
+        spread.ActiveSheet.SetValue(0, 3, 1)
+        Find(Of Button)(ids, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(1, GL_System.Project(0).Spindle(0).IdInfo.IDInfoArea(0).ID_AREA1_JOB)
+
+        m_Messages.Clear()
+        m_Steps.Enqueue(Function()
+                            Dim dlg As frmVariousParameterNew = Dialog(Of frmVariousParameterNew)()
+                            If dlg Is Nothing Then Return False
+                            Find(Of FarPoint.Win.Spread.FpSpread)(dlg, "FpSpread").ActiveSheet.SetValue(1, 1, False)
+                            Find(Of Button)(dlg, "OK_Button").PerformClick()
+                            Return True
+                        End Function)
+        frm.Btn_AddDel.PerformClick()
+        Pump()
+        frm.OK_Button.PerformClick()
+        Pump()
+        Assert.Equal(String.Format(gMsgBoxData(87).Split(","c)(4), 1), m_Messages.Last)
+        Assert.Equal(1, GL_System.Project(0).Spindle(0).JobUse(0))
+        Assert.Equal("FRONT", GL_System.Project(0).Spindle(0).JobPara.Job(0).JOB01_JOB_NAME)
+    End Sub
+
+    ''' <summary>
     ''' The fieldbus screen lists its four kinds of signals; an internal input bit assigned to the
     ''' input map and a one-word output datum assigned to the output map come back as assigned
     ''' when the screen is opened again after OK.
