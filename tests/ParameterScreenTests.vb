@@ -288,6 +288,22 @@ Public Class ParameterScreenTests
     End Sub
 
     ''' <summary>
+    ''' A byte length typed with a decimal point is refused with message 3 at OK; the stored
+    ''' length stays.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldbusByteLengthWithADecimalPointIsRefused()
+        NewProject()
+        Dim frm As frmFieldBusIOAssign = OpenFromTree(Of frmFieldBusIOAssign)(27)
+        Dim before As Integer = GL_System.Project(0).Spindle(0).SysPara.S_PRM_FIELD_IN_BYTE_LENGTH
+        Find(Of TextBox)(frm, "TextBoxInByteLen").Text = "8.5"
+        Find(Of Button)(frm, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(gMsgBoxData(3).Split(","c)(4), m_Messages.Last)
+        Assert.Equal(before, GL_System.Project(0).Spindle(0).SysPara.S_PRM_FIELD_IN_BYTE_LENGTH)
+    End Sub
+
+    ''' <summary>
     ''' The listed screens (a Lite project's) show the captions the database gives their Load: titles,
     ''' ToolsNet's check box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
     ''' button heading a channel of the program parameters, and the ladder window's OK and Close buttons.
