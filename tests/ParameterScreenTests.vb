@@ -288,6 +288,22 @@ Public Class ParameterScreenTests
     End Sub
 
     ''' <summary>
+    ''' A byte length typed with a decimal point is refused with message 3 at OK; the stored
+    ''' length stays.
+    ''' </summary>
+    <Fact>
+    Public Sub FieldbusByteLengthWithADecimalPointIsRefused()
+        NewProject()
+        Dim frm As frmFieldBusIOAssign = OpenFromTree(Of frmFieldBusIOAssign)(27)
+        Dim before As Integer = GL_System.Project(0).Spindle(0).SysPara.S_PRM_FIELD_IN_BYTE_LENGTH
+        Find(Of TextBox)(frm, "TextBoxInByteLen").Text = "8.5"
+        Find(Of Button)(frm, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(gMsgBoxData(3).Split(","c)(4), m_Messages.Last)
+        Assert.Equal(before, GL_System.Project(0).Spindle(0).SysPara.S_PRM_FIELD_IN_BYTE_LENGTH)
+    End Sub
+
+    ''' <summary>
     ''' The listed screens (a Lite project's) show the captions the database gives their Load: titles,
     ''' ToolsNet's check box, the socket tray's labels, the trace arm screens' OK button and sheet tab, and the copy
     ''' button heading a channel of the program parameters, and the ladder window's OK and Close buttons.
@@ -502,6 +518,53 @@ Public Class ParameterScreenTests
         frm.OK_Button.PerformClick()
         Pump()
         Assert.Equal({1, 1, 1}, GL_System.Project(0).Spindle(0).JobUse.Take(3).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Job 1, called by an ID info area, taken off in Add/Delete: OK refuses with message 87, and
+    ''' job 1 stays in the project with its parameters.
+    ''' </summary>
+    <Fact>
+    Public Sub JobCalledByAnIDAreaIsNotRemovedAndKeepsItsParameters()
+        NewProject()
+        Dim frm As frmJobParameterSetup = OpenFromTree(Of frmJobParameterSetup)(12)
+        m_Steps.Enqueue(Function()
+                            Dim dlg As frmVariousParameterNew = Dialog(Of frmVariousParameterNew)()
+                            If dlg Is Nothing Then Return False
+                            TickNumber(dlg, 1)
+                            Find(Of Button)(dlg, "OK_Button").PerformClick()
+                            Return True
+                        End Function)
+        frm.Btn_AddDel.PerformClick()
+        Pump()
+        TypeIntoCell(frm.FpSpread, 2, 3, "FRONT")
+        frm.OK_Button.PerformClick()
+        Pump()
+
+        ' ID info area 1 calls job 1: the first item after "no setting" in the job list
+        Dim ids As frmIDAreaAssign = OpenFromTree(Of frmIDAreaAssign)(28)
+        Dim spread As FarPoint.Win.Spread.FpSpread = Find(Of FarPoint.Win.Spread.FpSpread)(ids, "SpreadIDInfo")
+        TypeIntoCell(spread, 0, 0, "ID0000000000000000000000000000000000".Substring(0, Math.Max(intS_PRM_ID_POSITIONLength, 2)))
+        spread.ActiveSheet.SetValue(0, 3, 1)
+        Find(Of Button)(ids, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(1, GL_System.Project(0).Spindle(0).IdInfo.IDInfoArea(0).ID_AREA1_JOB)
+
+        m_Messages.Clear()
+        m_Steps.Enqueue(Function()
+                            Dim dlg As frmVariousParameterNew = Dialog(Of frmVariousParameterNew)()
+                            If dlg Is Nothing Then Return False
+                            Find(Of FarPoint.Win.Spread.FpSpread)(dlg, "FpSpread").ActiveSheet.SetValue(1, 1, False)
+                            Find(Of Button)(dlg, "OK_Button").PerformClick()
+                            Return True
+                        End Function)
+        frm.Btn_AddDel.PerformClick()
+        Pump()
+        frm.OK_Button.PerformClick()
+        Pump()
+        Assert.Equal(String.Format(gMsgBoxData(87).Split(","c)(4), 1), m_Messages.Last)
+        Assert.Equal(1, GL_System.Project(0).Spindle(0).JobUse(0))
+        Assert.Equal("FRONT", GL_System.Project(0).Spindle(0).JobPara.Job(0).JOB01_JOB_NAME)
     End Sub
 
     ''' <summary>
@@ -784,6 +847,23 @@ Public Class ParameterScreenTests
         Finally
             ctl.Stop()
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' A trace job whose start time the user clears: OK keeps the start time the job had.
+    ''' </summary>
+    <Fact>
+    Public Sub TraceJobKeepsItsStartTimeWhenTheFieldIsCleared()
+        NewTraceArmProject(Sub() GL_System.Project(0).Spindle(0).TraceJobUse(0) = 1)
+        Dim frm As frmTraceJobParameterSetup = OpenFromTree(Of frmTraceJobParameterSetup)(34, 32)
+        Find(Of ComboBox)(frm, "comboSelectJOBNo").SelectedIndex = 0
+        Pump()
+        Dim startTime As TextBox = Find(Of TextBox)(frm, "txtStartTime")
+        Dim shown As String = startTime.Text
+        startTime.Text = ""
+        Find(Of Button)(frm, "OK_Button").PerformClick()
+        Pump()
+        Assert.Equal(shown, CStr(GL_System.Project(0).Spindle(0).TraceJobPara.Job(0).JOB01_START_WAIT_TIME))
     End Sub
 
 #End Region

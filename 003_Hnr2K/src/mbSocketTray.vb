@@ -130,7 +130,7 @@ Public Class mbSocketTray
     Public Function WriteSocketTrayParam(ByVal ControllerType As mbHnr2K.Enum_ControllerType, _
                                          Optional ByVal writeFlash As Boolean = True) As Integer
         Dim ret As Integer = 0
-        If Me.pID = -1 Then
+        If Me.pID = -1 OrElse Me.pSocketTrayParam Is Nothing Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "NOT_READ")
             Return -3
         End If
@@ -183,14 +183,17 @@ Public Class mbSocketTray
 
         If Me.WaitCoilFlagOff(id, 352) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If Me.WriteCoilFlagOn(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SOCKET_TRAY_AREA")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
         If Me.WaitCoilFlagOff(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLEAR_SOCKET_TRAY_AREA")
+            Me.WriteCoilFlagOff(id, 83)
             Return 0
         End If
 

@@ -164,18 +164,19 @@ Partial Public Class mbStatistics
             Return ret
         End If
 
-        ' Coil 83 stays on while the clear runs. Coil 83 is released only after coil 335 reads
-        ' back off.
+        ' Coil 83 stays on while the clear runs, and is released also when the clear fails.
         If WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
         End If
         If WriteCoilFlagOn(id, COIL_STAT_ALL_CLEAR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_STAT_ALL_CLEAR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, COIL_STAT_ALL_CLEAR) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_STAT_ALL_CLEAR")
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
@@ -207,7 +208,7 @@ Partial Public Class mbStatistics
             If AbortReq Then
                 AbortReq = False
                 ret = 0
-                Exit Do
+                Return ret
             End If
 
             ' With flag 0, reaching index 0 ends the walk. With a nonzero flag the walk restarts
@@ -676,6 +677,7 @@ Partial Public Class mbStatistics
                 reg.ExMF(fileNo, point + 2072).Value = CUShort(mAngCPK)
                 reg.ExMF(fileNo, point + 2073).Value = CUShort(mAngUSL)
                 reg.ExMF(fileNo, point + 2074).Value = CUShort(mAngLSL)
+                SetRegister = True
 
             Catch ex As Exception
 

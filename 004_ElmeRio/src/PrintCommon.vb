@@ -92,6 +92,7 @@ Module PrintCommon
     Private pTitleArr As New ArrayList
     Private pCutPointArr As New ArrayList
     Private pCntMax As Integer = 0
+    Private pSideMax As Integer = 0
 
     ''=== 外部設定 =============================================
     '印刷制御項目
@@ -386,10 +387,12 @@ Module PrintCommon
                     Exit For
                 End If
                 'データ
+                Dim fnt As New Font(FontName, getFontSize(HeaderF(crrNo - 1)), FontStyle.Bold Or FontStyle.Underline)
                 GraphEvt.Graphics.DrawString(cols(1),
-                    New Font(FontName, getFontSize(HeaderF(crrNo - 1)), FontStyle.Bold Or FontStyle.Underline),
+                    fnt,
                     BrushBlk,
                     getPointF(HeaderX(crrNo - 1), HeaderY(crrNo - 1)))
+                fnt.Dispose()
                 ' CurrY follows the last header row read, not the lowest one, so header rows need
                 ' to be in ascending Y order.
                 CurrY = HeaderY(crrNo - 1)
@@ -398,10 +401,12 @@ Module PrintCommon
             '印刷用日付時刻(mm）
             Dim dataStr As String = FormatDateTime(PrintDate, DateFormat.LongDate) _
                                 & " " & FormatDateTime(PrintDate, DateFormat.ShortTime)
+            Dim fntDate As New Font(FontName, getFontSize(FontSizeS), FontStyle.Underline)
             GraphEvt.Graphics.DrawString("PRINT DATE - " & dataStr,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Underline),
+              fntDate,
               BrushBlk,
               getPointF(DateTimeX, DateTimeY))
+            fntDate.Dispose()
             ' With header rows up to id 7, the rule sits at 200 + 80 = 280, which becomes
             ' ItemTopY.
             CurrY += 80
@@ -430,10 +435,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(title) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Bold Or FontStyle.Underline)
             GraphEvt.Graphics.DrawString(title,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Bold Or FontStyle.Underline),
+              fnt,
               BrushBlk,
               getPointF(CurrX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -445,10 +452,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(name) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(name,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(CurrX + NameX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -458,10 +467,12 @@ Module PrintCommon
 
         If CurrPage = TargetPage And (LenB(val) > 0) Then
 
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(val,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(CurrX + ValueX, CurrY))
+            fnt.Dispose()
         End If
 
     End Sub
@@ -495,6 +506,8 @@ Module PrintCommon
               fnt,
               BrushBlk,
               getPointF(0, CurrY), sf)
+            fnt.Dispose()
+            sf.Dispose()
 
         End If
 
@@ -540,6 +553,7 @@ Module PrintCommon
 
             GraphEvt.Graphics.DrawImage(img, drawRect)
         End If
+        img.Dispose()
 
     End Sub
     '-----------------------------------------
@@ -549,8 +563,8 @@ Module PrintCommon
             Dim lineLen As Single
             Dim topY As Single
             Dim iPage As Integer = pCrrSide
-            Dim iMax As Integer = pCntMax
-            ' Before any title has been split pCntMax is 0, so it is treated as a single side.
+            Dim iMax As Integer = pSideMax
+            ' Before any layout has finished pSideMax is 0, so it is treated as a single side.
             If iMax = 0 Then
                 iMax = 1
             End If
@@ -569,10 +583,12 @@ Module PrintCommon
             Dim pageData As String = ((CurrPage - 1) Mod (LastPage / iMax)) + 1
             pageData = "YPage " & pageData & "/" & (LastPage / iMax).ToString()
             pageData += " : (XPage " & (pCrrSide + 1) & "/" & iMax & ")"
+            Dim fnt As New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular)
             GraphEvt.Graphics.DrawString(pageData,
-              New Font(FontName, getFontSize(FontSizeS), FontStyle.Regular),
+              fnt,
               BrushBlk,
               getPointF(lineLen / 2.0 - 100.0, topY + 25.0))
+            fnt.Dispose()
         End If
     End Sub
     '-----------------------------------------
@@ -600,6 +616,8 @@ Module PrintCommon
         If pCntMax > 0 Then
             LastPage *= pCntMax
         End If
+        ' Side count that LastPage was computed with, for the footers of the next layout.
+        pSideMax = pCntMax
 
         CurrPage = 1
         pOrigPage = 1
@@ -628,13 +646,16 @@ Module PrintCommon
             .TrimWhiteSpace = False
 
             'Iterate through the rows
-            While Not objParser.EndOfData
-                'Get the current row
-                line = .ReadFields()
-                ' Each row is stored as a String() array, and Preview casts it back.
-                lstAll.Add(line)
-            End While
-            .Close()
+            Try
+                While Not objParser.EndOfData
+                    'Get the current row
+                    line = .ReadFields()
+                    ' Each row is stored as a String() array, and Preview casts it back.
+                    lstAll.Add(line)
+                End While
+            Finally
+                .Close()
+            End Try
         End With
 
         pDataArr = lstAll
@@ -654,18 +675,28 @@ Module PrintCommon
         lineLen = PaperWidth - LeftMargin - RightMargin
         ' The measured width is scaled by 10 so it matches lineLen and the other coordinates.
         fntWidth = GraphEvt.Graphics.MeasureString(stFind, tgtFont).Width * 10
+        tgtFont.Dispose()
         ' Assumes every byte prints at the same width, as in a fixed-pitch font. A 200-byte title
         ' measuring 3000 on an 1800-wide line gives Int(200 * 1800 / 3000) = 120 bytes per piece.
-        p1Len = Int(LenB(stFind) * lineLen / fntWidth)
+        If fntWidth > 0 Then
+            p1Len = Int(LenB(stFind) * lineLen / fntWidth)
+        Else
+            p1Len = LenB(stFind) + 1
+        End If
 
         If pTitleArr.Count > 0 Then pTitleArr.Clear()
         If pCutPointArr.Count > 0 Then pCutPointArr.Clear()
         While p1Len <= LenB(stFind)
             Dim stLine As String = MidB(stFind, 0, p1Len)
             ' Each piece ends just after its last run of two spaces, so a column is not cut in
-            ' half. LastIndexOf counts characters, which equals bytes only for single-byte text.
-            ' With no double space, i is 1.
-            i = stLine.TrimEnd(" "c).LastIndexOf("  ") + 2
+            ' half. The character index from LastIndexOf is converted to a byte count.
+            ' With no double space, the whole piece is taken.
+            Dim iPos As Integer = stLine.TrimEnd(" "c).LastIndexOf("  ")
+            If iPos < 0 Then
+                i = Math.Max(LenB(stLine), 1)
+            Else
+                i = LenB(stLine.Substring(0, iPos + 2))
+            End If
             stFind = MidB(stFind, i)
             pTitleArr.Add(MidB(stLine, 0, i))
             ' Cut points are cumulative byte offsets. Pieces of 40 and 35 bytes give 40 and 75,
