@@ -1,5 +1,5 @@
 ''' <summary>
-''' Constants and enums that the screens use by name and that had no declaration (start issue).
+''' Constants and enums that the screens use by name and that had no declaration.
 ''' Message numbers are rows of MsgData.MsgBoxData.
 ''' </summary>
 Partial Module MdlHNRHeader
