@@ -17,7 +17,7 @@ Public Class frmByteComm
     ''' </summary>
     Private rcvBuff(RCVBUF_SIZE) As Byte
     Private rcvRP, rcvWP As Integer
-    Private p6565 As Integer
+    Private pBasePort As Integer
     Public OpenErrorMsg As String = ""
 
     Private _forceLogging As Boolean = False
@@ -92,7 +92,7 @@ Public Class frmByteComm
         End If
         txtIPAddr.Text = IPAddr
         txtPortNo.Text = PortNo
-        p6565 = BasePort
+        pBasePort = BasePort
 
     End Sub
     Public Sub SetUdpLocalPort(ByVal port As Integer)
@@ -298,9 +298,9 @@ Public Class frmByteComm
     Public Function GetPortStatus() As Integer
 
         ' portKind 0 means PortOpen has never run. The UDP receiver then counts as open only when
-        ' its local port is above p6565, the base port given to SetTcpPortParam (0 until that
+        ' its local port is above pBasePort, the base port given to SetTcpPortParam (0 until that
         ' call).
-        If portKind = 0 And wskUdpR.LocalPort > p6565 Then
+        If portKind = 0 And wskUdpR.LocalPort > pBasePort Then
             GetPortStatus = 1
         ElseIf portKind = MODE_SERIAL Then ' serial
             If serPort.IsOpen = True Then

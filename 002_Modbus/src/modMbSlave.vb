@@ -33,10 +33,10 @@ Public Class modMbSlave : Implements IDisposable
     ''' </summary>
     Private pStand As Integer = 0               ' 0:Slave Single, 1:Slave Connect
     ''' <summary>
-    ''' Chained unit N listens on p6565 + N - 1, so with 6565, unit 5 is on 6569. An instance whose
+    ''' Chained unit N listens on pBasePort + N - 1, so with 6565, unit 5 is on 6569. An instance whose
     ''' port is above this value sends its replies back to this port.
     ''' </summary>
-    Private p6565 As Integer = 6565             ' TCP Base Port No.
+    Private pBasePort As Integer = 6565         ' TCP Base Port No.
 
     '-- MbSlave Service variables
     Private thrSlaveProc As New System.Threading.Thread(AddressOf SlaveProc)
@@ -65,7 +65,7 @@ Public Class modMbSlave : Implements IDisposable
     Public Sub SetTcpPortParam(ByVal PortNo As String, Optional ByVal BasePort As Integer = 6565)
         pMbComm.SetTcpPortParam("localhost", PortNo, BasePort)
         pTcpPort = CType(PortNo, Integer)
-        p6565 = BasePort
+        pBasePort = BasePort
     End Sub
     Public Sub SetUdpPortParam(ByVal PortNo As String, Optional ByVal iStand As Integer = 0)
         pMbComm.SetUdpLocalPort(CType(PortNo, Integer))
@@ -130,18 +130,18 @@ Public Class modMbSlave : Implements IDisposable
             ' A request from the master (function code below 64) is relayed unchanged to the
             ' chained unit's port. For example, with base 6565, unit 3 goes to 6567.
             If intCmdCode > 0 AndAlso intCmdCode < 64 _
-                      AndAlso pTcpPort = p6565 AndAlso pUnitID > 1 AndAlso pUnitID < 101 AndAlso pStand = 0 Then
+                      AndAlso pTcpPort = pBasePort AndAlso pUnitID > 1 AndAlso pUnitID < 101 AndAlso pStand = 0 Then
                 ' Conect Slave
                 pMbComm.PutDataUdp(pTcpPort + pUnitID - 1, Command, pRecvLen)
 
-            ElseIf intCmdCode > 64 AndAlso pTcpPort = p6565 AndAlso pUnitID > 1 AndAlso pUnitID < 101 Then
+            ElseIf intCmdCode > 64 AndAlso pTcpPort = pBasePort AndAlso pUnitID > 1 AndAlso pUnitID < 101 Then
                 ' Conect Slave
                 If (Command(0) = 250) And (Command(1) = 119) Then
                     Command(7) = CByte(Command(7) - 64)
                 Else
                     Command(1) = CByte(Command(1) - 64)
                 End If
-                ' pTcpPort equals p6565 here, so SendResponse does not add 64 again.
+                ' pTcpPort equals pBasePort here, so SendResponse does not add 64 again.
                 SendResponse(Command, pRecvLen)
 
             Else
@@ -902,13 +902,13 @@ Public Class modMbSlave : Implements IDisposable
 
         ' A chained unit marks its reply by adding 64 to the function code and sends it to the
         ' base port, which strips the marker again.
-        If pTcpPort > p6565 Then
+        If pTcpPort > pBasePort Then
             If (Response(0) = 250) And (Response(1) = 119) Then
                 Response(7) = CByte(Response(7) + 64)
             Else
                 Response(1) = CByte(Response(1) + 64)
             End If
-            Return pMbComm.PutDataUdp(p6565, Response, intLen)
+            Return pMbComm.PutDataUdp(pBasePort, Response, intLen)
         End If
 
         Return pMbComm.PutData(Response, intLen)
