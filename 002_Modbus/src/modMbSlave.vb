@@ -607,7 +607,7 @@ Public Class modMbSlave : Implements IDisposable
     Private Function ReadGeneralReffernce(ByRef Command() As Byte) As Boolean
         Dim i As Integer
         Dim intHLen, intCRCLen, intRegNum As Integer
-        Dim ByteCount, intFileNo, intRecNo, i7 As Integer
+        Dim ByteCount, intFileNo, intRecNo, intLastData As Integer
         '-- Get Header
         GetHeader(Command, intHLen, intCRCLen)
         ' File numbers on the wire start at 1 and are shifted to the 0-based first index of ExMF,
@@ -627,20 +627,20 @@ Public Class modMbSlave : Implements IDisposable
         Array.Copy(Command, TxB, intHLen)
         ' The byte count is held in a single byte.
         TxB(intHLen) = CType(ByteCount, Byte)
-        i7 = intHLen + 1
+        intLastData = intHLen + 1
         For i = 0 To intRegNum - 1
-            TxB(i7 + i * 2) = pMbData.ExMF(intFileNo, intRecNo + i).HiByte
-            TxB(i7 + i * 2 + 1) = pMbData.ExMF(intFileNo, intRecNo + i).LoByte
+            TxB(intLastData + i * 2) = pMbData.ExMF(intFileNo, intRecNo + i).HiByte
+            TxB(intLastData + i * 2 + 1) = pMbData.ExMF(intFileNo, intRecNo + i).LoByte
         Next
-        i7 += ByteCount
+        intLastData += ByteCount
         '-- Set CRC or TCP Header
         If intCRCLen > 0 Then
-            If modMbCRC16.CRC16(TxB, i7, True) Then i7 += 2
+            If modMbCRC16.CRC16(TxB, intLastData, True) Then intLastData += 2
         Else
-            SetLenToTcpHeader(TxB, intHLen, i7)
+            SetLenToTcpHeader(TxB, intHLen, intLastData)
         End If
 
-        If Me.SendResponse(TxB, i7) = False Then
+        If Me.SendResponse(TxB, intLastData) = False Then
             Return False
         End If
 
@@ -652,7 +652,7 @@ Public Class modMbSlave : Implements IDisposable
     Private Function WriteGeneralReffernce(ByRef Command() As Byte) As Boolean
         Dim i As Integer
         Dim intHLen, intCRCLen, intRegNum As Integer
-        Dim i6, ByteCount, intFileNo, intRecNo As Integer
+        Dim intLastData, ByteCount, intFileNo, intRecNo As Integer
         '-- Get Header
         GetHeader(Command, intHLen, intCRCLen)
         ' The write request's fields start one byte earlier than in the read request: file at
@@ -674,11 +674,11 @@ Public Class modMbSlave : Implements IDisposable
 
         ByteCount = intRegNum * 2
         ' The reply echoes the header and the file, record and length fields only.
-        i6 = intHLen + 6
+        intLastData = intHLen + 6
         '-- Alloc Send Command and Length
         Dim TxB(intHLen + 6 + intCRCLen) As Byte
         '-- Set Header
-        Array.Copy(Command, TxB, i6)
+        Array.Copy(Command, TxB, intLastData)
         '-- Write Register Data
         For i = 0 To intRegNum - 1
             pMbData.ExMF(intFileNo, intRecNo + i).HiByte = Command(intHLen + 7 + i * 2)
@@ -686,12 +686,12 @@ Public Class modMbSlave : Implements IDisposable
         Next
         '-- Set CRC or TCP Header
         If intCRCLen > 0 Then
-            If modMbCRC16.CRC16(TxB, i6, True) Then i6 += 2
+            If modMbCRC16.CRC16(TxB, intLastData, True) Then intLastData += 2
         Else
-            SetLenToTcpHeader(TxB, intHLen, i6)
+            SetLenToTcpHeader(TxB, intHLen, intLastData)
         End If
 
-        If Me.SendResponse(TxB, i6) = False Then
+        If Me.SendResponse(TxB, intLastData) = False Then
             Return False
         End If
 
