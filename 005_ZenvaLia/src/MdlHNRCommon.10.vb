@@ -272,7 +272,7 @@ Partial Module MdlHNRCommon
             End If
 
             ' The group's row (row, group name, ...) names the group in Set1; Kind stays as set above.
-            recset = db.selectVerifyData(CStr("I/O Assign"), Grp.ToString, gLang)
+            recset = db.selectVerifyData("I/O Assign", Grp.ToString, gLang)
             wkKind2 = ",,,"
             If recset.Tables(0).Rows.Count > 0 Then
                 wkKind2 = DirectCast(recset.Tables(0).Rows(0).Item(0), String)

@@ -52,7 +52,7 @@ Public Class frmSystemSetup
 
     Private Sub frmSystemSetup_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         gl_System.Project(PIdx).Spindle(SIdx).frmSystemSetup_Flag = False
-        Call gFrmPosSize(CType(Me, Form), 1, 0, -1)
+        Call gFrmPosSize(Me, 1, 0, -1)
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -84,7 +84,7 @@ Public Class frmSystemSetup
             Dim tempSysInfo As mbSysInfo
             Dim tempCordlessSysInfo As mbCordlessSysInfo
 
-            Call gFrmPosSize(CType(Me, Form), 1, 0, -1)
+            Call gFrmPosSize(Me, 1, 0, -1)
 
             'コントローラ情報の読み出し。
             For Idx = 0 To gl_System.Project(PIdx).SpindleCnt - 1

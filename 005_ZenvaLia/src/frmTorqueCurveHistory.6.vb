@@ -328,7 +328,7 @@ Partial Public Class frmTorqueCurveHistory
                         End If
                         ReleasePortBusy(pPro, 0)
                         LabelMoniCol.PauseBlink()
-                        If ret = CType(1, Integer) Then
+                        If ret = 1 Then
 
                             m_ReadTCFlag = True
 
@@ -357,7 +357,7 @@ Partial Public Class frmTorqueCurveHistory
                             End If
                             ReleasePortBusy(pPro, 0)
                             LabelMoniCol.PauseBlink()
-                            If ret = CType(1, Integer) Then
+                            If ret = 1 Then
 
                                 TrqangDataArray = trc.GetTrqAngDataArray
                                 If Not (TrqangDataArray Is Nothing) Then
@@ -400,14 +400,14 @@ Partial Public Class frmTorqueCurveHistory
                                 End If
 
                             Else
-                                If errNo = CType(1, Integer) Then
+                                If errNo = 1 Then
                                     errNo = ret
                                     errSpNo = trcNo
                                     errSpName = pPro.Name
                                 End If
                             End If
                         Else
-                            If errNo = CType(1, Integer) Then
+                            If errNo = 1 Then
                                 errNo = ret
                                 errSpNo = trcNo
                                 errSpName = pPro.Name
