@@ -72,8 +72,7 @@ Public Class mbMultiCh
     ''' <returns>マルチCHパラメータ</returns>
     ''' <remarks></remarks>
     Public Function Item() As mbMultiCh.MultiChParamEntity
-        Dim multiCh As mbMultiCh.MultiChParamEntity = pMultiChParam
-        Return (multiCh)
+        Return pMultiChParam
     End Function
 
     ''' <summary>マルチCHパラメータを書込む。</summary>

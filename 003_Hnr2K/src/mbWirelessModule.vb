@@ -88,8 +88,7 @@ Public Class mbWirelessModule : Implements IDisposable
     ''' Nothing until ReadRelayUnitInfo succeeds or SetEntity is called.
     ''' </summary>
     Public Function Item() As SysInfoEntityRelayUnit
-        Dim ret = pSysInfoRelayUnit
-        Return ret
+        Return pSysInfoRelayUnit
     End Function
 
     Public Sub SetEntity(ByVal Value As SysInfoEntityRelayUnit)

@@ -52,8 +52,7 @@ Public Class frmPreview
     End Sub
 
     Public Function isPrinted() As Boolean
-        Dim res As Boolean = printPreview1.Printed
-        Return res
+        Return printPreview1.Printed
     End Function
 
     Public Sub setAutoClose()
