@@ -136,7 +136,7 @@ Public Class modMbSlave : Implements IDisposable
 
             ElseIf intCmdCode > 64 AndAlso pTcpPort = pBasePort AndAlso pUnitID > 1 AndAlso pUnitID < 101 Then
                 ' Conect Slave
-                If (Command(0) = 250) And (Command(1) = 119) Then
+                If (Command(0) = modMbMaster.TCP_HEADER1) And (Command(1) = modMbMaster.TCP_HEADER2) Then
                     Command(7) = CByte(Command(7) - 64)
                 Else
                     Command(1) = CByte(Command(1) - 64)
@@ -903,7 +903,7 @@ Public Class modMbSlave : Implements IDisposable
         ' A chained unit marks its reply by adding 64 to the function code and sends it to the
         ' base port, which strips the marker again.
         If pTcpPort > pBasePort Then
-            If (Response(0) = 250) And (Response(1) = 119) Then
+            If (Response(0) = modMbMaster.TCP_HEADER1) And (Response(1) = modMbMaster.TCP_HEADER2) Then
                 Response(7) = CByte(Response(7) + 64)
             Else
                 Response(1) = CByte(Response(1) + 64)
