@@ -2,7 +2,7 @@ Imports Xunit
 Imports Hnr2K
 
 ''' <summary>
-''' 003_Hnr2K: the jobs of issue 4 through mbHnr2K and its area classes, against the controller
+''' 003_Hnr2K: the jobs through mbHnr2K and its area classes, against the controller
 ''' stand-in (stubs/Hnr2KController) on a free loopback port. The master's socket events run on
 ''' the test thread while it waits.
 ''' </summary>

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' 002_Modbus: master and slave on loopback TCP through ByteComm, the RTU/ASCII framing, and the
-''' slips of issue 3. The forms' socket events run on this thread while the master waits.
+''' slips found in them. The forms' socket events run on this thread while the master waits.
 ''' </summary>
 Public Class ModbusTests
 

@@ -5,7 +5,7 @@ Imports ZenvaLia.MdlHNRHeader
 Imports Hnr2K
 
 ''' <summary>
-''' 005_ZenvaLia, issue 12: the monitor and history screens, opened from a project's tree as the
+''' 005_ZenvaLia: the monitor and history screens, opened from a project's tree as the
 ''' main window opens them, against the controller stand-in (stubs/Hnr2KController) on a free
 ''' loopback port that the project's own connection settings point at; and the result judgement
 ''' helpers the screens colour and save their results with.
@@ -656,7 +656,7 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>
-    ''' Issue 26: on the Virtual I/O tab the monitor runs and shows a virtual input that is on in
+    ''' On the Virtual I/O tab the monitor runs and shows a virtual input that is on in
     ''' the controller (user coil U05).
     ''' </summary>
     <Fact>
@@ -677,7 +677,7 @@ Public Class MonitorTests
     End Sub
 
     ''' <summary>
-    ''' Issue 29: while the I/O monitor runs, the locked value cell of an input that is on is drawn
+    ''' While the I/O monitor runs, the locked value cell of an input that is on is drawn
     ''' orange and that of an input that is off white (not the sheet's colour for locked cells).
     ''' </summary>
     <Fact>
@@ -781,10 +781,10 @@ Public Class MonitorTests
 
 #End Region
 
-#Region "Issue 29: fieldbus input tab of a new controller"
+#Region "Fieldbus input tab of a new controller"
 
     ''' <summary>
-    ''' Issue 29: the Fieldbus input tab of the I/O monitor starts on a new controller (no
+    ''' The Fieldbus input tab of the I/O monitor starts on a new controller (no
     ''' fieldbus assignment) with no message (66, mapping out of range) and keeps running.
     ''' </summary>
     <Fact>
@@ -804,10 +804,10 @@ Public Class MonitorTests
 
 #End Region
 
-#Region "Issue 32: forced output by a click on an output's state cell"
+#Region "Forced output by a click on an output's state cell"
 
     ''' <summary>
-    ''' Issue 32 (3): with Forced output Allowed and the monitor running, a click on an off
+    ''' With Forced output Allowed and the monitor running, a click on an off
     ''' output's state cell (System error, Control I/O outputs) turns its coil on in the
     ''' controller and the cell orange; a second click turns it off again.
     ''' </summary>

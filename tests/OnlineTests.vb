@@ -3,7 +3,7 @@ Imports ZenvaLia
 Imports ZenvaLia.MdlHNRHeader
 
 ''' <summary>
-''' 005_ZenvaLia, the Online menu (issue 10): connection settings, read, write, verify, clear and
+''' 005_ZenvaLia, the Online menu: connection settings, read, write, verify, clear and
 ''' time, through the program's main window and its dialogs against the controller stand-in
 ''' (stubs/Hnr2KController) on a free loopback port. The program's own connection settings
 ''' (GL_InitIni: LAN, 127.0.0.1 and the port; the LAN list) point it there. A timer on the test
@@ -359,7 +359,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Online > Write of a project with CH1 and CH2 as plain channels (issue 25, item 3): read back,
+    ''' Online > Write of a project with CH1 and CH2 as plain channels: read back,
     ''' both are in use and still plain channels, not multi-channels.
     ''' </summary>
     <Fact>
@@ -402,7 +402,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 35: a project read from the controller and saved, the program closed, and the file
+    ''' A project read from the controller and saved, the program closed, and the file
     ''' opened again at the next start (as its argument) keeps its connection: 127.0.0.1 on the
     ''' stand-in's port, and Online > Verify reads from the stand-in (message 82).
     ''' </summary>
@@ -503,7 +503,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 32: a project read from the controller takes its code address, 1, and its fastening
+    ''' A project read from the controller takes its code address, 1, and its fastening
     ''' result monitor starts and stops with the program running (with code address 0 the
     ''' monitor's thread threw: the program ended, here the monitor never stopped).
     ''' </summary>
@@ -520,7 +520,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 32: PFCS of a project read from the controller (which holds a controller's PFCS
+    ''' PFCS of a project read from the controller (which holds a controller's PFCS
     ''' defaults) shows the retries 3 and 3, and OK keeps the settings unchanged.
     ''' </summary>
     <Fact>
@@ -537,7 +537,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 35: System parameters of a project read from a Cordless controller (which holds the
+    ''' System parameters of a project read from a Cordless controller (which holds the
     ''' program's default wireless channels) saves a change with OK, without the input error
     ''' (message 196) that a controller with no wireless channel in use gave.
     ''' </summary>
@@ -559,7 +559,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 35: the external outputs OUT01 and OUT02 assigned to the Fieldbus input map of a
+    ''' The external outputs OUT01 and OUT02 assigned to the Fieldbus input map of a
     ''' project read from the controller are still there when the screen is opened again after OK.
     ''' </summary>
     <Fact>
@@ -583,7 +583,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 38: Online > Disconnect with the focus in the project's tree (its connection port
+    ''' Online > Disconnect with the focus in the project's tree (its connection port
     ''' clicked last) closes the last of three tabs, then of two, then the only one, and the
     ''' program runs on.
     ''' </summary>
@@ -604,7 +604,7 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
-    ''' Issue 38: with two projects open, Online > Disconnect on the first tab leaves the second
+    ''' With two projects open, Online > Disconnect on the first tab leaves the second
     ''' selected and showing its tree.
     ''' </summary>
     <Fact>

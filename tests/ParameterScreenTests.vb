@@ -3,7 +3,7 @@ Imports ZenvaLia
 Imports ZenvaLia.MdlHNRHeader
 
 ''' <summary>
-''' 005_ZenvaLia (issue 11): the parameter screens that a click in a project's tree opens, each
+''' 005_ZenvaLia: the parameter screens that a click in a project's tree opens, each
 ''' opened as the main window opens it, a value changed, kept in the project with OK, saved with
 ''' the project's file and read back. Message boxes are noted and answered Yes (OK).
 ''' </summary>
@@ -422,7 +422,7 @@ Public Class ParameterScreenTests
 
 #End Region
 
-#Region "Screens used as a user uses them (issue 21)"
+#Region "Screens used as a user uses them"
 
     ''' <summary>
     ''' The ToolsNet fields entered in turn as the user clicks or tabs into them: each shows its
@@ -461,7 +461,7 @@ Public Class ParameterScreenTests
     End Sub
 
     ''' <summary>
-    ''' Issue 35: a wrong PIM IP address left with Tab gives one message, the old address comes
+    ''' A wrong PIM IP address left with Tab gives one message, the old address comes
     ''' back and the focus returns to it, the program goes on; a port above its range gives its
     ''' range.
     ''' </summary>

@@ -3,7 +3,7 @@ Imports Xunit
 Imports ZenvaLia
 
 ''' <summary>
-''' 005_ZenvaLia frmPlcLadder (issue 13): the PLC ladder editor, its comment and I/O assignment
+''' 005_ZenvaLia frmPlcLadder: the PLC ladder editor, its comment and I/O assignment
 ''' tabs and its online work, opened as the project tree opens it, under the program's start, with
 ''' the controller stand-in on a free loopback port. The program's message boxes are answered by
 ''' MsgAnswer.
@@ -494,7 +494,7 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' Issue 25: Verify right after Write finds the controller and the screen agree (message 123),
+    ''' Verify right after Write finds the controller and the screen agree (message 123),
     ''' the fourth external input held at the program's default, Lock (4), which Read keeps.
     ''' </summary>
     <Fact>
@@ -582,7 +582,7 @@ Public Class PlcLadderTests
     End Function
 
     ''' <summary>
-    ''' Issue 21: Monitor stop clicked while the monitor reads the controller stops it, twice over;
+    ''' Monitor stop clicked while the monitor reads the controller stops it, twice over;
     ''' the window closed while it monitors then closes.
     ''' </summary>
     <Fact>
@@ -668,7 +668,7 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' Issue 26: a timer's preset is typed under it (a click, then keys); the rung with T00 converts
+    ''' A timer's preset is typed under it (a click, then keys); the rung with T00 converts
     ''' (no message 125) and is written; a preset typed over it gives way to the one read back.
     ''' </summary>
     <Fact>
@@ -702,7 +702,7 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' Issue 29 (1): a timer preset typed after Convert marks the ladder changed: Cancel asks
+    ''' A timer preset typed after Convert marks the ladder changed: Cancel asks
     ''' (message 44) and OK asks (43) and keeps it.
     ''' </summary>
     <Fact>
@@ -736,7 +736,7 @@ Public Class PlcLadderTests
     End Sub
 
     ''' <summary>
-    ''' Issue 26: the Delete key removes the ladder element clicked.
+    ''' The Delete key removes the ladder element clicked.
     ''' </summary>
     <Fact>
     Public Sub DeleteKeyRemovesTheClickedElement()

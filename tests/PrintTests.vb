@@ -5,7 +5,7 @@ Imports ZenvaLia.MdlHNRHeader
 Imports Hnr2K
 
 ''' <summary>
-''' 005_ZenvaLia, issue 14: printing a project's data (File > Print), the print layout (File >
+''' 005_ZenvaLia: printing a project's data (File > Print), the print layout (File >
 ''' Print layout) and the print buttons of the result history and the torque curve monitor,
 ''' through the print files (MdlHNRPrn) and ElmeRio's preview. No printer exists here: a print
 ''' without preview ends in the PrintDocument, which finds none.

@@ -4,7 +4,7 @@ Imports ZenvaLia.MdlHNRHeader
 Imports ZenvaLia.MdlFileAndCtrVer
 
 ''' <summary>
-''' 005_ZenvaLia, issue 9: the File menu's jobs on project files (new, save, open, close, export to
+''' 005_ZenvaLia: the File menu's jobs on project files (new, save, open, close, export to
 ''' the older versions and back, rename) through the main window and the program's own dialogs,
 ''' under Xvfb. Where a file dialog would block, the path it would give is set and the code after
 ''' it runs (the dialog's own work is the system's).
@@ -388,7 +388,7 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Issue 22: a kgf.m and an in.lbs project of the list's second tool come back from Save and
+    ''' A kgf.m and an in.lbs project of the list's second tool come back from Save and
     ''' Open with the program values they were saved with (each default fits its 16-bit field).
     ''' </summary>
     <Fact>
@@ -422,7 +422,7 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Issue 22: File > Export to a drive folder writes a Handy2000Lite project to BANK00 under a
+    ''' File > Export to a drive folder writes a Handy2000Lite project to BANK00 under a
     ''' folder standing as a mount point, File > Import lists that bank with the project's name and
     ''' reads it back as a new project with the same values. The mount point "/" offers its banks
     ''' (a plain folder at the root, not a network path).
@@ -479,7 +479,7 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Issue 25: a Lite project (the first tool, N.m) saved with no channel and opened again takes
+    ''' A Lite project (the first tool, N.m) saved with no channel and opened again takes
     ''' a channel (CHANNEL ADD/DELETE on its Program parameters screen) with the torques File > New
     ''' gave it.
     ''' </summary>
@@ -507,7 +507,7 @@ Public Class ProjectFileTests
     End Sub
 
     ''' <summary>
-    ''' Issue 25, issue 38: what the ToolsNet screen of a Lite project took with OK (Use ToolsNet,
+    ''' What the ToolsNet screen of a Lite project took with OK (Use ToolsNet,
     ''' PIM IP, system and station number) stands on it again after File > Save As, Online >
     ''' Disconnect and File > Open.
     ''' </summary>

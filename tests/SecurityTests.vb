@@ -3,7 +3,7 @@ Imports ZenvaLia
 Imports ZenvaLia.MdlHNRHeader
 
 ''' <summary>
-''' 005_ZenvaLia, issue 15: log on with security on, user management (the user file PASSWD.DAT)
+''' 005_ZenvaLia: log on with security on, user management (the user file PASSWD.DAT)
 ''' and the log window. Through the main window My.Application shows and the program's own
 ''' dialogs, under Xvfb. The user file and the start settings of the machine are put back after
 ''' each test.

@@ -6,7 +6,7 @@ Imports ZenvaLia.MdlHNRHeader
 <Assembly: Xunit.TestFramework("Tests.ZenvaLiaTestHost", "Tests")>
 
 ''' <summary>
-''' 005_ZenvaLia, issue 8: the program starts into its main window (with a project given on the
+''' 005_ZenvaLia: the program starts into its main window (with a project given on the
 ''' command line), the Window and Help menus work, and closing with a changed project asks to
 ''' save. Through the main window My.Application shows (its default instance) and the program's
 ''' own dialogs, under Xvfb.
@@ -132,7 +132,7 @@ Public Class ZenvaLiaTests
     End Sub
 
     ''' <summary>
-    ''' Issue 26: the main window's menu items and tool buttons show the captions the database
+    ''' The main window's menu items and tool buttons show the captions the database
     ''' gives them (File > New, its tool button, the Type4 item under File > Export).
     ''' </summary>
     <Fact>
@@ -257,11 +257,11 @@ Public Class ZenvaLiaTests
     End Sub
 
     ''' <summary>
-    ''' Issue 29: the ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
+    ''' The ladder's Force ON/OFF dialog and the fieldbus bit editors (one word, three
     ''' words), opened as the ladder and the I/O monitor open them, show their English captions;
-    ''' issue 32: so does the System error history; issue 35: so do a cordless project's Energy
+    ''' so does the System error history; so do a cordless project's Energy
     ''' scan and LQI check, and the System error history's file dialogs offer its own files;
-    ''' issue 38: so does the Write dialog's program check box.
+    ''' so does the Write dialog's program check box.
     ''' </summary>
     <Fact>
     Public Sub ForceAndBitEditorDialogs_ShowTheirCaptions()
@@ -284,7 +284,7 @@ Public Class ZenvaLiaTests
             End Using
             Assert.Equal({"Bit edit", "OK", "Cancel"}, captions)
         Next editor
-        ' Issue 32: the System error history, opened from the project tree (issue 35: Energy scan, LQI check)
+        ' The System error history, opened from the project tree (Energy scan, LQI check)
         Dim tree As TreeView = GL_System.Project(0).TreeView1
         For Each msg As Integer In {17, 23, 24}
             Dim node As TreeNode = tree.Nodes(0).Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).First(Function(n) n.Text = gTreeViewMsg(msg))
@@ -295,7 +295,7 @@ Public Class ZenvaLiaTests
         Dim sysErr As frmSystemErrorResultView = GL_System.Project(0).Spindle(0).frmSystemErrorResultView_W
         Assert.Equal({"System error history[CAPT29]", "Spindle (SPD) select", "Read history", "Read file", "Save file", "Print", "Close"},
                      {sysErr.Text, sysErr.Label4.Text, sysErr.ButtonCtlRead.Text, sysErr.ButtonFR.Text, sysErr.ButtonFW.Text, sysErr.ButtonPri.Text, sysErr.Cancel_Button.Text})
-        ' Issue 35: Read file (a list of one error) and Save file offer system error history files
+        ' Read file (a list of one error) and Save file offer system error history files
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ZenvaLiaTest_" & Guid.NewGuid.ToString("N") & ".csv")
         IO.File.WriteAllLines(path, {FILE_SYSTEMNG_HEAD, "", "2023/12/31 23:59:00,41,1,S1"})
         Dim filters As New List(Of String)
@@ -309,7 +309,7 @@ Public Class ZenvaLiaTests
         IO.File.Delete(path)
         Assert.Equal({"System error history files (*.csv)|*.csv", "System error history files (*.csv)|*.csv"}, filters)
         sysErr.Close()
-        ' Issue 38: Online > Write / upload, its program check box (no & taken as a shortcut)
+        ' Online > Write / upload, its program check box (no & taken as a shortcut)
         Dim pro As String = Nothing
         Assert.True(WithDialog(Sub() main.ONLINEMENU_WRITE.PerformClick(), Function(f) TypeOf f Is frmUpload,
                                Sub(f)
