@@ -50,7 +50,7 @@ Partial Class frmPrint
                 Row = (i Mod 5) + 1
                 col = (i \ 5) * 2
                 m.Copy(1, 0, Row, col, 1, 2)
-                d.SetValue(Row, col, CInt(i + 1))
+                d.SetValue(Row, col, i + 1)
                 col = col + 1
                 If spdl.ChUse(i) = 1 And spdl.MuChPara(i).iChannel = iChannel Then
                     .Cells.Item(Row, col).CanFocus = True
@@ -59,7 +59,7 @@ Partial Class frmPrint
                     .Cells.Item(Row, col).CanFocus = False
                     .Cells(Row, col).Locked = True
                 End If
-                d.SetValue(Row, col, CInt(0))
+                d.SetValue(Row, col, 0)
             Next
         End With
     End Sub

@@ -496,7 +496,7 @@ Public Class frmPrint
                 ' Copies the style of the pair at row 1, columns 0..1 into this item's pair, so
                 ' that first pair is the template for the whole grid.
                 m.Copy(1, 0, Row, col, 1, 2)
-                d.SetValue(Row, col, CInt(i + 1))
+                d.SetValue(Row, col, i + 1)
                 col = col + 1
                 ' Items not in use are locked and unfocusable, so they cannot be ticked.
                 If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).JobUse(i) = 1) Then
@@ -506,7 +506,7 @@ Public Class frmPrint
                     .Cells.Item(Row, col).CanFocus = False
                     .Cells(Row, col).Locked = True
                 End If
-                d.SetValue(Row, col, CInt(0))
+                d.SetValue(Row, col, 0)
             Next
         End With
 
@@ -537,7 +537,7 @@ Public Class frmPrint
                 Row = (i Mod 5) + 1
                 col = (i \ 5) * 2
                 m.Copy(1, 0, Row, col, 1, 2)
-                d.SetValue(Row, col, CInt(i + 1))
+                d.SetValue(Row, col, i + 1)
                 col = col + 1
                 If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).TraceJobUse(i) = 1) Then
                     .Cells.Item(Row, col).CanFocus = True
@@ -546,7 +546,7 @@ Public Class frmPrint
                     .Cells.Item(Row, col).CanFocus = False
                     .Cells(Row, col).Locked = True
                 End If
-                d.SetValue(Row, col, CInt(0))
+                d.SetValue(Row, col, 0)
             Next
         End With
     End Sub

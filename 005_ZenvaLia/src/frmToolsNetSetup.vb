@@ -206,7 +206,7 @@ Partial Public Class frmToolsNetSetup
 
         GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData = datToolsNetSetup
         ' The Update flag is set on the stored spindle data after the new values are assigned.
-        GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData.Update = CInt(1)
+        GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData.Update = 1
         ' The project tree is rebuilt only when the link is switched off.
         If GL_System.Project(PIdx).Spindle(SIdx).ToolsNetSetupData.ToolsNetSel = 0 Then
             frmMdiMain.projectTreeMake(PIdx)
