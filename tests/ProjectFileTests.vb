@@ -566,21 +566,17 @@ Public Class ProjectFileTests
     End Sub
 
     <Fact>
-    Public Sub Sort3D_OrdersRowsWithEqualFirstAndSecondKeysByTheThirdKey()
+    Public Sub Sort3D_OrdersRowsByTheThirdKeyOnTiesAndNumbersByValue()
         ' (the result screens' three-key sort; the third key is SortSub2's)
         Dim k1() As String = {"1", "1", "1", "2"}
         Dim k2() As String = {"5", "5", "7", "5"}
         Dim k3() As String = {"12", "7", "3", "0"}
         Assert.Equal({1, 0, 2, 3}, MdlHNRCommon.Sort3D(k1, 0, k2, 0, k3, 0, {2, 2, 2}))
         Assert.Equal({0, 1, 2, 3}, MdlHNRCommon.Sort3D(k1, 0, k2, 0, k3, 0, {2, 2, 1}))
-    End Sub
-
-    <Fact>
-    Public Sub Sort3D_OrdersNumbersWithDecimalsAndSignsByValue()
-        ' (the result screens' numeric keys: result values such as torques)
-        Dim k1() As String = {"12", "1.5", "-3", "-5", "7"}
+        ' Numeric keys (result values such as torques) with decimals and signs go by value.
+        Dim values() As String = {"12", "1.5", "-3", "-5", "7"}
         Dim none() As String = {"", "", "", "", ""}
-        Assert.Equal({3, 2, 1, 4, 0}, MdlHNRCommon.Sort3D(k1, 0, none, 0, none, 0, {2, 2, 2}))
+        Assert.Equal({3, 2, 1, 4, 0}, MdlHNRCommon.Sort3D(values, 0, none, 0, none, 0, {2, 2, 2}))
     End Sub
 
 End Class
