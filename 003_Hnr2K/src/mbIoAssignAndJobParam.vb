@@ -572,7 +572,7 @@ Public Class mbJobParam
     End If
 
     'Lock
-    If WriteCoilFlagOn(id, 83) <> 1 Then
+    If WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOn:COIL_LOCK")
       Exit Function
@@ -583,7 +583,7 @@ Public Class mbJobParam
       ' Every failure from here on clears coil 83 and returns 0.
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_WRITE_JOB_PARAM")
-      WriteCoilFlagOff(id, 83)
+      WriteCoilFlagOff(id, COIL_LOCK)
       Exit Function
     End If
 
@@ -591,7 +591,7 @@ Public Class mbJobParam
     If WriteCoilFlagOn(id, 242) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOn:COIL_INIT_JOB_PARAM")
-      WriteCoilFlagOff(id, 83)
+      WriteCoilFlagOff(id, COIL_LOCK)
       Exit Function
     End If
 
@@ -599,7 +599,7 @@ Public Class mbJobParam
     If WaitCoilFlagOff(id, 242) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_INIT_JOB_PARAM")
-      WriteCoilFlagOff(id, 83)
+      WriteCoilFlagOff(id, COIL_LOCK)
       Exit Function
     End If
 
@@ -607,7 +607,7 @@ Public Class mbJobParam
     If WriteCoilFlagOn(id, 245) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOn:COIL_WRITE_JOB_PARAM")
-      WriteCoilFlagOff(id, 83)
+      WriteCoilFlagOff(id, COIL_LOCK)
       Exit Function
     End If
 
@@ -615,12 +615,12 @@ Public Class mbJobParam
     If WaitCoilFlagOff(id, 245) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_WRITE_JOB_PARAM")
-      WriteCoilFlagOff(id, 83)
+      WriteCoilFlagOff(id, COIL_LOCK)
       Exit Function
     End If
 
     'Unlock
-    If WriteCoilFlagOff(id, 83) <> 1 Then
+    If WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
       MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodInfo.GetCurrentMethod.ToString,
                  "WriteCoilFlagOff:COIL_LOCK")
       Exit Function

@@ -1968,7 +1968,7 @@ Public Class mbProgParam
         End If
 
         ' Coil 83 is raised before the reset coils and cleared only after them.
-        If WriteCoilFlagOn(id, 83) <> 1 Then
+        If WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:" & "COIL_LOCK")
             Return 0
         End If
@@ -1976,7 +1976,7 @@ Public Class mbProgParam
         ' requested.
         If WaitCoilFlagOff(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_WRITE_FAS_PARAM")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
@@ -1984,27 +1984,27 @@ Public Class mbProgParam
         ' cycled the same way, after the reset has completed.
         If WriteCoilFlagOn(id, 241) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:" & "COIL_INIT_FAS_PARAM")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, 241) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_INIT_FAS_PARAM")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WriteCoilFlagOn(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOn:" & "COIL_WRITE_FAS_PARAM")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If WaitCoilFlagOff(id, 244) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_WRITE_FAS_PARAM")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         ' Coil 83 is released last; a failed step above also releases it before returning.
-        If WriteCoilFlagOff(id, 83) <> 1 Then
+        If WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType().ToString(), System.Reflection.MethodBase.GetCurrentMethod().ToString(), "WriteCoilFlagOff:" & "COIL_LOCK")
             Return 0
         End If

@@ -1276,7 +1276,7 @@ Public Class mbResultArea
 			Return result
 		End If
 
-		If (WriteCoilFlagOn(id, 83) <> 1) Then
+		If (WriteCoilFlagOn(id, COIL_LOCK) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
 			Exit Function
 		End If
@@ -1285,17 +1285,17 @@ Public Class mbResultArea
 		' off again. Coil 83 stays on throughout and is released last.
 		If (WriteCoilFlagOn(id, 289) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_CLR_RESULT_DATA")
-			WriteCoilFlagOff(id, 83)
+			WriteCoilFlagOff(id, COIL_LOCK)
 			Exit Function
 		End If
 
 		If (WaitCoilFlagOff(id, 289) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLR_RESULT_DATA")
-			WriteCoilFlagOff(id, 83)
+			WriteCoilFlagOff(id, COIL_LOCK)
 			Exit Function
 		End If
 
-		If (WriteCoilFlagOff(id, 83) <> 1) Then
+		If (WriteCoilFlagOff(id, COIL_LOCK) <> 1) Then
 			MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_LOCK")
 			Exit Function
 		End If

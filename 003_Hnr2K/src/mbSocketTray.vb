@@ -176,28 +176,28 @@ Public Class mbSocketTray
             Return result
         End If
 
-        If Me.WriteCoilFlagOn(id, 83) <> 1 Then
+        If Me.WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
         End If
 
         If Me.WaitCoilFlagOff(id, 352) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If Me.WriteCoilFlagOn(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SOCKET_TRAY_AREA")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         If Me.WaitCoilFlagOff(id, 353) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_CLEAR_SOCKET_TRAY_AREA")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
-        If Me.WriteCoilFlagOff(id, 83) <> 1 Then
+        If Me.WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_LOCK")
             Return 0
         End If

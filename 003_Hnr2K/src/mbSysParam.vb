@@ -1766,7 +1766,7 @@ Public Class mbSysParam
             Return iRet
         End If
         'ロックに設定し、要求可能にする
-        iRet = Me.WriteCoilFlagOn(id, 83)
+        iRet = Me.WriteCoilFlagOn(id, COIL_LOCK)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
@@ -1775,14 +1775,14 @@ Public Class mbSysParam
         iRet = Me.WaitCoilFlagOff(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         '初期化要求
         iRet = Me.WriteCoilFlagOn(id, 240)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_INIT_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         '初期化完了待ち
@@ -1790,25 +1790,25 @@ Public Class mbSysParam
         ' The flash request must wait until coil 240 clears, which marks the end of the reset.
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_INIT_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         'フラッシュROMに書き込む
         iRet = Me.WriteCoilFlagOn(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         '書込み完了待ち
         iRet = Me.WaitCoilFlagOff(id, 243)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_WRITE_SYS_PARAM")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
         'アンロック
-        iRet = Me.WriteCoilFlagOff(id, 83)
+        iRet = Me.WriteCoilFlagOff(id, COIL_LOCK)
         If iRet <> 1 Then
             Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_LOCK")
             Return 0

@@ -203,7 +203,7 @@ Public Class mbTraceArmSysInfo
     Public Function SetTraceArmZeroReset(id As Integer) As Integer
 
         'Global Lock ON
-        If Me.WriteCoilFlagOn(id, 83) <> 1 Then
+        If Me.WriteCoilFlagOn(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             Return 0
         End If
@@ -212,26 +212,26 @@ Public Class mbTraceArmSysInfo
         If Me.WriteCoilFlagOn(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_ZERO_RESET")
             ' A failure from this step onward turns coil 83 off before returning.
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         'TCU ゼロリセット指令 OFF
         If Me.WriteCoilFlagOff(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_ZERO_RESET")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         'Ack Wait
         If Me.WaitCoilFlagOff(id, 724) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WaitCoilFlagOff:COIL_ZERO_RESET")
-            Me.WriteCoilFlagOff(id, 83)
+            Me.WriteCoilFlagOff(id, COIL_LOCK)
             Return 0
         End If
 
         'Global Lock OFF
-        If Me.WriteCoilFlagOff(id, 83) <> 1 Then
+        If Me.WriteCoilFlagOff(id, COIL_LOCK) <> 1 Then
             MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_LOCK")
             Return 0
         End If

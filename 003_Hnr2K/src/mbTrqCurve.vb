@@ -1213,7 +1213,7 @@ m_exit:
         End If
 
         ' コイルのセット
-        ret = WriteCoilFlagOn(id, 83)
+        ret = WriteCoilFlagOn(id, COIL_LOCK)
         If ret <> 1 Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_LOCK")
             ret = 0
@@ -1231,7 +1231,7 @@ m_exit:
         ' A failed write here or below clears coil 83 and returns 0.
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_LAST_TRC_POINTER")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             ret = 0
             GoTo m_exit
         End If
@@ -1244,7 +1244,7 @@ m_exit:
         Next
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_OK_TRC_LAST_AREA_POINT")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             ret = 0
             GoTo m_exit
         End If
@@ -1257,14 +1257,14 @@ m_exit:
         Next
         If Not pMbHnr.WriteExtMemFileMulti(id, 20, regAddr, recCount) Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteExtMemFileMulti:EMF_NG_TRC_LAST_AREA_POINT")
-            WriteCoilFlagOff(id, 83)
+            WriteCoilFlagOff(id, COIL_LOCK)
             ret = 0
             GoTo m_exit
         End If
 
         ' コイルのリセット
         pTrcInfo = Nothing
-        ret = WriteCoilFlagOff(id, 83)
+        ret = WriteCoilFlagOff(id, COIL_LOCK)
         If ret <> 1 Then
             MakeLogMsg(Me.GetType.ToString, GetCurrentMethod.ToString, "WriteCoilFlagOff:COIL_LOCK")
             ret = 0
