@@ -490,6 +490,7 @@ Public Class frmPrint
             ' Rebuilding the sheet clears ALL, and every item checkbox is reset to 0 below.
             ' Switching between JOB and TRACE JOB therefore drops any earlier selection.
             d.SetValue(0, 1, 0)
+            Dim spdlIdx As Integer = SelectedSpindleIdx()
             For i = 0 To 98
                 Row = (i Mod 5) + 1
                 col = (i \ 5) * 2
@@ -499,7 +500,7 @@ Public Class frmPrint
                 d.SetValue(Row, col, i + 1)
                 col = col + 1
                 ' Items not in use are locked and unfocusable, so they cannot be ticked.
-                If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).JobUse(i) = 1) Then
+                If (GL_System.Project(PIdx).Spindle(spdlIdx).JobUse(i) = 1) Then
                     .Cells.Item(Row, col).CanFocus = True
                     .Cells(Row, col).Locked = False
                 Else
@@ -533,13 +534,14 @@ Public Class frmPrint
             .RowCount = MaxCol + 1
             .ColumnCount = (100 / MaxCol) * 2
             d.SetValue(0, 1, 0)
+            Dim spdlIdx As Integer = SelectedSpindleIdx()
             For i = 0 To 98
                 Row = (i Mod 5) + 1
                 col = (i \ 5) * 2
                 m.Copy(1, 0, Row, col, 1, 2)
                 d.SetValue(Row, col, i + 1)
                 col = col + 1
-                If (GL_System.Project(PIdx).Spindle(SelectedSpindleIdx()).TraceJobUse(i) = 1) Then
+                If (GL_System.Project(PIdx).Spindle(spdlIdx).TraceJobUse(i) = 1) Then
                     .Cells.Item(Row, col).CanFocus = True
                     .Cells(Row, col).Locked = False
                 Else
