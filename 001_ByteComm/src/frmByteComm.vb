@@ -17,6 +17,9 @@ Public Class frmByteComm
     ''' </summary>
     Private rcvBuff(RCVBUF_SIZE) As Byte
     Private rcvRP, rcvWP As Integer
+    ' Held while received bytes are stored and while the buffer is reset, so no byte lands between
+    ' an emptiness check and the reset, or in the replaced array
+    Private rcvLock As New Object
     Private pBasePort As Integer
     Public OpenErrorMsg As String = ""
 
@@ -344,11 +347,13 @@ Public Class frmByteComm
             FT_Status = D2XX_Unit_NET.FT_Purge(FT_Handle, D2XX_Unit_NET.FT_PURGE_TX)
             FT_TxQ_Bytes = 0
         Else
-            ReDim rcvBuff(RCVBUF_SIZE)
-            ' Interlocked is used because SerialPort.DataReceived runs on a worker thread and can
-            ' advance rcvWP while the caller is reading.
-            Interlocked.Exchange(rcvRP, 0)
-            Interlocked.Exchange(rcvWP, 0)
+            SyncLock rcvLock
+                ReDim rcvBuff(RCVBUF_SIZE)
+                ' Interlocked is used because SerialPort.DataReceived runs on a worker thread and can
+                ' advance rcvWP while the caller is reading.
+                Interlocked.Exchange(rcvRP, 0)
+                Interlocked.Exchange(rcvWP, 0)
+            End SyncLock
         End If
     End Sub
 
@@ -415,11 +420,13 @@ Public Class frmByteComm
             End If
         Next
         ' PURGE RCV BUF, IF BUF BECOME EMPTY
-        If portKind <> MODE_USB_FTDI And rcvRP = rcvWP Then
-            ClearBuf()
-        ElseIf portKind = MODE_USB_FTDI And intLen = FT_RxQ_Bytes Then
-            ClearBuf()
-        End If
+        SyncLock rcvLock
+            If portKind <> MODE_USB_FTDI And rcvRP = rcvWP Then
+                ClearBuf()
+            ElseIf portKind = MODE_USB_FTDI And intLen = FT_RxQ_Bytes Then
+                ClearBuf()
+            End If
+        End SyncLock
 e:
 
         Return intRcvLen
@@ -654,13 +661,15 @@ e:
     Private Sub common_DataArrival(ByVal sender As Object, ByVal bytBuf() As Byte)
 
         Dim ii As Integer
-        For ii = 0 To bytBuf.Length - 1
-            ' Once rcvWP reaches RCVBUF_SIZE, further bytes are dropped until GetData drains the
-            ' buffer and resets it. The log line below still reports the full incoming length.
-            If rcvWP >= RCVBUF_SIZE Then Exit For
-            rcvBuff(rcvWP) = bytBuf(ii)
-            Interlocked.Increment(rcvWP)
-        Next ii
+        SyncLock rcvLock
+            For ii = 0 To bytBuf.Length - 1
+                ' Once rcvWP reaches RCVBUF_SIZE, further bytes are dropped until GetData drains the
+                ' buffer and resets it. The log line below still reports the full incoming length.
+                If rcvWP >= RCVBUF_SIZE Then Exit For
+                rcvBuff(rcvWP) = bytBuf(ii)
+                Interlocked.Increment(rcvWP)
+            Next ii
+        End SyncLock
         Log(sender.GetType.Name + " " + CStr(bytBuf.Length) + " Bytes Received " &
             "pRcvRP = " + CStr(rcvRP) + " pRcvWP = " + CStr(rcvWP))
         Dump(sender, bytBuf)
