@@ -232,6 +232,39 @@ Public Class ModbusTests
     End Sub
 
     ''' <summary>
+    ''' A reply that stops after its first bytes is no success: the master no longer takes the rest
+    ''' from the previous reply.
+    ''' </summary>
+    <Xunit.Fact>
+    Public Sub PartialReplyIsNoData()
+        Dim port As Integer = FreePort()
+        Dim peer As New ByteComm.frmByteComm()
+        Dim master As Modbus.modMbMaster = Nothing
+        Dim answer As Threading.Thread = Nothing
+        Try
+            peer.SetTcpPortParam("127.0.0.1", port.ToString)
+            Xunit.Assert.True(peer.PortOpen(ByteComm.frmByteComm.MODE_TCP_LISTENER))
+            master = NewMaster(port)
+            ' Two register writes: the first is answered in full, the second only up to its header.
+            answer = New Threading.Thread(Sub()
+                                              Dim req(16) As Byte
+                                              Dim reply() As Byte = {&HFA, &H77, 0, 0, 0, 6, SLV, &H10, 0, 0, 0, 2}
+                                              If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 12)
+                                              If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 8)
+                                          End Sub)
+            answer.Start()
+            Dim data(3) As Byte
+            Xunit.Assert.True(master.PresetMultipleRegisters(SLV, 0, 2, data))
+            Xunit.Assert.False(master.PresetMultipleRegisters(SLV, 0, 2, data))
+        Finally
+            If answer IsNot Nothing Then answer.Join()
+            If master IsNot Nothing Then master.ClosePort() : master.Dispose()
+            peer.PortClose()
+            peer.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Job 4: CRC16, LRC and the RTU/ASCII conversions.
     ''' </summary>
     <Xunit.Fact>

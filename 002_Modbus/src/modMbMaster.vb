@@ -1077,6 +1077,7 @@ Public Class modMbMaster
 ' A failed attempt pauses for RetrySleepTime milliseconds and pumps window messages. This keeps
 ' the form responsive and lets AbortComLoop be called between attempts.
 Com_Fail:
+                rDatLen = 0
                 System.Threading.Thread.Sleep(.pRetrySleepTime)
                 System.Windows.Forms.Application.DoEvents()
             Next nRetry
