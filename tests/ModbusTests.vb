@@ -145,7 +145,8 @@ Public Class ModbusTests
 
     ''' <summary>
     ''' Job 3: a bad address gives exception 2, which the master reports and no longer takes as data
-    ''' (a TCP read returned True with zeros). A bad function and a short value give 1 and 3.
+    ''' (a TCP read returned True with zeros), nor as an accepted FC10/FC15 write (the quantity was
+    ''' taken from the previous reply). A bad function and a short value give 1 and 3.
     ''' </summary>
     <Xunit.Fact>
     Public Sub SlaveExceptionsReachTheMaster()
@@ -153,6 +154,10 @@ Public Class ModbusTests
                       Dim data(3) As Byte
                       Xunit.Assert.False(master.ReadHoldingRegister(SLV, 399, 2, data))
                       Xunit.Assert.Equal(CByte(2), master.ModBusLastExceptionCode)
+                      Xunit.Assert.True(master.PresetMultipleRegisters(SLV, 0, 2, data))
+                      Xunit.Assert.False(master.PresetMultipleRegisters(SLV, 399, 2, data))
+                      Xunit.Assert.True(master.WriteGeneralRefernce(SLV, 1, 0, 2, data))
+                      Xunit.Assert.False(master.WriteGeneralRefernce(SLV, 1, 399, 2, data))
 
                       ' FC07 is not served; FC10 announcing 2 registers brings only 1.
                       Dim reply(8) As Byte

@@ -521,7 +521,7 @@ Public Class modMbMaster
             ret = False
             Dim lRet As Integer = SendRecv(bytCommand, idxCmd, bytResponse)
 
-            If lRet > 0 Then
+            If lRet > 0 AndAlso (bytResponse(idxBuf - 1) And &H80) = 0 Then
                 ' The reply echoes the quantity at idxBuf + 2 and 3. A mismatch with the chunk
                 ' size stops the transfer.
                 localDt(0) = bytResponse(idxBuf + 2)
@@ -728,7 +728,7 @@ Public Class modMbMaster
             ret = False
             Dim lRet As Integer = SendRecv(bytCommand, idxCmd, bytResponse)
 
-            If lRet > 0 Then
+            If lRet > 0 AndAlso (bytResponse(idxBuf - 1) And &H80) = 0 Then
                 ' The echoed reply repeats file, record and length, so the length sits at idxBuf +
                 ' 4 and 5 and must equal the chunk size.
                 localDt(0) = bytResponse(idxBuf + 4)        'データバイト数
