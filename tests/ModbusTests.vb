@@ -270,6 +270,34 @@ Public Class ModbusTests
     End Sub
 
     ''' <summary>
+    ''' The slave opened again right after ClosePort, while its thread still sleeps, serves again.
+    ''' </summary>
+    <Xunit.Fact>
+    Public Sub SlaveServesAgainWhenOpenedRightAfterClose()
+        Dim reg As Modbus.modMbRegister = NewRegister()
+        Dim port As Integer = FreePort()
+        Dim slave As Modbus.modMbSlave = NewSlave(reg, port)
+        Dim master As Modbus.modMbMaster = Nothing
+        Try
+            slave.LoopInterval = 200
+            slave.OpenPort()
+            Settle()
+            slave.ClosePort()
+            slave.OpenPort()
+            reg.HReg(0).Value = &H1234
+            master = NewMaster(port)
+            Dim data(1) As Byte
+            Xunit.Assert.True(master.ReadHoldingRegister(SLV, 0, 1, data))
+            Xunit.Assert.Equal(New Byte() {&H12, &H34}, data)
+        Finally
+            If master IsNot Nothing Then master.ClosePort() : master.Dispose()
+            slave.ClosePort()
+            Settle()
+            slave.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Job 4: CRC16, LRC and the RTU/ASCII conversions.
     ''' </summary>
     <Xunit.Fact>

@@ -73,7 +73,8 @@ Public Class modMbSlave : Implements IDisposable
         pStand = iStand
 
         ' The slave thread is started only once. Setting the UDP port again while it runs just
-        ' changes the fields it reads.
+        ' changes the fields it reads; one that ClosePort asked to end is waited for first.
+        If thrAbortReq AndAlso thrSlaveProc.IsAlive Then thrSlaveProc.Join()
         If thrSlaveProc.IsAlive = False Then
             thrSlaveProc = New System.Threading.Thread(AddressOf SlaveProc)
             thrAbortReq = False
@@ -92,6 +93,8 @@ Public Class modMbSlave : Implements IDisposable
         OpenPort = pMbComm.PortOpen(pPortKind, False)
 
         ' Multitask Slave Service Start --
+        ' A thread that ClosePort asked to end is waited for, so that a new one is started.
+        If thrAbortReq AndAlso thrSlaveProc.IsAlive Then thrSlaveProc.Join()
         If thrSlaveProc.IsAlive = False Then
             thrSlaveProc = New System.Threading.Thread(AddressOf SlaveProc)
             ' The abort flag must be cleared before Start. Otherwise a thread restarted after
