@@ -24,8 +24,8 @@ Public Class Hnr2KTests
     End Function
 
     ' Runs body with a connected mbHnr2K and the controller's own register map.
-    Private Shared Sub WithController(ByVal body As Action(Of mbHnr2K, Modbus.modMbRegister))
-        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort())
+    Private Shared Sub WithController(ByVal body As Action(Of mbHnr2K, Modbus.modMbRegister), Optional ByVal ctrlType As Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE = Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Lite)
+        Dim ctl As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), ctrlType)
         Dim hnr As New mbHnr2K(NewCache(), mbHnr2K.MODE_TCPIP)
         Try
             hnr.MbMaster.WaitRecvTimerT = 3000
@@ -92,6 +92,12 @@ Public Class Hnr2KTests
                            Assert.Equal(Hnr2KController.Hnr2KController.STR_TOOL_TYPE, info.Item.ToolType4)
                            Assert.Equal(1, info.CheckSpindleStatus(ID))
                        End Sub)
+        ' A cordless controller: the wireless module's library version from its own block
+        WithController(Sub(hnr, reg)
+                           Dim cl As New mbCordlessSysInfo(hnr, ID)
+                           Assert.Equal(1, cl.ReadSysInfoCordLess(ID))
+                           Assert.Equal(Hnr2KController.Hnr2KController.STR_WIRELESS_LIBRARY_VERSION, cl.Item.LibraryVersion)
+                       End Sub, Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless)
     End Sub
 
     ''' <summary>

@@ -334,7 +334,7 @@ Public Class mbCordlessSysInfo
                 For i = 0 To 1
                     ' Each register becomes 4 hex digits padded with zeros, so 0x0A1B gives
                     ' "0A1B". Two registers give 8 characters.
-                    str = str & Hex(reg.IReg(2 + i).Value).PadLeft(4, "0"c)
+                    str = str & Hex(reg.IReg(32772 + i).Value).PadLeft(4, "0"c)
                 Next
                 mLibraryVersion = str
 

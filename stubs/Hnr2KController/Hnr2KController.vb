@@ -45,6 +45,11 @@ Public Class Hnr2KController
     Public Const STR_SH_VERSION As String = "1400"
     Public Const STR_CONTROLLER_TYPE As String = "CTRL-FB"
     Public Const STR_SERIAL_NO As String = "0001"
+    ''' <summary>
+    ''' Cordless: the wireless module's library version (input registers &amp;H8004-&amp;H8005),
+    ''' as the program shows it, four hex digits a register.
+    ''' </summary>
+    Public Const STR_WIRELESS_LIBRARY_VERSION As String = "01020304"
     Public Const SPINDLE_COUNT As Integer = 1
 
     ''' <summary>
@@ -324,6 +329,8 @@ Public Class Hnr2KController
                 SetText(pData.IReg, &H0, STR_H8S_VERSION_STANDARD)
             Case ENUM_CTRL_TYPE.Cordless
                 SetText(pData.IReg, &H0, STR_H8S_VERSION_CORDLESS)
+                pData.IReg(&H8004).Value = Convert.ToUInt16(STR_WIRELESS_LIBRARY_VERSION.Substring(0, 4), 16)
+                pData.IReg(&H8005).Value = Convert.ToUInt16(STR_WIRELESS_LIBRARY_VERSION.Substring(4), 16)
             Case Else
                 SetText(pData.IReg, &H0, STR_H8S_VERSION)
         End Select
