@@ -602,7 +602,7 @@ Public Class mbFieldBus
         ' The input table is written before the output table. A failure on either returns before
         ' the device-area save coil is set.
         If writeFlash Then
-            If Me.WriteCoilFlagOn(pID, COIL_WRITE_PLC_DEVICE_AREA) <> OK Then
+            If Me.WriteCoilFlagOn(id, COIL_WRITE_PLC_DEVICE_AREA) <> OK Then
                 Me.MakeLogMsg(Me.GetType.ToString, System.Reflection.MethodBase.GetCurrentMethod.ToString, "WriteCoilFlagOn:COIL_WRITE_PLC_DEVICE_AREA")
                 Return (NG)
             End If
