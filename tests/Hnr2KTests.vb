@@ -264,7 +264,8 @@ Public Class Hnr2KTests
     End Sub
 
     ''' <summary>
-    ''' Job: socket tray and trace-arm settings.
+    ''' Job: socket tray, trace-arm and trace fastening monitor settings; the monitor settings
+    ''' written without a flash save report success.
     ''' </summary>
     <Fact>
     Public Sub SocketTrayAndTraceArm()
@@ -284,6 +285,9 @@ Public Class Hnr2KTests
                            Dim arm2 As New mbTraceArmSysInfo(hnr, ID)
                            Assert.Equal(1, arm2.ReadTraceArmSysInfo(ID))
                            Assert.Equal(120, arm2.Item.TcuCoordOffsetX)
+                           Dim tfm As New mbTraceFastenMonitor(hnr, ID)
+                           Assert.Equal(1, tfm.ReadTraceFasteningMonitorSetting(ID))
+                           Assert.Equal(1, tfm.WriteTraceFasteningMonitorSetting(ID, False))
                        End Sub)
     End Sub
 

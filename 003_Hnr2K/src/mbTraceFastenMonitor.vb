@@ -465,7 +465,8 @@ Public Class mbTraceFastenMonitor
                     lCount = &H730
                     lAdr = &HA000 + lIndex * 1840
                     If pMbHnr.WriteExtMemFileMulti(id, &H25, lAdr, lCount) = True Then
-                        If writeFlash = True Then
+                        ' The flash save is requested once, after the last panel is written.
+                        If writeFlash = True And lIndex = 2 Then
                             '--- FLASHへの書込み要求 ------------------------------------------------------------
                             If WriteCoilFlagOn(id, &H148) <> 1 Then
 
@@ -476,9 +477,9 @@ Public Class mbTraceFastenMonitor
                                 WriteTraceFasteningMonitorSetting = 0
                                 Exit Function
                             End If
-
-                            WriteTraceFasteningMonitorSetting = 1
                         End If
+
+                        WriteTraceFasteningMonitorSetting = 1
                     Else
 
                         '--- その他失敗時 ---
