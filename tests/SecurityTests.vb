@@ -203,6 +203,21 @@ Public Class SecurityTests
     End Sub
 
     <Fact>
+    Public Sub LogOn_TheBuiltInAccount_TakesItsPasswordFromTheSettings()
+        Prepare(1, "alice", "pw1", USERLEVEL.USER)
+        Dim settings As Global.ZenvaLia.My.MySettings = Global.ZenvaLia.My.MySettings.Default
+        settings("AdministratorPassword") = "pw9"
+        Try
+            ' The file holds no power user: the built-in account is the way in
+            Assert.True(Start(Sub(d) Enter(d, "administrator", "pw9")))
+            Assert.Equal(CInt(USERLEVEL.POWERUSER), GL_UserLevel)
+            Assert.False(LogOnFromMenu("administrator", "poweruser"))
+        Finally
+            settings.Reload()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub LogOn_EmptyName_IsRefused()
         Prepare(1, "alice", "pw1", USERLEVEL.USER)
         Dim okEnabled As Boolean = True

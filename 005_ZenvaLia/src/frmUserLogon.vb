@@ -76,8 +76,8 @@ Public Class frmUserLogon
     Public Function PasswordCheck() As Integer
         Dim i As Integer
 
-        If String.Compare(Usr.Text, "administrator", True) = 0 And _
-            String.Compare(Pas.Text, "poweruser", True) = 0 Then
+        If String.Compare(Usr.Text, My.Settings.AdministratorName, True) = 0 And _
+            String.Compare(Pas.Text, My.Settings.AdministratorPassword, True) = 0 Then
             Return USERLEVEL.POWERUSER
         End If
 

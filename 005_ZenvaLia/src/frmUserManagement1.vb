@@ -39,7 +39,7 @@ Public Class frmUserManagement1
     Private Function CheckData() As Integer
         ' The match ignores case, so "abc" and "ABC" count as the same password.
         If String.Compare(Pas1.Text, Pas2.Text, True) <> 0 Then Return 1
-        If String.Compare(User.Text, "administrator", True) = 0 Then Return 2
+        If String.Compare(User.Text, My.Settings.AdministratorName, True) = 0 Then Return 2
 
         Dim ur As New USERFILE(0)
 

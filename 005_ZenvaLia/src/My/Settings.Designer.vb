@@ -55,6 +55,24 @@ Namespace My
                 Me("LangSetting") = value
             End Set
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("administrator")>  _
+        Public ReadOnly Property AdministratorName() As String
+            Get
+                Return CType(Me("AdministratorName"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("poweruser")>  _
+        Public ReadOnly Property AdministratorPassword() As String
+            Get
+                Return CType(Me("AdministratorPassword"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
