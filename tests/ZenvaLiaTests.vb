@@ -178,6 +178,33 @@ Public Class ZenvaLiaTests
     End Sub
 
     <Fact>
+    Public Sub Start_WithALanSettingsFileOfAnotherType_KeepsTheDefaultConnection()
+        Dim path As String = MdlHNRCommon.GetBRIRITECSystemPath("\Settings") & "\LANConfig.dat"
+        Dim kept() As Byte = If(IO.File.Exists(path), IO.File.ReadAllBytes(path), Nothing)
+        Try
+            ' A file the program did not write: a table of names and addresses
+            Using fs As New IO.FileStream(path, IO.FileMode.Create)
+                Dim table As New Hashtable From {{"DEFAULT", "127.0.0.1"}}
+                Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+                bf.Serialize(fs, table)
+            End Using
+            GL_System.Init()
+            main.Close()
+            main.Dispose()
+            main = Global.ZenvaLia.My.MyProject.Forms.frmMdiMain
+            DisposeMenusWith(main)
+            main.Show()
+            Pump(200)
+
+            Assert.Equal("ZenvaLia", main.Text)
+            Assert.Equal({"DEFAULT"}, GL_LanCfg.Select(Function(c) c.Name))
+            Assert.Equal("192.168.200.169", GL_LanCfg(0).IPAddress)
+        Finally
+            If kept Is Nothing Then IO.File.Delete(path) Else IO.File.WriteAllBytes(path, kept)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WindowMenu_CascadesTilesAndClosesAllWindows()
         Dim a As New Form With {.MdiParent = main, .Text = "A"}
         Dim b As New Form With {.MdiParent = main, .Text = "B"}

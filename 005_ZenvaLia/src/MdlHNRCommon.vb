@@ -205,6 +205,7 @@ Partial Module MdlHNRCommon
         '' Open the file containing the data that you want to deserialize.
         Dim fs As New FileStream(path, FileMode.Open, FileAccess.Read)
         Dim formatter As New BinaryFormatter()
+        formatter.Binder = New SavedTypesBinder()
 
         Dim obj As Object = Nothing
         Try
@@ -224,6 +225,23 @@ Partial Module MdlHNRCommon
         formatter.Serialize(fs, obj)
         fs.Close()
     End Sub
+    ''' <summary>
+    ''' Lets LoadFromBinaryFile build only the types that SaveToBinaryFile writes (the start settings,
+    ''' the LAN and COM lists, the form sizes) and the types of their fields; any other type in a
+    ''' file stops the read.
+    ''' </summary>
+    Private Class SavedTypesBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim saved() As Type = {GetType(STR_INIFILE), GetType(STR_SHEETPOS), GetType(STR_LAN_CFG), GetType(STR_COM_CFG), GetType(clsFrmPosSize), GetType(String), GetType(Integer), GetType(Boolean)}
+            Dim nm As String = typeName.TrimEnd("["c, ","c, "]"c)
+            If Not saved.Any(Function(t) t.FullName = nm AndAlso t.Assembly.GetName().Name = New Reflection.AssemblyName(assemblyName).Name) Then
+                Throw New System.Runtime.Serialization.SerializationException(typeName)
+            End If
+            ' Nothing: the formatter finds the admitted type as before
+            Return Nothing
+        End Function
+    End Class
 
     Public Function GetBRIRITECSystemPath(ByVal str As String) As String
 
