@@ -433,12 +433,18 @@ Public Class OnlineTests
     ''' <summary>
     ''' Online > Verify names the differing parameter: the reverse torque limit changed on the
     ''' controller is listed by its group and name, the project's value under the PC caption and the
-    ''' controller's under the Controller caption.
+    ''' controller's under the Controller caption. Channel 1's direction changed there is listed
+    ''' as DIRECTION, not as the counter method.
     ''' </summary>
     <Fact>
     Public Sub VerifyNamesTheDifferingParameter()
+        ' channel 1 in use on the controller as a plain channel: its bit in the channel bit map
+        ' (holding register 176) and &HFFFF in its multi-channel word (&H7800)
+        ctl.Register.HReg(176).Value = &H8000US
+        ctl.Register.ExMF(0, &H7800).Value = &HFFFFUS
         Dim p As Integer = ReadNewProject()
         ctl.Register.ExMF(0, 8).Value = CUShort(ctl.Register.ExMF(0, 8).Value + 1)
+        ctl.Register.ExMF(0, &H152).Value = CUShort(1 - ctl.Register.ExMF(0, &H152).Value)
         ' the list shows the difference by its group (Setting 1) and name (Setting 2)
         Dim listed As Func(Of FarPoint.Win.Spread.SheetView, Boolean) = Function(s) Enumerable.Range(0, s.RowCount).Any(Function(r) s.Cells(r, 5).Text = "CHECK SYSTEM" AndAlso s.Cells(r, 6).Text = "RVS TRQ LIMIT")
         Drive(Sub() Main.ONLINEMENU_VERIFY.PerformClick(), Reply(Of frmVerify)(Sub(f) f.ButtonCtlRead.PerformClick()),
@@ -449,6 +455,7 @@ Public Class OnlineTests
         Dim pc As Integer = GL_System.Project(p).Spindle(0).SysPara.S_PRM_RVS_TRQ_LIMIT
         Assert.Equal({"Controller", (pc + 1).ToString, "PC", pc.ToString},
                      {CStr(sheet.ColumnHeader.Cells(1, 7).Value), sheet.Cells(row, 7).Text, CStr(sheet.ColumnHeader.Cells(1, 8).Value), sheet.Cells(row, 8).Text})
+        Assert.Equal({"1 DIRECTION "}, Enumerable.Range(0, sheet.RowCount).Where(Function(r) sheet.Cells(r, 4).Text = gTreeViewMsg(10)).Select(Function(r) sheet.Cells(r, 1).Text & " " & sheet.Cells(r, 5).Text & " " & sheet.Cells(r, 6).Text))
         frm.Close()
     End Sub
 

@@ -500,7 +500,7 @@ Partial Module MdlHNRCommon
 
 
         If ToPro.Spindle(i).ProgPara.CH(j).CH01_82_DIRECTION <> FromPro.Spindle(i).ProgPara.CH(j).CH01_82_DIRECTION Then
-            SetVerifyPrg(i, j, 69, Format(FromPro.Spindle(i).ProgPara.CH(j).CH01_82_DIRECTION, "0"), _
+            SetVerifyPrg(i, j, 99, Format(FromPro.Spindle(i).ProgPara.CH(j).CH01_82_DIRECTION, "0"), _
                          Format(ToPro.Spindle(i).ProgPara.CH(j).CH01_82_DIRECTION, "0"), Pidx)
 
         End If
