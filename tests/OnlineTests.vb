@@ -245,6 +245,34 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
+    ''' A serial device whose port text is empty (the settings keep one so when its port number was
+    ''' out of range) ticked in the port settings: OK takes it, as the first port.
+    ''' </summary>
+    <Fact>
+    Public Sub ConnectionSettingsSerialWithoutPortText()
+        ReDim GL_ComCfg(0)
+        GL_ComCfg(0).Name = "OLD"
+        GL_ComCfg(0).ComPort = ""
+        GL_ComCfgCnt = 1
+        Dim p As Integer = ReadNewProject()
+        Drive(Sub() Main.ONLINEMENU_PC.PerformClick(),
+              Reply(Of frmConnectionPortSetup)(Sub(f)
+                                                   f.FpSpreadCOM_Sheet1.Cells(0, 2).Value = True
+                                                   Try
+                                                       f.OK_Button.PerformClick()
+                                                   Finally
+                                                       ' an OK that failed leaves the dialog open
+                                                       If f.DialogResult <> DialogResult.OK Then f.Cancel_Button.PerformClick()
+                                                   End Try
+                                               End Sub),
+              Until(Function() Not Application.OpenForms.OfType(Of frmConnectionPortSetup).Any))
+        With GL_System.Project(p)
+            Assert.Equal({PORT_MODE_SERIAL, 0, PORT_MODE_SERIAL}, {.Spindle(0).Port.Sw, .Spindle(0).Port.Com.Port, .iniFile.COMM_FLAG})
+            Assert.Equal("OLD", .Spindle(0).Port.CName)
+        End With
+    End Sub
+
+    ''' <summary>
     ''' Job 2: Online > Read fills a new project from the controller: its system information and
     ''' system parameters are the stand-in's.
     ''' </summary>

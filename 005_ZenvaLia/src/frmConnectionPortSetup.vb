@@ -698,8 +698,13 @@ Public Class frmConnectionPortSetup
                 COMM_FLAG = 0
                 If rowind <> -1 Then
                     COMM_ = spdDataModelSheetCOM.GetValue(rowind, enmColCOM.COM)  'UPD FFT045 2011.09.05
-                    ' Zero-based number from the port text: "COM3" gives Val("3") - 1 = 2.
-                    PortNo = Val(COMM_.Substring(3, COMM_.Length - 3)) - 1       'ADD FFT 2011.08.29
+                    ' Zero-based number from the port text: "COM3" gives Val("3") - 1 = 2. As in
+                    ' sheetDataGet, a text shorter than four characters gives 0.
+                    If (COMM_ = "") Or (COMM_.Length < 4) Then
+                        PortNo = 0
+                    Else
+                        PortNo = Val(COMM_.Substring(3, COMM_.Length - 3)) - 1       'ADD FFT 2011.08.29
+                    End If
                     CName = spdDataModelSheetCOM.GetValue(rowind, enmColCOM.Name)  'UPD-001 2011.08.26
                 End If
             End If                      'UPD FFT023
