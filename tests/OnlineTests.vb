@@ -387,6 +387,43 @@ Public Class OnlineTests
     End Sub
 
     ''' <summary>
+    ''' Online > Write to the Standard controller, "send selected" with the system and program
+    ''' ticked, of a channel counting up, which that controller does not take (message 200):
+    ''' nothing is sent, the ticked system parameters are not left marked as changed, and the
+    ''' unticked fastening monitor's change stays marked for the next write.
+    ''' </summary>
+    <Fact>
+    Public Sub WriteStoppedByACheckKeepsTheChangeMarks()
+        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Standard)
+        Try
+            GL_InitIni.COMM_PORTHNR = other.Port
+            Dim p As Integer = ReadNewProject()
+            With GL_System.Project(p).Spindle(0)
+                .ChUse(0) = 1
+                .ProgPara.CH(0).CH01_79_COUNTER_TYPE = 2    ' OK UP COUNT
+                .ProgPara.CH(0).Update = 1
+                .TraceFastenMonitorData.Update = 1
+            End With
+            Drive(Sub() Main.ONLINEMENU_WRITE.PerformClick(),
+                  Reply(Of frmUpload)(Sub(f)
+                                          f.RadioButtonManu.Checked = True
+                                          For Each cb As CheckBox In {f.CheckBoxSys, f.CheckBoxPro, f.CheckBoxJob, f.CheckBoxIO, f.CheckBoxAss, f.CheckBoxID,
+                                                                      f.CheckBoxFieldbus, f.CheckBoxTraceJob, f.CheckBoxTraceArmSysInfo, f.CheckBoxTraceFasteningMoni, f.CheckBoxSocketTray}
+                                              cb.Checked = cb Is f.CheckBoxSys OrElse cb Is f.CheckBoxPro
+                                          Next cb
+                                          f.OK_Button.PerformClick()
+                                      End Sub),
+                  Expect(200),
+                  Until(Function() Not Application.OpenForms.OfType(Of frmUpload).Any))
+            With GL_System.Project(p).Spindle(0)
+                Assert.Equal({0, 1, 1}, {.SysPara.Update, .ProgPara.CH(0).Update, .TraceFastenMonitorData.Update})
+            End With
+        Finally
+            other.Stop()
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Online > Write of a project with CH1 and CH2 as plain channels: read back,
     ''' both are in use and still plain channels, not multi-channels.
     ''' </summary>

@@ -420,18 +420,20 @@ Partial Public Class frmUpload
                         End If
                     End If
 
-                    ' Count-range failures return at once with their own code. That leaves the
-                    ' method before the Update flags are put back and before the cursor is reset.
+                    ' Count-range failures end the loop with their own code.
                     If Not ModelProcess_ProgramParameterSetup.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer) Then
-                        Return -10
+                        rtn = -10
+                        Exit For
                     End If
 
                     If Not (ModelProcess_MultiChannelParameter.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer)) Then
-                        Return -11
+                        rtn = -11
+                        Exit For
                     End If
 
                     If Not ModelProcess_IDAreaAssign.CheckIDCount(prPrj.ControllerType, prPrj.Spindle(i), , strTempSHVer) Then
-                        Return -12
+                        rtn = -12
+                        Exit For
                     End If
 
                     ' Upload Logger Prohibit flag
@@ -442,7 +444,8 @@ Partial Public Class frmUpload
                     'check difference between controller and file
                     If chVerAvFieldBus = False Then
                         If prPrj.Spindle(i).SysPara.S_PRM_FIELD_TYPE <> 0 Then
-                            Return -15
+                            rtn = -15
+                            Exit For
                         End If
                     End If
 
@@ -454,7 +457,8 @@ Partial Public Class frmUpload
                     'check difference between controller and file
                     If chVerAvFieldBus = False Then
                         If prPrj.Spindle(i).SocketTraySetupData.SocketTraySel <> 0 Then
-                            Return -16
+                            rtn = -16
+                            Exit For
                         End If
                     End If
 
@@ -518,15 +522,18 @@ Partial Public Class frmUpload
                         End If
 
                         If Not ModelProcess_ProgramParameterSetup.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer) Then
-                            Return -10
+                            rtn = -10
+                            Exit For
                         End If
 
                         If Not (ModelProcess_MultiChannelParameter.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer)) Then
-                            Return -11
+                            rtn = -11
+                            Exit For
                         End If
 
                         If Not ModelProcess_IDAreaAssign.CheckIDCount(prPrj.ControllerType, prPrj.Spindle(i), , strTempSHVer) Then
-                            Return -12
+                            rtn = -12
+                            Exit For
                         End If
 
                         If (prPrj.Spindle(i).Type = 1) Then
@@ -540,10 +547,12 @@ Partial Public Class frmUpload
                                     bUploadLoggerProhibit = True
                                 Case ModelProcessCheckVersion.enmVerCheckResult.ErrLoggerProhibit
                                     If (ModelProcessCheckVersion.IsUseCheckProParaProhibitDataOut(prPrj.Spindle(i).ProgPara)) Then
-                                        Return -13
+                                        rtn = -13
+                                        Exit For
                                     End If
                                     If (ModelProcessCheckVersion.IsUseCheckMultiChProhibitDataOut(prPrj.Spindle(i).MuChPara)) Then
-                                        Return -14
+                                        rtn = -14
+                                        Exit For
                                     End If
                             End Select
 
@@ -601,7 +610,8 @@ conti:
                         'check difference between controller and file
                         If chVerAvFieldBus = False Then
                             If prPrj.Spindle(i).SocketTraySetupData.SocketTraySel <> 0 Then
-                                Return -16
+                                rtn = -16
+                                Exit For
                             End If
                         End If
                         prPrj.IsSocketTrayAvailable = chVerAvFieldBus
@@ -616,13 +626,18 @@ conti:
                             'Limited Version Parameter check
                             For j = 0 To 98
                                 If prPrj.Spindle(i).ProgPara.CH(j).CH01_02_FASTENING_METHOD >= 6 Then
-                                    Return -18
+                                    rtn = -18
+                                    Exit For
                                 End If
                             Next
+                            If rtn = -18 Then
+                                Exit For
+                            End If
 
                             'Result Assign Ex.item  Check
                             If prPrj.Spindle(i).ResultAssign.IsAssignExItem64 = True Then
-                                Return -17
+                                rtn = -17
+                                Exit For
                             End If
                         End If
 
@@ -683,15 +698,18 @@ conti:
                         End If
 
                         If Not ModelProcess_ProgramParameterSetup.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer) Then
-                            Return -10
+                            rtn = -10
+                            Exit For
                         End If
 
                         If Not (ModelProcess_MultiChannelParameter.Check_COUNT_Range(prPrj.ControllerType, prPrj.Spindle(i), strTempSHVer)) Then
-                            Return -11
+                            rtn = -11
+                            Exit For
                         End If
 
                         If Not ModelProcess_IDAreaAssign.CheckIDCount(prPrj.ControllerType, prPrj.Spindle(i), , strTempSHVer) Then
-                            Return -12
+                            rtn = -12
+                            Exit For
                         End If
 
                         '' SocketTray Parameter check
@@ -699,7 +717,8 @@ conti:
                         'check difference between controller and file
                         If chVerAvFieldBus = False Then
                             If prPrj.Spindle(i).SocketTraySetupData.SocketTraySel <> 0 Then
-                                Return -16
+                                rtn = -16
+                                Exit For
                             End If
                         End If
                         prPrj.IsSocketTrayAvailable = chVerAvFieldBus
@@ -1133,7 +1152,6 @@ Skip_TOOL_CHANGE:
                 Next
             End If
         End If
-        ' Only this path resets the cursor. The early Return statements leave the wait cursor set.
         Cursor.Current = Cursors.Default
         Return rtn
 
