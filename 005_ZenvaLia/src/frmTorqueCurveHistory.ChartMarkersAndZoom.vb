@@ -171,10 +171,10 @@ Partial Public Class frmTorqueCurveHistory
         Dim xValue, yValue As Single
         'Ｘ軸比較なら
         If xySw = 0 Then
-            ' Y is fixed at 0, so the search runs along X only.
+            ' Y is fixed at 0, and XCoord focus picks the nearest point by X alone.
             If Chart(timeAngSw).ChartGroups(0).DataCoordToCoord(search, 0, xValue, yValue) = True Then
                 '直近の対ポイント座標の値を求める　設定数が多いとおそい
-                Chart(timeAngSw).ChartGroups(0).CoordToDataIndex(xValue, yValue, C1.Win.C1Chart.CoordinateFocusEnum.XandYCoord, sx1, sx2, sy2)
+                Chart(timeAngSw).ChartGroups(0).CoordToDataIndex(xValue, yValue, C1.Win.C1Chart.CoordinateFocusEnum.XCoord, sx1, sx2, sy2)
                 '元に戻し
                 Chart(timeAngSw).ChartGroups(0).DataIndexToCoord(sx1, sx2, xValue, yValue)
                 If Chart(timeAngSw).ChartGroups(0).CoordToPointIndex(xValue, yValue, C1.Win.C1Chart.PlotElementEnum.Points, lIdx, sx2, sy2) = True Then
@@ -182,10 +182,10 @@ Partial Public Class frmTorqueCurveHistory
                 End If
             End If
         Else
-            ' X is fixed at 0, and XCoord focus picks the nearest point by X alone.
+            ' X is fixed at 0, and YCoord focus picks the nearest point by Y alone.
             If Chart(timeAngSw).ChartGroups(0).DataCoordToCoord(0, search, xValue, yValue) = True Then
                 '直近の対ポイント座標の値を求める　設定数が多いとおそい
-                Chart(timeAngSw).ChartGroups(0).CoordToDataIndex(xValue, yValue, C1.Win.C1Chart.CoordinateFocusEnum.XCoord, sx1, sx2, sy2)
+                Chart(timeAngSw).ChartGroups(0).CoordToDataIndex(xValue, yValue, C1.Win.C1Chart.CoordinateFocusEnum.YCoord, sx1, sx2, sy2)
                 '元に戻し
                 Chart(timeAngSw).ChartGroups(0).DataIndexToCoord(sx1, sx2, xValue, yValue)
                 If Chart(timeAngSw).ChartGroups(0).CoordToPointIndex(xValue, yValue, C1.Win.C1Chart.PlotElementEnum.Points, lIdx, sx2, sy2) = True Then
