@@ -68,6 +68,27 @@ Public Class ModbusTests
         End Try
     End Sub
 
+    ' Runs body with a master dialling a plain ByteComm listener, which answer serves on its own thread.
+    Private Shared Sub WithPeer(ByVal answer As Action(Of ByteComm.frmByteComm), ByVal body As Action(Of Modbus.modMbMaster))
+        Dim port As Integer = FreePort()
+        Dim peer As New ByteComm.frmByteComm()
+        Dim master As Modbus.modMbMaster = Nothing
+        Dim th As Threading.Thread = Nothing
+        Try
+            peer.SetTcpPortParam("127.0.0.1", port.ToString)
+            Xunit.Assert.True(peer.PortOpen(ByteComm.frmByteComm.MODE_TCP_LISTENER))
+            master = NewMaster(port)
+            th = New Threading.Thread(Sub() answer(peer))
+            th.Start()
+            body(master)
+        Finally
+            If th IsNot Nothing Then th.Join()
+            If master IsNot Nothing Then master.ClosePort() : master.Dispose()
+            peer.PortClose()
+            peer.Dispose()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Job 1: FC01/02/03/04/14 reads; 300 registers go out as 127 + 127 + 46.
     ''' </summary>
@@ -210,30 +231,17 @@ Public Class ModbusTests
     ''' </summary>
     <Xunit.Fact>
     Public Sub RtuExceptionCodeIsReadBeforeItIsTaken()
-        Dim port As Integer = FreePort()
-        Dim peer As New ByteComm.frmByteComm()
-        Dim master As Modbus.modMbMaster = Nothing
-        Dim answer As Threading.Thread = Nothing
-        Try
-            peer.SetTcpPortParam("127.0.0.1", port.ToString)
-            Xunit.Assert.True(peer.PortOpen(ByteComm.frmByteComm.MODE_TCP_LISTENER))
-            master = NewMaster(port)
-            Dim reply() As Byte = {SLV, &H83, 2, 0, 0}
-            Modbus.modMbCRC16.CRC16(reply, 3)
-            answer = New Threading.Thread(Sub()
-                                              Dim req(11) As Byte
-                                              If peer.GetData(req, 12, 3000) = 12 Then peer.PutData(reply, 5)
-                                          End Sub)
-            answer.Start()
-            Dim data(3) As Byte
-            Xunit.Assert.False(master.ReadHoldingRegister(SLV, 0, 2, data))
-            Xunit.Assert.Equal(CByte(2), master.ModBusLastExceptionCode)
-        Finally
-            If answer IsNot Nothing Then answer.Join()
-            If master IsNot Nothing Then master.ClosePort() : master.Dispose()
-            peer.PortClose()
-            peer.Dispose()
-        End Try
+        Dim reply() As Byte = {SLV, &H83, 2, 0, 0}
+        Modbus.modMbCRC16.CRC16(reply, 3)
+        WithPeer(Sub(peer)
+                     Dim req(11) As Byte
+                     If peer.GetData(req, 12, 3000) = 12 Then peer.PutData(reply, 5)
+                 End Sub,
+                 Sub(master)
+                     Dim data(3) As Byte
+                     Xunit.Assert.False(master.ReadHoldingRegister(SLV, 0, 2, data))
+                     Xunit.Assert.Equal(CByte(2), master.ModBusLastExceptionCode)
+                 End Sub)
     End Sub
 
     ''' <summary>
@@ -242,31 +250,18 @@ Public Class ModbusTests
     ''' </summary>
     <Xunit.Fact>
     Public Sub PartialReplyIsNoData()
-        Dim port As Integer = FreePort()
-        Dim peer As New ByteComm.frmByteComm()
-        Dim master As Modbus.modMbMaster = Nothing
-        Dim answer As Threading.Thread = Nothing
-        Try
-            peer.SetTcpPortParam("127.0.0.1", port.ToString)
-            Xunit.Assert.True(peer.PortOpen(ByteComm.frmByteComm.MODE_TCP_LISTENER))
-            master = NewMaster(port)
-            ' Two register writes: the first is answered in full, the second only up to its header.
-            answer = New Threading.Thread(Sub()
-                                              Dim req(16) As Byte
-                                              Dim reply() As Byte = {&HFA, &H77, 0, 0, 0, 6, SLV, &H10, 0, 0, 0, 2}
-                                              If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 12)
-                                              If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 8)
-                                          End Sub)
-            answer.Start()
-            Dim data(3) As Byte
-            Xunit.Assert.True(master.PresetMultipleRegisters(SLV, 0, 2, data))
-            Xunit.Assert.False(master.PresetMultipleRegisters(SLV, 0, 2, data))
-        Finally
-            If answer IsNot Nothing Then answer.Join()
-            If master IsNot Nothing Then master.ClosePort() : master.Dispose()
-            peer.PortClose()
-            peer.Dispose()
-        End Try
+        ' Two register writes: the first is answered in full, the second only up to its header.
+        WithPeer(Sub(peer)
+                     Dim req(16) As Byte
+                     Dim reply() As Byte = {&HFA, &H77, 0, 0, 0, 6, SLV, &H10, 0, 0, 0, 2}
+                     If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 12)
+                     If peer.GetData(req, 17, 3000) = 17 Then peer.PutData(reply, 8)
+                 End Sub,
+                 Sub(master)
+                     Dim data(3) As Byte
+                     Xunit.Assert.True(master.PresetMultipleRegisters(SLV, 0, 2, data))
+                     Xunit.Assert.False(master.PresetMultipleRegisters(SLV, 0, 2, data))
+                 End Sub)
     End Sub
 
     ''' <summary>
