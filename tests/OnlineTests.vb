@@ -206,6 +206,18 @@ Public Class OnlineTests
         Return CInt(Main.TabControlProject.TabPages(Main.TabControlProject.SelectedIndex).Tag)
     End Function
 
+    ' Online > Read from a stand-in of the given type instead of the Lite one, then body with the
+    ' project's index; the stand-in stops after body.
+    Private Sub WithProjectReadFrom(ByVal kind As Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE, ByVal body As Action(Of Integer))
+        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), kind)
+        Try
+            GL_InitIni.COMM_PORTHNR = other.Port
+            body(ReadNewProject())
+        Finally
+            other.Stop()
+        End Try
+    End Sub
+
     ' A click on the node gTreeViewMsg(caption) of project p's tree (below its first spindle)
     ' opens its screen.
     Private Sub ClickNode(ByVal p As Integer, ByVal caption As Integer)
@@ -297,10 +309,7 @@ Public Class OnlineTests
     <InlineData(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Standard, Enum_ControllerType.Handy2000, Hnr2KController.Hnr2KController.STR_TOOL_TYPE)>
     <InlineData(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless, Enum_ControllerType.Handy2000CordLess, Hnr2KController.Hnr2KController.STR_TOOL_TYPE_CORDLESS)>
     Public Sub ReadAndWriteEachControllerType(ByVal kind As Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE, ByVal type As Enum_ControllerType, ByVal tool As String)
-        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), kind)
-        Try
-            GL_InitIni.COMM_PORTHNR = other.Port
-            Dim p As Integer = ReadNewProject()
+        WithProjectReadFrom(kind, Sub(p)
             Assert.Equal(type, GL_System.Project(p).ControllerType)
             Assert.Equal(tool, GL_System.Project(p).Spindle(0).SysInfo.strToolType)
             ' The controller holds no project name (message 34: write anyway).
@@ -311,9 +320,7 @@ Public Class OnlineTests
                   Until(Function() Not Application.OpenForms.OfType(Of frmUpload).Any))
             Assert.Single(shown)
             Assert.Equal(0, GL_System.Project(p).Spindle(0).SysPara.Update)
-        Finally
-            other.Stop()
-        End Try
+        End Sub)
     End Sub
 
     ''' <summary>
@@ -394,10 +401,7 @@ Public Class OnlineTests
     ''' </summary>
     <Fact>
     Public Sub WriteStoppedByACheckKeepsTheChangeMarks()
-        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Standard)
-        Try
-            GL_InitIni.COMM_PORTHNR = other.Port
-            Dim p As Integer = ReadNewProject()
+        WithProjectReadFrom(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Standard, Sub(p)
             With GL_System.Project(p).Spindle(0)
                 .ChUse(0) = 1
                 .ProgPara.CH(0).CH01_79_COUNTER_TYPE = 2    ' OK UP COUNT
@@ -418,9 +422,7 @@ Public Class OnlineTests
             With GL_System.Project(p).Spindle(0)
                 Assert.Equal({0, 1, 1}, {.SysPara.Update, .ProgPara.CH(0).Update, .TraceFastenMonitorData.Update})
             End With
-        Finally
-            other.Stop()
-        End Try
+        End Sub)
     End Sub
 
     ''' <summary>
@@ -615,19 +617,14 @@ Public Class OnlineTests
     ''' </summary>
     <Fact>
     Public Sub SystemParametersOfACordlessProjectReadFromTheControllerAreSaved()
-        Dim other As Hnr2KController.Hnr2KController = Hnr2KController.Hnr2KController.Start(FreePort(), Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless)
-        Try
-            GL_InitIni.COMM_PORTHNR = other.Port
-            Dim p As Integer = ReadNewProject()
+        WithProjectReadFrom(Hnr2KController.Hnr2KController.ENUM_CTRL_TYPE.Cordless, Sub(p)
             ClickNode(p, 9)
             Dim frm As frmSystemParameterSetup = Main.MdiChildren.OfType(Of frmSystemParameterSetup)().First()
             ' row 11: reverse torque limit (%); OK asks to save the settings: Yes
             frm.FpSpread_Sheet.Cells(11, 3).Value = 10
             Drive(Sub() frm.OK_Button.PerformClick(), Expect(43, DialogResult.Yes))
             Assert.Equal(10, GL_System.Project(p).Spindle(0).SysPara.S_PRM_RVS_TRQ_LIMIT)
-        Finally
-            other.Stop()
-        End Try
+        End Sub)
     End Sub
 
     ''' <summary>
