@@ -190,6 +190,17 @@ Public Class ModbusTests
                       Xunit.Assert.Equal(9, comm.GetData(reply, 9, 1500))
                       Xunit.Assert.Equal(New Byte() {&HFA, &H77, 0, 0, 0, 3, SLV, &H90, 3}, reply)
                       Xunit.Assert.Equal(CUShort(0), reg.HReg(0).Value)
+                      ' FC03/04/14 for 128 registers (256 bytes, past the one-byte count) ended the process.
+                      Xunit.Assert.True(comm.PutData(New Byte() {&HFA, &H77, 0, 0, 0, 6, SLV, 3, 0, 0, 0, 128}, 12))
+                      Xunit.Assert.Equal(9, comm.GetData(reply, 9, 1500))
+                      Xunit.Assert.Equal(New Byte() {&HFA, &H77, 0, 0, 0, 3, SLV, &H83, 3}, reply)
+                      Xunit.Assert.True(comm.PutData(New Byte() {&HFA, &H77, 0, 0, 0, 6, SLV, 4, 0, 0, 0, 128}, 12))
+                      Xunit.Assert.Equal(9, comm.GetData(reply, 9, 1500))
+                      Xunit.Assert.Equal(New Byte() {&HFA, &H77, 0, 0, 0, 3, SLV, &H84, 3}, reply)
+                      Xunit.Assert.True(comm.PutData(New Byte() {&HFA, &H77, 0, 0, 0, 9, SLV, &H14, 6, 0, 1, 0, 0, 0, 128}, 15))
+                      Xunit.Assert.Equal(9, comm.GetData(reply, 9, 1500))
+                      Xunit.Assert.Equal(New Byte() {&HFA, &H77, 0, 0, 0, 3, SLV, &H94, 3}, reply)
+                      Xunit.Assert.True(master.ReadHoldingRegister(SLV, 0, 2, data))
                   End Sub)
     End Sub
 

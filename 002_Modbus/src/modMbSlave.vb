@@ -268,6 +268,11 @@ Public Class modMbSlave : Implements IDisposable
         ' Int floors, so this is the byte count rounded up: 16 coils give 2 bytes, 17 give 3, and
         ' 0 gives 0.
         Dim intSByteNo As Integer = CType(Int((intRegNum - 1) / 8) + 1, Integer)            ' checked ex 16Coil=2Byte
+        ' Check Byte Count Overflow (the count is sent in one byte)
+        If intSByteNo > 255 Then
+            SendException(Command, 3)           ' Exception Send (Illegal data value)
+            Return False
+        End If
         Dim TxB(intHLen + 1 + intSByteNo + intCRCLen) As Byte
         '-- Set Command Header
         Array.Copy(Command, TxB, intHLen)
@@ -317,6 +322,11 @@ Public Class modMbSlave : Implements IDisposable
         End If
 
         Dim intSByteNo As Integer = CType(Int((intRegNum - 1) / 8) + 1, Integer)            ' checked ex 16Coil=2Byte
+        ' Check Byte Count Overflow (the count is sent in one byte)
+        If intSByteNo > 255 Then
+            SendException(Command, 3)           ' Exception Send (Illegal data value)
+            Return False
+        End If
         Dim TxB(intHLen + 1 + intSByteNo + intCRCLen) As Byte
         '-- Set Command Header
         Array.Copy(Command, TxB, intHLen)
@@ -363,6 +373,11 @@ Public Class modMbSlave : Implements IDisposable
         End If
 
         Dim intSByteNo As Integer = intRegNum * 2
+        ' Check Byte Count Overflow (the count is sent in one byte)
+        If intSByteNo > 255 Then
+            SendException(Command, 3)           ' Exception Send (Illegal data value)
+            Return False
+        End If
         Dim TxB(intHLen + 1 + intSByteNo + intCRCLen) As Byte
         ' Set data Length
         Array.Copy(Command, TxB, intHLen)
@@ -404,6 +419,11 @@ Public Class modMbSlave : Implements IDisposable
         End If
 
         Dim intSByteNo As Integer = intRegNum * 2
+        ' Check Byte Count Overflow (the count is sent in one byte)
+        If intSByteNo > 255 Then
+            SendException(Command, 3)           ' Exception Send (Illegal data value)
+            Return False
+        End If
         Dim TxB(intHLen + 1 + intSByteNo + intCRCLen) As Byte
         ' Set data Length
         Array.Copy(Command, TxB, intHLen)
@@ -626,6 +646,11 @@ Public Class modMbSlave : Implements IDisposable
         End If
 
         ByteCount = intRegNum * 2
+        ' Check Byte Count Overflow (the count is sent in one byte)
+        If ByteCount > 255 Then
+            SendException(Command, 3)                   ' Exception Send (Illegal data value)
+            Return False
+        End If
         Dim TxB(intHLen + 1 + ByteCount + intCRCLen) As Byte
         Array.Copy(Command, TxB, intHLen)
         ' The byte count is held in a single byte.
