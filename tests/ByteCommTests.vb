@@ -188,6 +188,10 @@ Public Class ByteCommTests
             Xunit.Assert.False(frm.PortOpen(ByteComm.frmByteComm.MODE_SERIAL))
             Xunit.Assert.StartsWith("SerialPort Open Error(", frm.OpenErrorMsg)
             Xunit.Assert.Equal(0, frm.GetPortStatus())
+            ' unrecognised stop bits text: SerialPort rejects the setting, the open fails the same way
+            frm.SetSerPortParam("COM1", "9600", "None", "8", "One")
+            Xunit.Assert.False(frm.PortOpen(ByteComm.frmByteComm.MODE_SERIAL))
+            Xunit.Assert.StartsWith("SerialPort Open Error(", frm.OpenErrorMsg)
         End Using
     End Sub
 

@@ -133,8 +133,8 @@ Public Class frmByteComm
 
             If serPort.IsOpen = False Then
                 ClearBuf()
-                If Not fromThread Then SetSerialParam()
                 Try
+                    If Not fromThread Then SetSerialParam()
                     serPort.Open()
                     PortOpen = True
                     Log(serPort.GetType().Name + " Opened")
@@ -511,7 +511,7 @@ e:
         serPort.PortName = txtPortName.Text
         serPort.BaudRate = CType(txtBaudRate.Text, Integer)
         ' Only the first letter counts (E, O, anything else None). An empty field throws from
-        ' Substring.
+        ' Substring, and PortOpen fails with an open error.
         Select Case txtParity.Text.Substring(0, 1).ToUpper
             Case "E"
                 serPort.Parity = IO.Ports.Parity.Even
@@ -523,7 +523,7 @@ e:
         serPort.DataBits = CType(txtDataBits.Text, Integer)
 
         ' Only the exact strings "1", "1.5" and "2" are recognised. Anything else becomes
-        ' StopBits.None, which SerialPort rejects.
+        ' StopBits.None, which SerialPort rejects, so PortOpen fails with an open error.
         Select Case txtStopBits.Text
             Case "1"
                 serPort.StopBits = IO.Ports.StopBits.One
